@@ -62,7 +62,7 @@ Module Module1
         Catch ex As Exception
         End Try
 
-        Dim LectCommand As New LectorComandos
+        Dim LectCommand As New LectorXML
 
         If LectCommand.Lee(texto) Then
 
@@ -309,9 +309,9 @@ Module Module1
 
 
         If ExisteAportEvalHid And numAport > 0 Then
-            Dim LectCommand As New LectorComandos
+            Dim LectCommand As New LectorXML
 
-            ' Wrapping the text in an e2s root lets LectorComandos parse it with the same tag
+            ' Wrapping the text in an e2s root lets LectorXML parse it with the same tag
             ' syntax as the configuration.
             ContentAportaEvalHid = "<e2s>" & vbNewLine & ContentAportaEvalHid & vbNewLine & "</e2s>"
 
@@ -385,7 +385,7 @@ Module Module1
         End If
 
         If ExisteInfiltraEvalHid And numColumnaInfiltra > 0 Then
-            Dim LectCommand As New LectorComandos
+            Dim LectCommand As New LectorXML
 
             ContentInfiltraEvalHid = "<e2s>" & vbNewLine & ContentInfiltraEvalHid & vbNewLine & "</e2s>"
 

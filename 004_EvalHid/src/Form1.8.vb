@@ -19,7 +19,7 @@ Partial Public Class Form1
         End With
 
         If fd.ShowDialog = Windows.Forms.DialogResult.OK Then
-            Dim lectorC As New LectorComandos
+            Dim lectorC As New LectorXML
             If lectorC.Lee(fd.FileName) Then
                 Dim n As String = lectorC.DameValor("N_CUENCAS", 0)
                 ' A count of "False" or empty ends the import before any table is built or the
@@ -44,7 +44,7 @@ Partial Public Class Form1
 
                 ' Runs N_CUENCAS times, once for each CUENCA block in file order.
                 For p As Double = 0 To CDbl(n) - 1
-                    Dim lectorCuencaP As New LectorComandos
+                    Dim lectorCuencaP As New LectorXML
                     ' The CUENCA block at index p is wrapped in a Cuenca1 element and read by a
                     ' second reader, so its keys are looked up within that basin alone.
                     lectorCuencaP.Lee("<Cuenca1>" & lectorC.DameValor("CUENCA", CInt(p)) & "</Cuenca1>")

@@ -1839,6 +1839,7 @@ fecha_entrada:
         SerieAnual = 3
         SerieHoraria = 4
         SerieString
+        Series_Sin_Final
     End Enum
 
 #End Region

@@ -1,7 +1,7 @@
 Option Explicit On
 Imports System.Xml
 
-Class LectorComandos
+Public Class LectorXML
     Dim mXMLDoc As Object
     'Lee el comando, ya sea en formato texto o xml (con informacion previa en formato XML)
     'True, si el comando es en formato XML

@@ -1,0 +1,17 @@
+''' <summary>
+''' Progress notice shown in the borderless form of ControlDatosLib while the export or the GD
+''' chart runs on the UI thread.
+''' </summary>
+Public Class VisorAvisos
+
+    ''' <summary>
+    ''' The text is painted at once, because the work that follows keeps the message loop busy.
+    ''' </summary>
+    Public WriteOnly Property MensajeLabel() As String
+        Set(ByVal value As String)
+            LB_Mensaje.Text = value
+            Me.Refresh()
+        End Set
+    End Property
+
+End Class
