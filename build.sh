@@ -8,5 +8,5 @@ shopt -s nullglob
 tests=(out/*.Tests.dll)
 [ ${#tests[@]} -gt 0 ] || exit 0
 packages=$(dotnet nuget locals global-packages --list | sed 's/^global-packages: //')
-cp "$packages"/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe* out/
+cp "$packages"/xunit.runner.console/2.9.3/tools/net472/* out/
 MONO_IOMAP=all xvfb-run -a mono out/xunit.console.exe "${tests[@]}" -noappdomain -noshadow -parallel none

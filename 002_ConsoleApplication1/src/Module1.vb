@@ -596,6 +596,8 @@ Module Module1
         Try
 
             Using sWAportacionDALVOLOR As New IO.StreamWriter(rutaAportDALVOLOR, False, System.Text.Encoding.Default)
+                ' CR LF on every system, since LectAportDALVOLOR splits the file it reads on CR.
+                sWAportacionDALVOLOR.NewLine = vbCrLf
 
                 ' Splitting on line feeds recovers the five header lines joined in LectAportDALVOLOR.
                 Dim Encabezado() As String = EncabezadoDALVOLOR.Split(vbLf)

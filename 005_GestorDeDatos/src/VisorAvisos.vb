@@ -5,12 +5,13 @@
 Public Class VisorAvisos
 
     ''' <summary>
-    ''' The text is painted at once, because the work that follows keeps the message loop busy.
+    ''' Pending window messages are handled here so the notice and its text are painted at once,
+    ''' because the work that follows keeps the message loop busy.
     ''' </summary>
     Public WriteOnly Property MensajeLabel() As String
         Set(ByVal value As String)
             LB_Mensaje.Text = value
-            Me.Refresh()
+            Application.DoEvents()
         End Set
     End Property
 

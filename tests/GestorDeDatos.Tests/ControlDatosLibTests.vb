@@ -1,0 +1,36 @@
+''' <summary>
+''' Reads the example result files as eGraf and EvalHid do, through RutaArchivResult.
+''' </summary>
+Public Class ControlDatosLibTests
+
+    Friend Shared ReadOnly Datos As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "tests", "GestorDeDatos.Tests", "Datos")
+
+    <Fact>
+    Public Sub LeeResultadoConValoresYEjeX()
+        Dim lector As New ControlDatosLib
+        lector.RutaArchivResult(0) = Path.Combine(Datos, "A_mensual.txt")
+
+        Assert.True(lector.LecturaCorrecta)
+        Assert.Equal({"Tipo", "Subcuenca"}, lector.DameEtiquetasDespleg)
+        Assert.Equal(24, lector(0).Length)
+        Assert.Equal("16.928", lector(0)(2))
+        Assert.Equal("7.75", lector(2)(23))
+        Dim eje As Date() = lector.DameLeyendaX(0)
+        Assert.Equal(New Date(2000, 10, 1), eje(0))
+        Assert.Equal(New Date(2002, 9, 1), eje(23))
+    End Sub
+
+    <Fact>
+    Public Sub LeeObservadoFrenteAlSimulado()
+        Dim lector As New ControlDatosLib
+        lector.RutaArchivResult(0) = Path.Combine(Datos, "A_mensual.txt")
+        lector.RutaArchivResult(1) = Path.Combine(Datos, "A_obs.txt")
+
+        Assert.True(lector.LecturaCorrecta)
+        ' The observed series follows the three simulated ones.
+        Assert.Equal("10.391", lector(3)(0))
+        Assert.Equal("6.774", lector(3)(23))
+        Assert.Equal(New Date(2002, 9, 1), CType(lector.DameLeyendaX(3), Date())(23))
+    End Sub
+
+End Class
