@@ -2,6 +2,7 @@
 ''' Runs E2S.exe in a folder holding a copy of the E2S examples, as EvalHid starts it.
 ''' </summary>
 Public Class E2STests
+    Implements IDisposable
 
     Private ReadOnly carpeta As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
 
@@ -10,6 +11,10 @@ Public Class E2STests
         For Each nombre As String In {"E2S.config", "aport.txt", "evalhid_q.txt", "evalhid_inf.txt"}
             File.Copy(Path.Combine(ControlDatosLibTests.Datos, nombre), Path.Combine(carpeta, nombre))
         Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Directory.Delete(carpeta, True)
     End Sub
 
     Private Function EjecutaE2S() As String
