@@ -1,0 +1,307 @@
+''' <summary>
+''' The map window: it hosts the GIS control, adds shapefile layers, remembers which layer and
+''' columns hold the sub-basins, outlets and aquifers, and saves the layers to Shapes_[db].xml in
+''' the project folder so they come back when it opens again.
+''' </summary>
+Public Class FormGIS
+
+    Private DT As DataTable 'Subcuencas del proyecto
+    Private DT_acuif As DataTable
+    Private DT_desag As DataTable
+    Public NewInfoAgregar, NewInfoAgregar2, NewInfoAgregar3 As Boolean
+    Public numLayer As Integer = -1 'Capa de subcuencas
+    Public numLayer2 As Integer = -1 'Capa de acuíferos
+    Public numLayer3 As Integer = -1 'Capa de puntos de desagüe
+    Public C_name, C_area, C_code As String
+    Public C_name_acuif, C_code_acuif As String
+    Public C_name_desag, C_code_desag As String
+
+    Public WriteOnly Property Dame_DT() As DataTable
+        Set(ByVal value As DataTable)
+            DT = value
+        End Set
+    End Property
+
+    Public WriteOnly Property Dame_DT_acuif() As DataTable
+        Set(ByVal value As DataTable)
+            DT_acuif = value
+        End Set
+    End Property
+
+    Public WriteOnly Property Dame_DT_desag() As DataTable
+        Set(ByVal value As DataTable)
+            DT_desag = value
+        End Set
+    End Property
+
+    Private Sub FormGIS_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        Gis1.dameFormGIS = Me
+        CargaCapas()
+    End Sub
+
+    Private Sub FormGIS_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        guardaCapas()
+    End Sub
+
+    Private Function RutaCapas() As String
+        Return Form1.rutadirectorio & "\Shapes_" & System.IO.Path.GetFileNameWithoutExtension(Form1.rutaBD) & ".xml"
+    End Function
+
+    ''' <summary>
+    ''' Writes the layers' shapefiles and the chosen layers and columns. Form1_UnLoad then keeps or
+    ''' restores this file through its .bak copy.
+    ''' </summary>
+    Public Sub guardaCapas()
+        Dim capas = <Capas>
+                        <%= From c In Gis1.Map1.Layers Select <Capa><%= c.DataSet.Filename %></Capa> %>
+                        <Subcuencas capa=<%= numLayer %> nombre=<%= C_name %> area=<%= C_area %> codigo=<%= C_code %>/>
+                        <Acuiferos capa=<%= numLayer2 %> nombre=<%= C_name_acuif %> codigo=<%= C_code_acuif %>/>
+                        <Desagues capa=<%= numLayer3 %> nombre=<%= C_name_desag %> codigo=<%= C_code_desag %>/>
+                    </Capas>
+        capas.Save(RutaCapas())
+    End Sub
+
+    ''' <summary>
+    ''' Loads the layers saved for this project. The chosen layers and columns come back only when
+    ''' every layer loaded, since their positions would no longer match otherwise.
+    ''' </summary>
+    Private Sub CargaCapas()
+        If Not System.IO.File.Exists(RutaCapas()) Then Return
+        Dim capas As XElement = XElement.Load(RutaCapas())
+        Dim noEncontradas As String = ""
+        Dim noCargadas As String = ""
+        For Each capa In capas.<Capa>
+            If Not System.IO.File.Exists(capa.Value) Then
+                noEncontradas &= vbCrLf & capa.Value
+            ElseIf Not AnyadeCapa(capa.Value, False) Then
+                noCargadas &= vbCrLf & capa.Value
+            End If
+        Next
+        If noEncontradas <> "" Then MsgBox(My.Resources.CapasNoEncontradas & noEncontradas, , My.Resources.atencion)
+        If noCargadas <> "" Then MsgBox(My.Resources.CapasNoCargadas & noCargadas, , My.Resources.atencion)
+        If noEncontradas & noCargadas <> "" Then Return
+        numLayer = capas.<Subcuencas>.@capa
+        C_name = capas.<Subcuencas>.@nombre
+        C_area = capas.<Subcuencas>.@area
+        C_code = capas.<Subcuencas>.@codigo
+        numLayer2 = capas.<Acuiferos>.@capa
+        C_name_acuif = capas.<Acuiferos>.@nombre
+        C_code_acuif = capas.<Acuiferos>.@codigo
+        numLayer3 = capas.<Desagues>.@capa
+        C_name_desag = capas.<Desagues>.@nombre
+        C_code_desag = capas.<Desagues>.@codigo
+    End Sub
+
+    ''' <summary>Adds a shapefile to the map; with avisar, a failure is shown to the user.</summary>
+    Private Function AnyadeCapa(ByVal ruta As String, ByVal avisar As Boolean) As Boolean
+        Try
+            If Gis1.Map1.AddLayer(ruta) IsNot Nothing Then Return True
+            If avisar Then MsgBox(My.Resources.NoReconoceShape & vbCrLf & ruta, , My.Resources.atencion)
+        Catch ex As Exception
+            If avisar Then MsgBox(My.Resources.errorCargarShape & vbCrLf & ruta, , My.Resources.atencion)
+        End Try
+        Return False
+    End Function
+
+    ''' <summary>True when layer n exists, is of the given kind and has the code column.</summary>
+    Private Function CapaValida(ByVal n As Integer, ByVal tipo As Type, ByVal columna As String) As Boolean
+        Return n >= 0 AndAlso n < Gis1.Map1.Layers.Count AndAlso tipo.IsInstanceOfType(Gis1.Map1.Layers(n)) _
+            AndAlso Gis1.Map1.Layers(n).DataSet.DataTable.Columns.Contains(columna)
+    End Function
+
+    ''' <summary>
+    ''' Makes sure the sub-basin layer and its name, area and code columns are known, asking for
+    ''' them (InfoAgregarSubCuenc) when they are not. NewInfoAgregar tells whether they are.
+    ''' </summary>
+    Public Sub LlamarFormInfo()
+        NewInfoAgregar = CapaValida(numLayer, GetType(DotSpatial.Controls.MapPolygonLayer), C_code)
+        If NewInfoAgregar OrElse Gis1.Map1.Layers.Count = 0 Then Return
+        Dim info As New InfoAgregarSubCuenc
+        info.DameGIS = Gis1.Map1
+        info.ShowDialog()
+        NewInfoAgregar = info.SeleccLayer
+        If NewInfoAgregar Then
+            numLayer = info.LayerSubCuenc
+            C_name = info.ColumnName
+            C_area = info.ColumnArea
+            C_code = info.ColumnCode
+        End If
+    End Sub
+
+    ''' <summary>The same for the aquifer point layer (InfoAgregarAcuif).</summary>
+    Public Sub LlamarFormInfo2()
+        NewInfoAgregar2 = CapaValida(numLayer2, GetType(DotSpatial.Controls.MapPointLayer), C_code_acuif)
+        If NewInfoAgregar2 OrElse Gis1.Map1.Layers.Count = 0 Then Return
+        Dim info As New InfoAgregarAcuif
+        info.DameGIS = Gis1.Map1
+        info.ShowDialog()
+        NewInfoAgregar2 = info.SeleccLayer
+        If NewInfoAgregar2 Then
+            numLayer2 = info.LayerAcuif
+            C_name_acuif = info.ColumnName
+            C_code_acuif = info.ColumnCode
+        End If
+    End Sub
+
+    ''' <summary>The same for the outlet point layer (InfoAgregarDesag).</summary>
+    Public Sub LlamarFormInfo3()
+        NewInfoAgregar3 = CapaValida(numLayer3, GetType(DotSpatial.Controls.MapPointLayer), C_code_desag)
+        If NewInfoAgregar3 OrElse Gis1.Map1.Layers.Count = 0 Then Return
+        Dim info As New InfoAgregarDesag
+        info.DameGIS = Gis1.Map1
+        info.ShowDialog()
+        NewInfoAgregar3 = info.SeleccLayer
+        If NewInfoAgregar3 Then
+            numLayer3 = info.LayerDesag
+            C_name_desag = info.ColumnName
+            C_code_desag = info.ColumnCode
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Adds the polygon in dt (its name, area and code columns) as a new sub-basin: the grid row
+    ''' through GuardaCuencas, and its APO_CUENCAS row with the polygon's area and code.
+    ''' </summary>
+    Public Sub NewCuencas(ByVal dt As DataTable)
+        Dim codigo As Integer = 1
+        If DT.Rows.Count > 0 Then codigo = DT.Compute("MAX(CodElemento)", "") + 1
+        Dim fila As DataRow = DT.NewRow()
+        fila("CodElemento") = codigo
+        fila("NomElem") = dt.Rows(0)(Gis1.C_Name).ToString
+        DT.Rows.Add(fila)
+
+        Form1.mcBDA.AbrirBDA()
+        Dim ds As DataSet = Form1.mcBDA.dtsetConsultaBD("SELECT * FROM APO_CUENCAS WHERE CODIGO_CUENCA Is Null;", "APO_CUENCAS")
+        Dim cuenca As DataRow = ds.Tables("APO_CUENCAS").NewRow()
+        cuenca("CODIGO_CUENCA") = codigo
+        cuenca("SUPERFICIE_CUENCA") = dt.Rows(0)(Gis1.C_Area)
+        cuenca("COD_GIS") = dt.Rows(0)(Gis1.C_Code)
+        For Each columna In {"COL_PRECIP", "COL_EVAPO", "COL_TEMP", "RES_PARCIALES", "COD_DESAGUE_SUP", "COD_ACUIF_DESAGUE", "TIPO_MODELO_NIEVE"}
+            cuenca(columna) = 0
+        Next
+        For Each columna In {"AJ_PRECIP", "AJ_ETP", "AJ_TEMP"}
+            cuenca(columna) = 1
+        Next
+        cuenca("DESCRIPCION") = ""
+        ds.Tables("APO_CUENCAS").Rows.Add(cuenca)
+        Form1.mcBDA.dtsetUpdateBD("SELECT * FROM APO_CUENCAS;", "APO_CUENCAS", ds)
+        Form1.mcBDA.CerrarBDA()
+        Form1.GuardaCuencas()
+    End Sub
+
+    ''' <summary>Gives Gis1 the chosen sub-basin and outlet layers and columns.</summary>
+    Private Sub PasaInfoGis()
+        Gis1.LayerSubCuenc = numLayer
+        Gis1.ColumName = C_name
+        Gis1.ColumArea = C_area
+        Gis1.ColumCode = C_code
+        Gis1.LayerPDSuperficial = numLayer3
+        Gis1.ColumName3 = C_name_desag
+        Gis1.ColumCode3 = C_code_desag
+    End Sub
+
+    Private Sub TSB_Capa_Click(sender As Object, e As EventArgs) Handles TSB_Capa.Click
+        Dim dialogo As New OpenFileDialog
+        dialogo.Title = My.Resources.RutaCapa
+        dialogo.Filter = "Shapefile (*.shp)|*.shp"
+        dialogo.Multiselect = True
+        If dialogo.ShowDialog() <> DialogResult.OK Then Exit Sub
+        For Each ruta In dialogo.FileNames
+            AnyadeCapa(ruta, True)
+        Next
+    End Sub
+
+    ''' <summary>Removes the layer chosen in the legend; the chosen layers after it move up one place.</summary>
+    Private Sub TSB_Quitar_Click(sender As Object, e As EventArgs) Handles TSB_Quitar.Click
+        Dim i As Integer = Gis1.Legend1.SelectedIndex
+        If i = -1 Then
+            MsgBox(My.Resources.NoShapeBorrar, , My.Resources.atencion)
+        ElseIf MsgBox(My.Resources.BorrarShapes, MsgBoxStyle.YesNo, My.Resources.atencion) = MsgBoxResult.Yes Then
+            Gis1.Map1.Layers.RemoveAt(i)
+            numLayer = If(numLayer = i, -1, If(numLayer > i, numLayer - 1, numLayer))
+            numLayer2 = If(numLayer2 = i, -1, If(numLayer2 > i, numLayer2 - 1, numLayer2))
+            numLayer3 = If(numLayer3 = i, -1, If(numLayer3 > i, numLayer3 - 1, numLayer3))
+            PasaInfoGis()
+        End If
+    End Sub
+
+    ''' <summary>Shows the attribute table of the layer chosen in the legend (or the first one).</summary>
+    Private Sub TSB_Atributos_Click(sender As Object, e As EventArgs) Handles TSB_Atributos.Click
+        If Gis1.Map1.Layers.Count = 0 Then
+            MsgBox(My.Resources.AnyadirCapa, , My.Resources.atencion)
+            Exit Sub
+        End If
+        Dim tabla As New Atributtes
+        tabla.NumShape = Math.Max(Gis1.Legend1.SelectedIndex, 0)
+        tabla.Text = Gis1.Map1.Layers(tabla.NumShape).Name
+        tabla.DG_Atributtes.DataSource = Gis1.Map1.Layers(tabla.NumShape).DataSet.DataTable
+        tabla.Show(Me)
+    End Sub
+
+    Private Sub TSB_Select_Click(sender As Object, e As EventArgs) Handles TSB_Select.Click
+        Gis1.Map1.FunctionMode = If(TSB_Select.Checked, DotSpatial.Controls.FunctionMode.Select, DotSpatial.Controls.FunctionMode.None)
+    End Sub
+
+    ''' <summary>Info mode: a click on a sub-basin opens its InfoCuencas, or offers to add it.</summary>
+    Private Sub TS_Prop_Click(sender As Object, e As EventArgs) Handles TS_Prop.Click
+        If TS_Prop.Checked Then
+            LlamarFormInfo()
+            If NewInfoAgregar Then
+                PasaInfoGis()
+                TSB_Select.Checked = True
+                Gis1.Map1.FunctionMode = DotSpatial.Controls.FunctionMode.Select
+            Else
+                If Gis1.Map1.Layers.Count = 0 Then MsgBox(My.Resources.AnyadirCapa, , My.Resources.atencion)
+                TS_Prop.Checked = False
+            End If
+        End If
+        Gis1.Option_Prop = TS_Prop.Checked
+    End Sub
+
+    ''' <summary>Asks again for the sub-basin layer and its columns.</summary>
+    Private Sub TS_Agregar_Click(sender As Object, e As EventArgs) Handles TS_Agregar.Click
+        numLayer = -1
+        LlamarFormInfo()
+        If NewInfoAgregar Then PasaInfoGis() Else If Gis1.Map1.Layers.Count = 0 Then MsgBox(My.Resources.AnyadirCapa, , My.Resources.atencion)
+    End Sub
+
+    ''' <summary>Asks again for the outlet layer and its columns.</summary>
+    Private Sub TSP_Desag_Click(sender As Object, e As EventArgs) Handles TSP_Desag.Click
+        numLayer3 = -1
+        LlamarFormInfo3()
+        If NewInfoAgregar3 Then PasaInfoGis() Else If Gis1.Map1.Layers.Count = 0 Then MsgBox(My.Resources.AnyadirCapa, , My.Resources.atencion)
+    End Sub
+
+    ''' <summary>Asks again for the aquifer layer and its columns.</summary>
+    Private Sub TSB_Acuif_Click(sender As Object, e As EventArgs) Handles TSB_Acuif.Click
+        numLayer2 = -1
+        LlamarFormInfo2()
+        If Not NewInfoAgregar2 AndAlso Gis1.Map1.Layers.Count = 0 Then MsgBox(My.Resources.AnyadirCapa, , My.Resources.atencion)
+    End Sub
+
+    ''' <summary>
+    ''' Opens AsigPDS in select mode; the other tools wait until it closes (AsigPDS_FormClosing
+    ''' gives them back).
+    ''' </summary>
+    Private Sub TSB_AsignarPDSup_Click(sender As Object, e As EventArgs) Handles TSB_AsignarPDSup.Click
+        If Not TSB_AsignarPDSup.Checked Then
+            AsigPDS.Close()
+            Exit Sub
+        End If
+        If Gis1.Map1.Layers.Count = 0 Then
+            MsgBox(My.Resources.AnyadirCapa, , My.Resources.atencion)
+            TSB_AsignarPDSup.Checked = False
+            Exit Sub
+        End If
+        TS_Prop.Checked = False
+        Gis1.Option_Prop = False
+        TS_Agregar.Enabled = False
+        TSB_Acuif.Enabled = False
+        TSP_Desag.Enabled = False
+        TS_Prop.Enabled = False
+        TSB_Select.Checked = True
+        Gis1.Map1.FunctionMode = DotSpatial.Controls.FunctionMode.Select
+        AsigPDS.Show(Me)
+    End Sub
+
+End Class
