@@ -149,6 +149,9 @@ Partial Public Class Form1
             Me.BT_GIS.Enabled = False
             Me.LB_Result.Visible = False
             Me.CB_Resultados.Visible = False
+            Me.OpcionesToolStripMenuItem.Visible = False
+            Me.CargarParámetrosToolStripMenuItem.Enabled = False
+            Me.ExportarResultadosABDToolStripMenuItem.Enabled = False
         Else
             ' With abierto True, the form is left as is and only the saved setting changes.
             MsgBox(My.Resources.ReiniciarEvalHid, MsgBoxStyle.OkOnly, My.Resources.atencion)
@@ -175,6 +178,9 @@ Partial Public Class Form1
             Me.BT_GIS.Enabled = False
             Me.LB_Result.Visible = False
             Me.CB_Resultados.Visible = False
+            Me.OpcionesToolStripMenuItem.Visible = False
+            Me.CargarParámetrosToolStripMenuItem.Enabled = False
+            Me.ExportarResultadosABDToolStripMenuItem.Enabled = False
         Else
             MsgBox(My.Resources.ReiniciarEvalHid, MsgBoxStyle.OkOnly, My.Resources.atencion)
         End If

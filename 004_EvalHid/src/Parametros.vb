@@ -251,7 +251,7 @@ Public Class Parametros
             Dim cad As String = CB_Filtro.SelectedItem
             Dim filtroSQL As String
 
-            If cad = "Sin Filtro" Then
+            If cad = My.Resources.SinFiltro Then
                 filtroSQL = ""
             Else
                 filtroSQL = " AND ((APO_PUNTOS_DESAGUE.Nombre_puntos_desague)='" & Replace(cad, "'", "''") & "')"
