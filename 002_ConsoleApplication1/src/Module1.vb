@@ -148,13 +148,13 @@ Module Module1
 
             Dim Aux As String
             ' Layout: the second line is the pair count, followed by one "source<TAB>target" line
-            ' per pair. A count of 0 gives empty arrays, and the numAport > 0 checks then skip
-            ' inflows entirely.
+            ' per pair. A count of 0, or an empty block, gives empty arrays, and the numAport > 0
+            ' checks then skip inflows entirely.
             Aux = LectCommand.DameValor("SUSTITUCIONAPORTACIONES")
 
             vectAux = Split(Aux, vbNewLine)
 
-            numAport = vectAux(1)
+            If vectAux.Length > 1 Then numAport = vectAux(1)
             ReDim vectcambioAporta(1, numAport - 1)
 
             For i As Integer = 0 To numAport - 1
@@ -178,7 +178,7 @@ Module Module1
             Aux = LectCommand.DameValor("SUSTITUCIONINFILTRACIONES")
             vectAux = Split(Aux, vbNewLine)
 
-            numColumnaInfiltra = vectAux(1)
+            If vectAux.Length > 1 Then numColumnaInfiltra = vectAux(1)
             ReDim vectcambioInfiltra(1, numColumnaInfiltra - 1)
 
             For i As Integer = 0 To numColumnaInfiltra - 1
