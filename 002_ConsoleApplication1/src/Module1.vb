@@ -102,7 +102,7 @@ Module Module1
                 rutaAportDALVOLOR = rutaAportDALVOLOR.Trim("'")
             Catch ex As Exception
                 Using Sr1 As New IO.StreamWriter("E2S_incidencias.sal", True, System.Text.Encoding.Default)
-                    Sr1.WriteLine("No existe o hay un error en la etiqueta ARCHIVOAPORTACIONES.")
+                    Sr1.WriteLine("No existe o hay un error en la etiqueta ARCHIVOAPORTSIMGES.")
                 End Using
             End Try
 
@@ -708,6 +708,7 @@ Module Module1
                         ' Querying Escenario checks that the file opens as a scenario database.
                         ' The result is not used.
                         dts = mcBDA.dtConsultaBD("select NomEscenario, CodEscenario from Escenario", False)
+                        If dts Is Nothing Then Throw New DataException()
 
                     Catch ex As Exception
                         Using sw1 As New IO.StreamWriter("E2S_incidencias.sal", True, System.Text.Encoding.Default)
@@ -738,7 +739,7 @@ Module Module1
                         Return no
                     End If
                 Catch ex As Exception
-
+                    Return no
                 End Try
 
                 'Conseguir el número de elemento de la aportación en la BD
