@@ -134,6 +134,7 @@ public class EngineTests
         finally
         {
             Directory.SetCurrentDirectory(current);
+            Directory.Delete(folder, true);
         }
     }
 
