@@ -90,6 +90,7 @@ Public Class FormGIS
         numLayer3 = capas.<Desagues>.@capa
         C_name_desag = capas.<Desagues>.@nombre
         C_code_desag = capas.<Desagues>.@codigo
+        PasaInfoGis()
     End Sub
 
     ''' <summary>Adds a shapefile to the map; with avisar, a failure is shown to the user.</summary>
@@ -189,9 +190,12 @@ Public Class FormGIS
         Form1.GuardaCuencas()
     End Sub
 
-    ''' <summary>Gives Gis1 the chosen sub-basin and outlet layers and columns.</summary>
+    ''' <summary>
+    ''' Gives Gis1 the chosen sub-basin and outlet layers and columns. With no sub-basin layer
+    ''' chosen, Gis1 keeps looking at the first layer, as it does before any choice.
+    ''' </summary>
     Private Sub PasaInfoGis()
-        Gis1.LayerSubCuenc = numLayer
+        Gis1.LayerSubCuenc = Math.Max(numLayer, 0)
         Gis1.ColumName = C_name
         Gis1.ColumArea = C_area
         Gis1.ColumCode = C_code

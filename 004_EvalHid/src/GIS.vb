@@ -116,7 +116,7 @@ Public Class GIS
                 End Try
 
                 ' LayerSubCuencas is an index into Map1.Layers and defaults to the first layer.
-                SubCuencas = Map1.Layers.Item(LayerSubCuencas) 'Se asigna la capa seleccionada
+                SubCuencas = TryCast(Map1.Layers.Item(LayerSubCuencas), MapPolygonLayer) 'Se asigna la capa seleccionada
 
                 If SubCuencas Is Nothing Then
                     MsgBox(My.Resources.CapaNoPoligono, , My.Resources.atencion)
@@ -232,7 +232,7 @@ Public Class GIS
         ' This runs whether or not Opc_propiedad is set, once for each open form named AsigPDS.
         For i = 0 To Application.OpenForms.Count - 1 'Pide la información por doble click
             If Application.OpenForms(i).Name = "AsigPDS" Then
-                SubCuencas = Map1.Layers.Item(LayerSubCuencas)
+                SubCuencas = TryCast(Map1.Layers.Item(LayerSubCuencas), MapPolygonLayer)
                 If SubCuencas Is Nothing Then
                     MsgBox(My.Resources.CapaNoPoligono, , My.Resources.atencion)
                 Else
@@ -266,7 +266,7 @@ Public Class GIS
                 End If
 
                 If LayerPDSuper <> -1 Then
-                    PDSuperficiales = Map1.Layers.Item(LayerPDSuper)
+                    PDSuperficiales = TryCast(Map1.Layers.Item(LayerPDSuper), MapPointLayer)
                     If PDSuperficiales Is Nothing Then
                         MsgBox(My.Resources.CapaNoPunto, , My.Resources.atencion)
                     Else
@@ -329,7 +329,7 @@ Public Class GIS
     Public Sub SeleccionarSubcuenca(ByVal codgis As Integer)
         'Selecciona subcuenca del área de cuencas asociadas
         'Solo se podra hacer si esta cargada la capa de subcuencas
-        Dim SubCuencas As MapPolygonLayer = Map1.Layers.Item(LayerSubCuencas)
+        Dim SubCuencas As MapPolygonLayer = TryCast(Map1.Layers.Item(LayerSubCuencas), MapPolygonLayer)
         If SubCuencas Is Nothing Then 'La capa no está en el TOC
             MsgBox(My.Resources.CapaNoPoligono, , My.Resources.atencion)
             Return
