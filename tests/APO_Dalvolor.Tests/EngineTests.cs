@@ -121,10 +121,12 @@ public class EngineTests
             // surface flow over 50, in hm³; HBV's percolation of 2 goes to the aquifer.
             Assert.Contains("<SERIES>\r\n11\t2000\t0.5452\r\n12\t2000\t", File.ReadAllText("RES_APORTACIONES.txt"));
             Assert.Contains("<SERIES>\r\n11\t2000\t0.1000\r\n", File.ReadAllText("RES_INFILTRACIONES.txt"));
-            // Accumulated by year: one row with both months, codes by basin and variable.
+            // Accumulated by year: one row for both months (Temez 0.9516 + 0.8611 over 100 km²),
+            // codes by basin and variable.
             string accumulated = File.ReadAllText("RES_ACUMULADOS.txt");
             Assert.Contains("0\t0\t1001\t1001\t1002\t1002\r\n0\t0\t909\t908\t909\t908\r\n", accumulated);
-            Assert.Contains("<SERIES>\r\n11\t2000\t", accumulated);
+            Assert.Contains("<SERIES>\r\n11\t2000\t0.1813\t0.0000\t", accumulated);
+            Assert.DoesNotContain("12\t2000", accumulated);
             Assert.Contains("\"Alta\" \"Alta\" \"Alta\"", File.ReadAllText("RES_PARCIALES.txt"));
 
             Write(folder, "MODELOS.txt", model.Replace("100 0.5 20 0.1", "40 0.5 20 0.1"));
