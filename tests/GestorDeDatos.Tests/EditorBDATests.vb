@@ -81,16 +81,17 @@ Public Class EditorBDATests
     End Sub
 
     <Fact>
-    Public Sub DtsetUpdateBDInsertaLasFilasNuevas()
-        Dim datos As DataSet = bda.dtsetConsultaBD("SELECT * FROM APO_PARAMETROS", "APO_PARAMETROS")
-        datos.Tables("APO_PARAMETROS").Rows.Add(2, 102, "0.25", 0)
+    Public Sub DtsetUpdateBDEscribeFilasCambiadasYNuevas()
+        ' As EvalHid stores a chosen series file: the row of CodArchivo 3 changes.
+        Dim datos As DataSet = bda.dtsetConsultaBD("SELECT APO_ARCHIVOS_SIMULACION.* FROM APO_ARCHIVOS_SIMULACION WHERE APO_ARCHIVOS_SIMULACION.CodModelo = 9 ORDER BY APO_ARCHIVOS_SIMULACION.CodArchivo;", "APO_ARCHIVOS_SIMULACION")
+        datos.Tables("APO_ARCHIVOS_SIMULACION").Rows(3)("RUTA") = "Precipitacion.txt"
+        datos.Tables("APO_ARCHIVOS_SIMULACION").Rows.Add(9, 12, "OTRO", "otro.txt", "")
 
         bda.AbrirBDA()
-        Assert.True(bda.dtsetUpdateBD("SELECT * FROM APO_PARAMETROS", "APO_PARAMETROS", datos))
+        Assert.True(bda.dtsetUpdateBD("SELECT APO_ARCHIVOS_SIMULACION.* FROM APO_ARCHIVOS_SIMULACION;", "APO_ARCHIVOS_SIMULACION", datos))
         bda.CerrarBDA()
 
-        Assert.Equal("0.25", Columna("SELECT VALOR_PARAMETRO FROM APO_PARAMETROS WHERE CODIGO_PARAMETRO = 102"))
-        Assert.Equal("4", Columna("SELECT count(*) FROM APO_PARAMETROS"))
+        Assert.Equal("Precipitacion.txt,otro.txt", Columna("SELECT RUTA FROM APO_ARCHIVOS_SIMULACION WHERE CodArchivo IN (3, 12) ORDER BY CodArchivo"))
     End Sub
 
     <Fact>

@@ -98,9 +98,10 @@ INSERT INTO APO_DEF_VAR_ESTADO VALUES
 CREATE TABLE APO_ACUIFEROS (cod_acuifero INT, Nombre_acuifero TEXT, COD_GIS INT, COD_AQUATOOL INT);
 CREATE TABLE APO_PUNTOS_DESAGUE (Cod_puntos_desague INT, Nombre_puntos_desague TEXT, COD_GIS INT, COD_AQUATOOL INT);
 
--- The chosen first date, last date and accumulation, as indices of the series' date lists (one row).
+-- The chosen first date, last date and accumulation, as indices of the series' date lists (one row;
+-- -1 = none chosen yet).
 CREATE TABLE APO_FECHA (FECHA_INI INT, FECHA_FIN INT, ACUMULACION INT);
-INSERT INTO APO_FECHA VALUES (0, 0, 0);
+INSERT INTO APO_FECHA VALUES (-1, -1, -1);
 
 -- Surface and volume units; the Checked row's Valor, written into the config file, is the factor
 -- that turns mm over the surface unit into the volume unit.
@@ -111,8 +112,9 @@ INSERT INTO APO_UNIDADES VALUES (1, 'Superficie en km², volumen en hm³', 0.001
 CREATE TABLE APO_UNIDADES_PARAMETROS (ETIQUETA_MODELO TEXT, CODIGO_TIPO_MODELO INT, CODIGO_PARAMETRO INT, CAMBIO_UNIDADES DOUBLE);
 INSERT INTO APO_UNIDADES_PARAMETROS SELECT NOMBRE_TIPO_MODELO, APO_DEF_PARAMETROS.CODIGO_TIPO_MODELO, CODIGO_PARAMETRO, 1 FROM APO_DEF_PARAMETROS INNER JOIN APO_TIPO_MODELO ON APO_DEF_PARAMETROS.CODIGO_TIPO_MODELO = APO_TIPO_MODELO.CODIGO_TIPO_MODELO AND APO_DEF_PARAMETROS.TIPO_MODELO = APO_TIPO_MODELO.TIPO_MODELO ORDER BY APO_TIPO_MODELO.TIPO_MODELO, CODIGO_PARAMETRO;
 
--- The project's files (CodModelo 9), read by position and by ETIQUETA (README, "Data layout").
-CREATE TABLE APO_ARCHIVOS_SIMULACION (CodModelo INT, CodArchivo INT, ETIQUETA TEXT, RUTA TEXT, EXTRA TEXT);
+-- The project's files (CodModelo 9), read by position and by ETIQUETA (README, "Data layout"). The
+-- key lets EditorBDA.dtsetUpdateBD write back a changed RUTA.
+CREATE TABLE APO_ARCHIVOS_SIMULACION (CodModelo INT, CodArchivo INT, ETIQUETA TEXT, RUTA TEXT, EXTRA TEXT, PRIMARY KEY (CodModelo, CodArchivo));
 INSERT INTO APO_ARCHIVOS_SIMULACION VALUES
  (9, 0, 'RUTA_ESCENARIO', '', ''),
  (9, 1, 'ARCHIVO_CONFIG', 'Apo_Config.inp', ''),
