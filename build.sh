@@ -9,4 +9,5 @@ tests=(out/*.Tests.dll)
 [ ${#tests[@]} -gt 0 ] || exit 0
 packages=$(dotnet nuget locals global-packages --list | sed 's/^global-packages: //')
 cp "$packages"/xunit.runner.console/2.9.3/tools/net472/* out/
-MONO_IOMAP=all xvfb-run -a mono out/xunit.console.exe "${tests[@]}" -noappdomain -noshadow -parallel none
+# A test left waiting on a message box ends the run instead of hanging it.
+MONO_IOMAP=all xvfb-run -a timeout 3600 mono out/xunit.console.exe "${tests[@]}" -noappdomain -noshadow -parallel none

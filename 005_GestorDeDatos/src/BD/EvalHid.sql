@@ -78,7 +78,7 @@ INSERT INTO APO_DEF_VAR_ESTADO VALUES
  (2, 0, 23, 'lztwc', 65, 'mm', 'Agua de tensión inicial de la zona inferior'),
  (2, 0, 24, 'lzfsc', 10, 'mm', 'Agua libre suplementaria inicial de la zona inferior'),
  (2, 0, 25, 'lzfpc', 30, 'mm', 'Agua libre primaria inicial de la zona inferior'),
- (2, 0, 26, 'adim', 35, 'mm', 'Agua inicial de la fracción impermeable adicional'),
+ (2, 0, 26, 'adim', 0, 'mm', 'Agua inicial de la fracción impermeable adicional'),
  (3, 0, 31, 'Ho', 100, 'mm', 'Humedad inicial del suelo'),
  (3, 0, 32, 'S1', 10, 'mm', 'Almacenamiento inicial del depósito superior'),
  (3, 0, 33, 'S2', 20, 'mm', 'Almacenamiento inicial del depósito inferior'),
