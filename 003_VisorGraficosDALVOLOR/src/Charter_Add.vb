@@ -171,11 +171,9 @@ Public Class Charter_Add
             End If
             FindWidthForDropDown(CB_S8)
         End If
-        ' Month list for the monthly view. It stays hidden until CB_S6 picks the combination
-        ' checked in its handler.
+        ' Month list for the monthly view. The cascade above has shown it only if CB_S6 picked the
+        ' combination checked in its handler.
         If LectorDatos.CodFecha = -14 Then
-            CB_SR_Mensual.Visible = False
-            CB_SR_Meses.Visible = False
             CB_SR_Meses.Enabled = False
             Dim vtMeses() As String = LectorDatos.DameVetorMeses
             For i1 = 0 To vtMeses.Length - 1
@@ -429,11 +427,6 @@ Public Class Charter_Add
                 LB_S6.Text = EtiCabf(2)
             End If
         End If
-        If LectorDatos.CodFecha = -14 Then
-            CB_SR_Mensual.Visible = False
-            CB_SR_Mensual.Checked = False
-            CB_SR_Meses.Visible = False
-        End If
     End Sub
 
     Private Sub CB_S7_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CB_S7.SelectedIndexChanged
@@ -478,11 +471,6 @@ Public Class Charter_Add
                 CB_S6.SelectedIndex = 0
             End If
         End If
-        If LectorDatos.CodFecha = -14 Then
-            CB_SR_Mensual.Visible = False
-            CB_SR_Mensual.Checked = False
-            CB_SR_Meses.Visible = False
-        End If
     End Sub
 
     Private Sub CB_S6_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CB_S6.SelectedIndexChanged
@@ -511,6 +499,7 @@ Public Class Charter_Add
             CB_SR_Mensual.Checked = False
             CB_SR_Meses.Visible = False
             ' The month controls are offered only for this combination of type and result codes.
+            ' Every change of CB_S8 or CB_S7 ends here, so this decides for the whole cascade.
             If CB_S8.SelectedValue = 12 Or CB_S8.SelectedValue = 100 Then
                 If CB_S6.SelectedValue = 715 Then
                     CB_SR_Mensual.Visible = True

@@ -534,7 +534,7 @@ Public Class Charter_Grafico
                     Dim j As Integer = 0
                     Dim fin As Boolean = False
                     Dim ValorNew As String = ValoresSeparador(aTipoG, i)
-                    While i < Serie.Length - 1
+                    While i < Serie.Length - 1 Or fin
                         fin = False
                         ReDim Preserve ValoresY(j)
                         ReDim Preserve ValoresX(j)
@@ -859,9 +859,11 @@ Terminar:
         AjustarDisenyo(TipoDeSerie)
 
         ' Fixes the X range to the first and last points of series 0, which assumes that series 0
-        ' has points and that they are in X order.
-        Chart1.ChartAreas.Item(0).AxisX.Minimum = Chart1.Series(0).Points(0).XValue
-        Chart1.ChartAreas.Item(0).AxisX.Maximum = Chart1.Series(0).Points(Chart1.Series(0).Points.Count() - 1).XValue
+        ' has points and that they are in X order. Text X values have no X value to fix.
+        If Chart1.Series(0).Points(0).AxisLabel = "" Then
+            Chart1.ChartAreas.Item(0).AxisX.Minimum = Chart1.Series(0).Points(0).XValue
+            Chart1.ChartAreas.Item(0).AxisX.Maximum = Chart1.Series(0).Points(Chart1.Series(0).Points.Count() - 1).XValue
+        End If
     End Sub
 
     ''' <summary>
@@ -1152,14 +1154,14 @@ Terminar:
     Private Sub BT_Refresh_Click(sender As System.Object, e As System.EventArgs) Handles BT_Refresh.Click
 
         Me.ParentForm.Enabled = False
-        GuardaTemp(IO.Path.GetDirectoryName(Arch1) & "\TempRefresh.gat")
+        GuardaTemp(IO.Path.Combine(IO.Path.GetDirectoryName(Arch1), "TempRefresh.gat"))
 
         ' Set only for the duration of the reload.
         LectorDatos.refrescar = True
 
         Try
 
-            If CargaTemp(IO.Path.GetDirectoryName(Arch1) & "\TempRefresh.gat") Then
+            If CargaTemp(IO.Path.Combine(IO.Path.GetDirectoryName(Arch1), "TempRefresh.gat")) Then
                 ModuleEdicion.Charter_Edicion_Load()
                 ModuleAdd.Charter_Add_Load()
                 ModuleObservados.Charter_Observados_Load()
@@ -1175,7 +1177,7 @@ Terminar:
         End Try
 
         Try
-            IO.File.Delete(IO.Path.GetDirectoryName(Arch1) & "\TempRefresh.gat")
+            IO.File.Delete(IO.Path.Combine(IO.Path.GetDirectoryName(Arch1), "TempRefresh.gat"))
         Catch ex As Exception
 
         End Try
@@ -1411,7 +1413,7 @@ Terminar:
 
             new_size = Chart1.ChartAreas(0).AxisY.ScaleView.Size * (1.55)
             Chart1.ChartAreas(0).AxisY.ScaleView.Size = new_size
-            If Chart1.ChartAreas(0).AxisY.ScaleView.Size > 0 Then
+            If Chart1.ChartAreas(0).AxisY2.ScaleView.Size > 0 Then
                 new_size = Chart1.ChartAreas(0).AxisY2.ScaleView.Size * (1.55)
                 Chart1.ChartAreas(0).AxisY2.ScaleView.Size = new_size
             End If
