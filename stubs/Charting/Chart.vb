@@ -185,8 +185,8 @@ Public Class Chart
             If s.Enabled And s.YAxisType = AxisType.Secondary Then hayY2 = True
         Next
         Dim vx As Double() = area.AxisX.Vista(), vy As Double() = area.AxisY.Vista(), vy2 As Double() = area.AxisY2.Vista()
-        Dim marcasY As List(Of KeyValuePair(Of Double, String)) = MarcasNumero(vy, r.Height / 30, area.AxisY.LabelStyle.Format)
-        Dim marcasY2 As List(Of KeyValuePair(Of Double, String)) = MarcasNumero(vy2, r.Height / 30, area.AxisY2.LabelStyle.Format)
+        Dim marcasY As List(Of KeyValuePair(Of Double, String)) = MarcasNumero(vy, r.Height / 40, area.AxisY.LabelStyle.Format)
+        Dim marcasY2 As List(Of KeyValuePair(Of Double, String)) = MarcasNumero(vy2, r.Height / 40, area.AxisY2.LabelStyle.Format)
         Dim marcasX As List(Of KeyValuePair(Of Double, String)) = MarcasEjeX(area, vx, r.Width / 45)
         Dim altoTexto As Single = Font.GetHeight(g)
         Dim izq As Single = AnchoMarcas(g, marcasY) + 8 + If(area.AxisY.Title <> "", altoTexto + 4, 0)

@@ -1,0 +1,62 @@
+Imports System.Windows.Forms.DataVisualization.Charting
+
+''' <summary>
+''' The table of values: one row per X value and one column per chart series, built from the
+''' points the chart shows when the control is first shown. Series with other X values, such as
+''' observed ones, fill the rows they share and add the rest.
+''' </summary>
+Public Class TablaResumen
+    Private GrafPrincipal As Charter_Grafico
+    Private LectorDatos As GestorDeDatos.ControlDatosLib
+
+    ''' <summary>
+    ''' The date code of the results file, or 0 when the chart shows grouped values; it fixes how
+    ''' dates are written in the first column.
+    ''' </summary>
+    Public Property CodigoFecha As Integer
+
+    WriteOnly Property AsignarGrafico() As Charter_Grafico
+        Set(ByVal value As Charter_Grafico)
+            GrafPrincipal = value
+        End Set
+    End Property
+
+    WriteOnly Property AsignarLectorDatos() As GestorDeDatos.ControlDatosLib
+        Set(ByVal value As GestorDeDatos.ControlDatosLib)
+            LectorDatos = value
+        End Set
+    End Property
+
+    Private Sub TablaResumen_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim Tabla As New DataTable
+        Tabla.Columns.Add(If(LectorDatos.DameTituloEjeX <> "", LectorDatos.DameTituloEjeX, "X"))
+        Dim Filas As New Dictionary(Of String, DataRow)
+        For Each Serie As Series In GrafPrincipal.Chart1.Series
+            Dim Columna As DataColumn = Tabla.Columns.Add(Serie.Name, GetType(Double))
+            For Each Punto As DataPoint In Serie.Points
+                Dim X As String = TextoX(Serie, Punto)
+                If Not Filas.ContainsKey(X) Then
+                    Filas(X) = Tabla.Rows.Add(X)
+                End If
+                Filas(X)(Columna) = Punto.YValues(0)
+            Next
+        Next
+        DGV_Tabla.DataSource = Tabla
+    End Sub
+
+    ''' <summary>
+    ''' Daily codes write the day, yearly ones the year and other negative codes the month. Grouped
+    ''' values use the format of the chart's X axis, and text X values stay as they are.
+    ''' </summary>
+    Private Function TextoX(ByVal Serie As Series, ByVal Punto As DataPoint) As String
+        If Punto.AxisLabel <> "" Then Return Punto.AxisLabel
+        If Serie.XValueType <> ChartValueType.DateTime Then Return Punto.XValue.ToString()
+        Dim Formato As String = GrafPrincipal.Chart1.ChartAreas(0).AxisX.LabelStyle.Format
+        Select Case CodigoFecha
+            Case -3 : Formato = "dd/MM/yyyy"
+            Case -1 : Formato = "yyyy"
+            Case Is < 0 : Formato = "MM/yyyy"
+        End Select
+        Return Date.FromOADate(Punto.XValue).ToString(Formato)
+    End Function
+End Class
