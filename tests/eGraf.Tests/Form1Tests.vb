@@ -1,0 +1,110 @@
+''' <summary>
+''' Starts eGraf's main window with the command line EvalHid sends, and works its modules the way
+''' a user clicks them.
+''' </summary>
+Public Class Form1Tests
+    Implements IDisposable
+
+    Private Shared ReadOnly Datos As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "tests", "eGraf.Tests", "Datos")
+    Private Shared ReadOnly DatosGestor As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "tests", "GestorDeDatos.Tests", "Datos")
+    Private ReadOnly Ventanas As New List(Of Form1)
+
+    Private Function Abre(ByVal archivo As String, Optional ByVal archivo2 As String = "") As Form1
+        Dim ventana As New Form1
+        ventana.Comando = "<egraf><CODIGOPROGRAMA>9</CODIGOPROGRAMA><ARCHIVO>" & archivo & "</ARCHIVO><ARCHIVO2>" & archivo2 & "</ARCHIVO2></egraf>"
+        ventana.Show()
+        Application.DoEvents()
+        Ventanas.Add(ventana)
+        Return ventana
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each ventana In Ventanas
+            ventana.Dispose()
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub CargaResultadoYObservadoDeLaLineaDeComandos()
+        Dim ventana As Form1 = Abre(Path.Combine(DatosGestor, "A_mensual.txt"), Path.Combine(DatosGestor, "A_obs.txt"))
+        ventana.Add.BT_Anyadir.PerformClick()
+        ventana.TB_Menus.SelectedTab = ventana.TP_Observed
+        ventana.Observados.BT_Anyadir.PerformClick()
+
+        Dim series = ventana.Grafico.Chart1.Series
+        Assert.Equal("Graficos AquaTool -- Resultados EvalHid - prueba", ventana.Text)
+        Assert.Equal({"Aportacion - Cuenca A", "Aforo - Estacion 8001"}, series.Select(Function(s) s.Name))
+        Assert.Equal({"Line", "Point"}, series.Select(Function(s) s.ChartType.ToString()))
+        Assert.Equal({0, 3}, ventana.Grafico.Serie_Resultado)
+        ' Monthly X values are the first day of each month, October 2000 to September 2002.
+        Assert.Equal(24, series(0).Points.Count)
+        Assert.Equal(New Date(2000, 10, 1).ToOADate(), series(0).Points(0).XValue)
+        Assert.Equal(New Date(2002, 9, 1).ToOADate(), series(1).Points(23).XValue)
+        Assert.Equal(16.928, series(0).Points(2).YValues(0))
+        Assert.Equal(10.391, series(1).Points(0).YValues(0))
+    End Sub
+
+    <Fact>
+    Public Sub AgrupaPorAnyoSumandoHastaElUltimoMesSuelto()
+        Dim ventana As Form1 = Abre(Path.Combine(Datos, "I_ultimo_mes.txt"))
+        ventana.Add.BT_Anyadir.PerformClick()
+        ventana.TB_Menus.SelectedTab = ventana.TP_Analysis
+        ventana.Analisis.CB_Fexas.SelectedItem = "Año"
+        ventana.Analisis.CB_Agrupac.SelectedIndex = 0
+        ventana.Analisis.BT_Mostrar.PerformClick()
+
+        ' October to December 2000, the whole of 2001, and January 2002 alone.
+        Dim puntos = ventana.Grafico.Chart1.Series(0).Points
+        Assert.Equal({7.5, 120, 16.5}, puntos.Select(Function(p) p.YValues(0)))
+        Assert.Equal({New Date(2000, 1, 1), New Date(2001, 1, 1), New Date(2002, 1, 1)}, puntos.Select(Function(p) Date.FromOADate(p.XValue)))
+    End Sub
+
+    <Fact>
+    Public Sub UnaPlantillaGuardadaRehaceElGrafico()
+        Dim plantilla As String = Path.GetTempFileName()
+        Dim origen As Form1 = Abre(Path.Combine(DatosGestor, "A_mensual.txt"), Path.Combine(DatosGestor, "A_obs.txt"))
+        origen.Add.BT_Anyadir.PerformClick()
+        origen.TB_Menus.SelectedTab = origen.TP_Observed
+        origen.Observados.BT_Anyadir.PerformClick()
+        origen.Grafico.EditarSerie("Cuenca A", SeriesChartType.Line, 1, Color.Green, ChartDashStyle.Dash, 0)
+        origen.Grafico.TituloEjeY = "hm3"
+        origen.Grafico.CrearNuevoGraf(1, 0)
+        origen.Grafico.GuardaTemp(plantilla)
+
+        Dim copia As Form1 = Abre(Path.Combine(Datos, "E_probab.txt"))
+        Assert.True(copia.Grafico.CargaTemp(plantilla))
+        File.Delete(plantilla)
+        Dim series = copia.Grafico.Chart1.Series
+        Assert.Equal({"Cuenca A", "Aforo - Estacion 8001"}, series.Select(Function(s) s.Name))
+        Assert.Equal({0, 3}, copia.Grafico.Serie_Resultado)
+        Assert.Equal(ChartDashStyle.Dash, series(0).BorderDashStyle)
+        Assert.Equal(AxisType.Secondary, series(0).YAxisType)
+        Assert.Equal(Color.Green.ToArgb(), series(0).Color.ToArgb())
+        Assert.Equal(SeriesChartType.Point, series(1).ChartType)
+        Assert.Equal("hm3", copia.Grafico.TituloEjeY)
+        ' The grouping by year comes back: 2000, 2001 and 2002 totals.
+        Assert.Equal({40.928, 120, 79.072}, series(0).Points.Select(Function(p) Math.Round(p.YValues(0), 3)))
+    End Sub
+
+    <Fact>
+    Public Sub ProbabilidadesDelCodigo14()
+        Dim ventana As Form1 = Abre(Path.Combine(Datos, "E_probab.txt"))
+        ventana.Add.BT_Anyadir.PerformClick()
+
+        ' One series per probability of VALORESX, with the volume title of result code 715.
+        Dim series = ventana.Grafico.Chart1.Series
+        Assert.Equal({"10", "50", "90"}, series.Select(Function(s) s.Name))
+        Assert.Equal(12, series(2).Points.Count)
+        Assert.Equal("Volumen", ventana.Grafico.TituloEjeY)
+
+        ' The monthly view offered for this element: one curve of non-exceedance for March.
+        Assert.True(ventana.Add.CB_SR_Mensual.Visible)
+        ventana.Add.CB_SR_Mensual.Checked = True
+        ventana.Add.CB_SR_Meses.SelectedIndex = 2
+        ventana.Add.BT_Anyadir.PerformClick()
+        Dim curva As Series = series.Single()
+        Assert.Equal({90.0, 50, 10}, curva.Points.Select(Function(p) p.XValue))
+        Assert.Equal({100.4, 68.4, 36.4}, curva.Points.Select(Function(p) p.YValues(0)))
+        Assert.Equal("Probabilidad", ventana.Grafico.TituloEjeX)
+    End Sub
+End Class
