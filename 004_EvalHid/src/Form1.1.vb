@@ -184,4 +184,41 @@ Partial Public Class Form1
 
 #End Region
 
+#Region "Opciones"
+
+    Private Sub OpcionesToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpcionesToolStripMenuItem.Click
+        'Unidades de superficie y volumen: la marcada (Checked = 1) es la que se escribe en el archivo de configuración
+        Dim dtUnidades As DataTable
+        Dim opcion As ToolStripMenuItem
+        mcBDA.AbrirBDA()
+        dtUnidades = mcBDA.dtConsultaBD("SELECT APO_UNIDADES.* FROM APO_UNIDADES;", False)
+        mcBDA.CerrarBDA()
+        OpcionesToolStripMenuItem.DropDownItems.Clear()
+        For Each fila As DataRow In dtUnidades.Rows
+            opcion = New ToolStripMenuItem(fila("Descripcion").ToString)
+            opcion.Checked = (fila("Checked") = 1)
+            AddHandler opcion.Click, AddressOf UnidadesElegidas
+            OpcionesToolStripMenuItem.DropDownItems.Add(opcion)
+        Next
+        OpcionesToolStripMenuItem.ShowDropDown()
+    End Sub
+
+    Private Sub UnidadesElegidas(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Dim elegida As Integer = OpcionesToolStripMenuItem.DropDownItems.IndexOf(sender)
+        Dim dts As DataSet
+        Dim correcto As Boolean
+        mcBDA.AbrirBDA()
+        dts = mcBDA.dtsetConsultaBD("SELECT APO_UNIDADES.* FROM APO_UNIDADES;", "APO_UNIDADES")
+        For i As Integer = 0 To dts.Tables("APO_UNIDADES").Rows.Count - 1
+            dts.Tables("APO_UNIDADES").Rows(i).Item("Checked") = If(i = elegida, 1, 0)
+        Next
+        correcto = mcBDA.dtsetUpdateBD("SELECT APO_UNIDADES.* FROM APO_UNIDADES;", "APO_UNIDADES", dts)
+        mcBDA.CerrarBDA()
+        If correcto = False Then
+            MsgBox(My.Resources.errorCambioUnidades, MsgBoxStyle.OkOnly, My.Resources.atencion)
+        End If
+    End Sub
+
+#End Region
+
 End Class
