@@ -29,6 +29,7 @@ Public Class Chart
     Private lineas As New List(Of KeyValuePair(Of Series, PointF()))
     Private aviso As New ToolTip
     Private textoAviso As String = ""
+    Private firma As String = ""
     Private Shared ReadOnly Paleta As Color() = {Color.RoyalBlue, Color.Orange, Color.Firebrick, Color.SeaGreen,
         Color.MediumPurple, Color.SaddleBrown, Color.Teal, Color.Gray, Color.Goldenrod, Color.DeepPink}
 
@@ -39,6 +40,39 @@ Public Class Chart
         Series.Chart = Me
         Titles.Chart = Me
         Legends.Chart = Me
+        AddHandler Application.Idle, AddressOf Ocioso
+    End Sub
+
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        RemoveHandler Application.Idle, AddressOf Ocioso
+        MyBase.Dispose(disposing)
+    End Sub
+
+    ''' <summary>
+    ''' Elements don't tell the chart when they change, so each time the program goes idle the
+    ''' chart compares a summary of what it shows with the last one and repaints if they differ.
+    ''' </summary>
+    Private Sub Ocioso(ByVal sender As Object, ByVal e As EventArgs)
+        Dim resumen As New Text.StringBuilder(BackColor.ToArgb() & "|")
+        For Each s As Series In Series
+            resumen.Append(String.Join(",", s.Name, s.ChartType, ColorDe(s).ToArgb(), s.MarkerStyle, s.MarkerBorderColor.ToArgb(), s.BorderDashStyle, s.BorderWidth, s.YAxisType, s.Enabled, s.IsVisibleInLegend, s.Points.Count, "|"))
+            If s.Points.Count > 0 Then resumen.Append(String.Join(",", PosicionX(s, 0), s.Points(0).YValues(0), PosicionX(s, s.Points.Count - 1), s.Points(s.Points.Count - 1).YValues(0), "|"))
+        Next
+        For Each t As Title In Titles
+            resumen.Append(t.Text & "|")
+        Next
+        For Each l As Legend In Legends
+            resumen.Append(l.CustomItems.Count & "," & l.LegendItemOrder & "|")
+        Next
+        For Each a As ChartArea In ChartAreas
+            For Each eje In {a.AxisX, a.AxisY, a.AxisX2, a.AxisY2}
+                resumen.Append(String.Join(",", eje.Title, eje.Limite(0), eje.Limite(1), eje.ScaleView.Size, eje.ScaleView.Position, eje.LabelStyle.Format, eje.IntervalType, a.BackColor.ToArgb(), "|"))
+            Next
+        Next
+        If resumen.ToString() <> firma Then
+            firma = resumen.ToString()
+            Invalidate()
+        End If
     End Sub
 
     Public Sub BeginInit() Implements ISupportInitialize.BeginInit
