@@ -5,7 +5,7 @@
 ''' </summary>
 Public Class FormGIS
 
-    Private DT As DataTable 'Subcuencas del proyecto
+    Private DT_cuencas As DataTable 'Subcuencas del proyecto
     Private DT_acuif As DataTable
     Private DT_desag As DataTable
     Public NewInfoAgregar, NewInfoAgregar2, NewInfoAgregar3 As Boolean
@@ -18,7 +18,7 @@ Public Class FormGIS
 
     Public WriteOnly Property Dame_DT() As DataTable
         Set(ByVal value As DataTable)
-            DT = value
+            DT_cuencas = value
         End Set
     End Property
 
@@ -165,11 +165,11 @@ Public Class FormGIS
     ''' </summary>
     Public Sub NewCuencas(ByVal dt As DataTable)
         Dim codigo As Integer = 1
-        If DT.Rows.Count > 0 Then codigo = DT.Compute("MAX(CodElemento)", "") + 1
-        Dim fila As DataRow = DT.NewRow()
+        If DT_cuencas.Rows.Count > 0 Then codigo = DT_cuencas.Compute("MAX(CodElemento)", "") + 1
+        Dim fila As DataRow = DT_cuencas.NewRow()
         fila("CodElemento") = codigo
         fila("NomElem") = dt.Rows(0)(Gis1.C_Name).ToString
-        DT.Rows.Add(fila)
+        DT_cuencas.Rows.Add(fila)
 
         Form1.mcBDA.AbrirBDA()
         Dim ds As DataSet = Form1.mcBDA.dtsetConsultaBD("SELECT * FROM APO_CUENCAS WHERE CODIGO_CUENCA Is Null;", "APO_CUENCAS")
