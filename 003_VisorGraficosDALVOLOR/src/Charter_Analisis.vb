@@ -32,8 +32,8 @@ Public Class Charter_Analisis
             CB_Fexas.Items.Add(LectorDatos.DameTitulosAcumula(n))
         Next
         ' Setting these indexes raises SelectedIndexChanged, so FromSIMGES and FromGESCAL must
-        ' already be set. DameTitulosAcumula must return at least one title, or this line throws.
-        CB_Fexas.SelectedIndex = 0
+        ' already be set. A file of code 0 has no period to group by.
+        If I > 0 Then CB_Fexas.SelectedIndex = 0
         CB_Agrupac.SelectedIndex = 0
 
         If FromSIMGES Then GB_SIMGES.Visible = True

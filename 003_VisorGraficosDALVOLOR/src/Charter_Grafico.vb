@@ -859,8 +859,8 @@ Terminar:
         AjustarDisenyo(TipoDeSerie)
 
         ' Fixes the X range to the first and last points of series 0, which assumes that series 0
-        ' has points and that they are in X order. Text X values have no X value to fix.
-        If Chart1.Series(0).Points(0).AxisLabel = "" Then
+        ' has points and that they are in X order. Text X values, all 0, have no range to fix.
+        If Chart1.Series(0).Points(0).XValue < Chart1.Series(0).Points(Chart1.Series(0).Points.Count() - 1).XValue Then
             Chart1.ChartAreas.Item(0).AxisX.Minimum = Chart1.Series(0).Points(0).XValue
             Chart1.ChartAreas.Item(0).AxisX.Maximum = Chart1.Series(0).Points(Chart1.Series(0).Points.Count() - 1).XValue
         End If

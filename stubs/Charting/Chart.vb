@@ -96,10 +96,11 @@ Public Class Chart
     End Function
 
     ''' <summary>
-    ''' A point with a text X stands at its position, 1 to N; any other at its X value.
+    ''' A point with a text X, or of a series whose X values are all 0, stands at its position,
+    ''' 1 to N; any other at its X value.
     ''' </summary>
     Friend Function PosicionX(ByVal s As Series, ByVal i As Integer) As Double
-        If s.Points(i).AxisLabel <> "" Then Return i + 1
+        If s.Points(i).AxisLabel <> "" Or (s.Points(0).XValue = 0 And s.Points(s.Points.Count - 1).XValue = 0) Then Return i + 1
         Return s.Points(i).XValue
     End Function
 
