@@ -88,7 +88,7 @@ Partial Public Class Form1
         Return rutadirectorio & "\" & ruta
     End Function
 
-    Private Function PideArchivoSeries(ByVal tipo As Integer) As String
+    Friend Function PideArchivoSeries(ByVal tipo As Integer) As String
         'Pide el archivo de series del tipo indicado (1=precipitación; 2=ETP; 3=temperatura) y guarda su RUTA en el proyecto
         Dim ofd As New OpenFileDialog
         Dim ruta As String

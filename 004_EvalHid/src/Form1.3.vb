@@ -191,6 +191,25 @@ Partial Public Class Form1
 
     End Sub
 
+    ''' <summary>
+    ''' Reads a series file chosen once the project is open (Tools): as on opening, the
+    ''' precipitation file (tipo 1) also fills the date and accumulation combos.
+    ''' </summary>
+    Friend Sub CargaArchivoSeries(ByVal ruta As String, ByVal tipo As Integer)
+        ArchIncorr = False
+        If tipo = 1 Then
+            CB_FechIni.Items.Clear()
+            CB_FechFin.Items.Clear()
+            CB_Acumulados.Items.Clear()
+        End If
+        LecturaDetallada(ruta, tipo)
+        If tipo = 1 Then
+            GBfechas = Not ArchIncorr
+            ActivarElementos()
+            CargaFechas()
+        End If
+    End Sub
+
     Public Sub ActivarElementos()
         'Activa los elementos del menú principal tras crearse un nuevo proyecto o abrir uno existente.
         'Necesario porque los proyectos creados con versiones anteriores a la 1.053 no tienen la chechbox "aportacioenes acumuladas" creada y 

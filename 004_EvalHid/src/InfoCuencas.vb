@@ -426,12 +426,8 @@ Public Class InfoCuencas
 
     Public Sub GuardaGeneral()
 
-        Form1.mcBDA.AbrirBDA()
-        Dim Dt_InfoGen As DataTable = Form1.mcBDA.dtConsultaBD("SELECT APO_CUENCAS.* FROM(APO_CUENCAS)", False)
-        Form1.mcBDA.CerrarBDA()
-
         'Obtiene el código de la cuenca seleccionada
-        cuenc = Dt_InfoGen.Rows(CB_SelectCuenca.SelectedIndex).Item("CODIGO_CUENCA")
+        cuenc = CodigoElegido
 
         Dim Supf As Double
         If TB_Superficie.Text = "" Then
