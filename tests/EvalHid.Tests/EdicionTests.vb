@@ -1,0 +1,239 @@
+Imports System.Reflection
+
+''' <summary>
+''' The editing jobs on a project made from the default database, opened in Form1's default
+''' instance as the program opens it, so the forms reach it through Form1.mcBDA.
+''' </summary>
+Public Class EdicionTests
+    Implements IDisposable
+
+    Private ReadOnly carpeta As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+    Private ReadOnly f As Form1
+    Private ReadOnly dialogos As New Dialogos()
+
+    Sub New()
+        Directory.CreateDirectory(carpeta)
+        Dim ruta As String = Path.Combine(carpeta, "Proyecto.mdb")
+        File.Copy(Path.Combine(Application.StartupPath, "EvalHid.mdb"), ruta)
+        f = Global.EvalHid.My.MyProject.Forms.Form1
+        f.Show()
+        f.rutaBD = ruta
+        f.AbrirProyecto()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        f.abierto = False
+        f.Close()
+        f.Dispose()
+        dialogos.Dispose()
+        Directory.Delete(carpeta, True)
+    End Sub
+
+    Private Function Consulta(ByVal sql As String) As DataTable
+        Return f.mcBDA.dtConsultaBD(sql, False)
+    End Function
+
+    ''' <summary>Names typed in the grid's new row, as the grid adds them to its table.</summary>
+    Private Sub AnyadeCuencas(ParamArray nombres() As String)
+        For Each nombre As String In nombres
+            f.Dt_NomCuencas.Rows.Add().Item("NomElem") = nombre
+        Next
+        f.GuardaCuencas()
+    End Sub
+
+    ''' <summary>The grid deletes the row and raises its deletion events, as a user's Delete key does.</summary>
+    Private Sub BorraFila(ByVal formulario As Form, ByVal grid As DataGridView, ByVal fila As Integer, ByVal nombre As String)
+        Dim row As DataGridViewRow = grid.Rows(fila)
+        row.Selected = True
+        formulario.GetType().GetMethod(nombre & "_UserDeletingRow", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(formulario, {grid, New DataGridViewRowCancelEventArgs(row)})
+        CType(row.DataBoundItem, DataRowView).Delete()
+        formulario.GetType().GetMethod(nombre & "_UserDeletedRow", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(formulario, {grid, New DataGridViewRowEventArgs(row)})
+    End Sub
+
+    ''' <summary>Answers FormEscenario with the given index, or cancels it when it is -1.</summary>
+    Private Function EligeEscenario(ByVal indice As Integer) As Timer
+        Dim reloj As New Timer With {.Interval = 50}
+        AddHandler reloj.Tick, Sub()
+                                   For Each fe As FormEscenario In Application.OpenForms.OfType(Of FormEscenario).ToList()
+                                       If fe.Modal Then
+                                           fe.CB_Escenario.SelectedIndex = indice
+                                           If indice = -1 Then fe.BT_Cancelar.PerformClick() Else fe.BT_Aceptar.PerformClick()
+                                       End If
+                                   Next
+                               End Sub
+        reloj.Start()
+        Return reloj
+    End Function
+
+    ''' <summary>A basin-model database with two scenarios and type 20 elements in the second.</summary>
+    Private Function ModeloAQT() As String
+        Dim ruta As String = Path.Combine(carpeta, "Modelo.mdb")
+        File.Copy(f.rutaBD, ruta)
+        Dim bd As New GestorDeDatos.EditorBDA(ruta, 0)
+        bd.AbrirBDA()
+        bd.InserSQL("CREATE TABLE Escenario (CodEscenario INT, NomEscenario TEXT, PathEscenario TEXT, ArchAport TEXT)")
+        bd.InserSQL("INSERT INTO Escenario VALUES (1, 'Base', '', ''), (2, 'Futuro', '', '')")
+        bd.InserSQL("INSERT INTO TAuxEscElem VALUES (1, 10, 20, 'Rio Base', 0, 0, 1), (2, 20, 20, 'Rio Alto', 0, 0, 1), (2, 21, 20, 'Acuifero Sur', 0, 0, 1)")
+        bd.CerrarBDA()
+        Return ruta
+    End Function
+
+    <Fact>
+    Sub LaTablaDeSubcuencasAnyadeRenombraYBorra()
+        AnyadeCuencas("A", "B", "A")
+        Assert.Equal({"A", "B", "A_(2)"}, f.Dt_NomCuencas.Rows.Cast(Of DataRow).Select(Function(r) r("NomElem").ToString))
+        Assert.Equal(3, Consulta("SELECT * FROM APO_CUENCAS").Rows.Count)
+        f.Dt_NomCuencas.Rows(1)("NomElem") = "C"
+        f.GuardaCuencas()
+        BorraFila(f, f.DG_Cuencas, 0, "DG_Cuencas")
+        Assert.Equal({"C", "A_(2)"}, Consulta("SELECT NomElem FROM TAuxEscElem ORDER BY CodElemento").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
+        Assert.Equal({2, 3}, Consulta("SELECT CODIGO_CUENCA FROM APO_CUENCAS ORDER BY CODIGO_CUENCA").Rows.Cast(Of DataRow).Select(Function(r) CInt(r(0))))
+    End Sub
+
+    <Fact>
+    Sub InfoCuencasGuardaLaSubcuencaConSuModelo()
+        AnyadeCuencas("A", "B")
+        f.IndCuenca = 1
+        Using ic As New InfoCuencas
+            ic.Show()
+            ic.TB_Superficie.Text = "12.5"
+            ic.CB_Parciales.SelectedIndex = 1
+            ic.CB_Model.SelectedIndex = 2
+            ic.CB_Nieve.SelectedIndex = 1
+            ic.Close()
+        End Using
+        Dim b As DataRow = Consulta("SELECT * FROM APO_CUENCAS WHERE CODIGO_CUENCA = 2").Rows(0)
+        Assert.Equal(12.5, CDbl(b("SUPERFICIE_CUENCA")))
+        Assert.Equal({1, 3, 1}, {CInt(b("RES_PARCIALES")), CInt(b("TIPO_MODELO_CUENCA")), CInt(b("TIPO_MODELO_NIEVE"))})
+        Assert.Equal(10, Consulta("SELECT * FROM APO_PARAMETROS WHERE CODIGO_CUENCA = 2").Rows.Count)
+        Assert.Equal(4, Consulta("SELECT * FROM APO_VAR_ESTADO WHERE CODIGO_CUENCA = 2").Rows.Count)
+    End Sub
+
+    <Fact>
+    Sub ModelosAsignaElModeloConSusValoresPorDefecto()
+        AnyadeCuencas("A", "B")
+        Using m As New Modelos
+            m.Show()
+            m.CB_NomModel2.SelectedIndex = 0
+            m.LB_Cuencas_Sin.SetSelected(1, True)
+            m.BT_Right.PerformClick()
+            Assert.Equal({"B"}, m.LB_Cuencas_Con.Items.Cast(Of String))
+        End Using
+        Assert.Equal({150.0, 0.3, 100.0, 0.05}, Consulta("SELECT VALOR_PARAMETRO FROM APO_PARAMETROS WHERE CODIGO_CUENCA = 2 AND TIPO_MODELO = 0 ORDER BY CODIGO_PARAMETRO").Rows.Cast(Of DataRow).Select(Function(r) CDbl(r(0))))
+        Assert.Equal(2, Consulta("SELECT * FROM APO_VAR_ESTADO WHERE CODIGO_CUENCA = 2").Rows.Count)
+        Assert.Equal(1, CInt(Consulta("SELECT TIPO_MODELO_CUENCA FROM APO_CUENCAS WHERE CODIGO_CUENCA = 2").Rows(0)(0)))
+    End Sub
+
+    <Fact>
+    Sub ParametrosCopiaSusValoresPorDefecto()
+        AnyadeCuencas("A")
+        Using m As New Modelos
+            m.AsignarModParamVD("A", 1, 0)
+        End Using
+        Using p As New Parametros
+            p.Show()
+            p.DG_Param.Rows(0).Cells("VALORES_DEFECTO").Value = 222
+            p.LB_CuenModel.SetSelected(0, True)
+            p.BT_Asignar.PerformClick()
+            p.Close()
+        End Using
+        Assert.Equal(222, CDbl(Consulta("SELECT VALORES_DEFECTO FROM APO_DEF_PARAMETROS WHERE CODIGO_PARAMETRO = 101 AND TIPO_MODELO = 0").Rows(0)(0)))
+        Assert.Equal(222, CDbl(Consulta("SELECT VALOR_PARAMETRO FROM APO_PARAMETROS WHERE CODIGO_PARAMETRO = 101").Rows(0)(0)))
+    End Sub
+
+    <Fact>
+    Sub UnAcuiferoYUnDesagueSeAnyadenEnlazadosYSeBorran()
+        AnyadeCuencas("A")
+        Dim modelo As String = ModeloAQT()
+        Using a As New Acuiferos, reloj As Timer = EligeEscenario(1)
+            a.Show()
+            a.CargaBD_Aquatool(modelo)
+            Assert.Equal({"Rio Alto", "Acuifero Sur"}, a.LB_Acuif.Items.Cast(Of String))
+            a.LB_Acuif.SetSelected(1, True)
+            a.BT_Left.PerformClick()
+            Dim acuifero As DataRow = Consulta("SELECT Nombre_acuifero, COD_AQUATOOL FROM APO_ACUIFEROS").Rows(0)
+            Assert.Equal({"Acuifero Sur", "21"}, {acuifero(0).ToString, acuifero(1).ToString})
+            f.mcBDA.InserSQL("UPDATE APO_CUENCAS SET COD_ACUIF_DESAGUE = 1")
+            BorraFila(a, a.DG_Acuiferos, 0, "DG_Acuiferos")
+        End Using
+        Assert.Equal(0, Consulta("SELECT * FROM APO_ACUIFEROS").Rows.Count)
+        Assert.Equal(0, CInt(Consulta("SELECT COD_ACUIF_DESAGUE FROM APO_CUENCAS").Rows(0)(0)))
+        Dim fila10 As DataRow = Consulta("SELECT RUTA, EXTRA FROM APO_ARCHIVOS_SIMULACION WHERE CodArchivo = 10").Rows(0)
+        Assert.Equal({modelo, "2"}, {fila10(0).ToString, fila10(1).ToString})
+
+        Using d As New PT_Desag
+            d.Show()
+            Assert.Equal({"Rio Alto", "Acuifero Sur"}, d.LB_Desagues.Items.Cast(Of String))
+            d.LB_Desagues.SetSelected(0, True)
+            d.BT_Left.PerformClick()
+            Assert.Equal("20", Consulta("SELECT COD_AQUATOOL FROM APO_PUNTOS_DESAGUE WHERE Nombre_puntos_desague = 'Rio Alto'").Rows(0)(0).ToString)
+            f.mcBDA.InserSQL("UPDATE APO_CUENCAS SET COD_DESAGUE_SUP = 1")
+            BorraFila(d, d.DG_Desagues, 0, "DG_Desagues")
+        End Using
+        Assert.Equal(0, Consulta("SELECT * FROM APO_PUNTOS_DESAGUE").Rows.Count)
+        Assert.Equal(0, CInt(Consulta("SELECT COD_DESAGUE_SUP FROM APO_CUENCAS").Rows(0)(0)))
+    End Sub
+
+    <Fact>
+    Sub FormEscenarioDevuelveElEscenarioElegidoONingunoSiSeCancela()
+        Using fe As New FormEscenario
+            fe.CB_Escenario.Items.AddRange({"Base", "Futuro"})
+            Using reloj As Timer = EligeEscenario(1)
+                fe.ShowDialog()
+            End Using
+            Assert.False(fe.NoEscenario)
+            Assert.Equal(1, fe.IndEscenario)
+            Using reloj As Timer = EligeEscenario(-1)
+                fe.ShowDialog()
+            End Using
+            Assert.True(fe.NoEscenario)
+        End Using
+    End Sub
+
+    <Fact>
+    Sub ResumenSubResumeLaSerieDeCadaSubcuenca()
+        File.WriteAllText(Path.Combine(carpeta, "precip.txt"), "<NUMEROSERIES>" & vbCrLf & "2" & vbCrLf & "<TITULOS>" & vbCrLf & """Mes"" ""Anyo"" ""E1"" ""E2""" & vbCrLf & "<CONFIGTABLA>" & vbCrLf & "4" & vbCrLf & "<SERIES>" & vbCrLf & "10  1940  1.5  3" & vbCrLf & "11  1940  2.5  9" & vbCrLf)
+        f.mcBDA.InserSQL("UPDATE APO_ARCHIVOS_SIMULACION SET RUTA = 'precip.txt' WHERE CodArchivo = 3")
+        AnyadeCuencas("A")
+        f.mcBDA.InserSQL("UPDATE APO_CUENCAS SET COL_PRECIP = 2")
+        Using r As New ResumenSub
+            r.Show()
+            Assert.Equal(1, r.DG_ResumenSub.Rows.Count)
+            Assert.Equal({"A", Global.EvalHid.My.Resources.ColumPrecip, "E2", "6", "3", "9"}, r.DG_ResumenSub.Rows(0).Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value.ToString))
+        End Using
+    End Sub
+
+    <Fact>
+    Sub UnaSubcuencaSinModeloNoPideColumnasDePrecipitacionNiETP()
+        AnyadeCuencas("A", "B")
+        f.mcBDA.InserSQL("UPDATE APO_CUENCAS SET TIPO_MODELO_CUENCA = 1, COL_PRECIP = 1, COL_EVAPO = 1 WHERE CODIGO_CUENCA = 1")
+        f.CompruebaPrecETP()
+        Assert.False(f.FaltanDatos)
+        f.mcBDA.InserSQL("UPDATE APO_CUENCAS SET COL_EVAPO = 0 WHERE CODIGO_CUENCA = 1")
+        f.CompruebaPrecETP()
+        Assert.True(f.FaltanDatos)
+    End Sub
+
+    <Fact>
+    Sub InfoCuencasGuardaLaSubcuencaElegidaAunqueLaTablaEsteEnOtroOrden()
+        AnyadeCuencas("A", "B")
+        f.mcBDA.InserSQL("DELETE FROM APO_CUENCAS WHERE CODIGO_CUENCA = 1")
+        f.mcBDA.InserSQL("INSERT INTO APO_CUENCAS(CODIGO_CUENCA, SUPERFICIE_CUENCA, COL_PRECIP, COL_EVAPO, COL_TEMP, RES_PARCIALES, AJ_PRECIP, AJ_ETP, AJ_TEMP, COD_DESAGUE_SUP, COD_ACUIF_DESAGUE, TIPO_MODELO_NIEVE, DESCRIPCION) VALUES (1, 0, 0, 0, 0, 0, 1, 1, 1, 0, 0, 0, '')")
+        f.IndCuenca = 0
+        Using ic As New InfoCuencas
+            ic.Show()
+            ic.TB_Superficie.Text = "7"
+            ic.Close()
+        End Using
+        Assert.Equal({7.0, 0.0}, Consulta("SELECT SUPERFICIE_CUENCA FROM APO_CUENCAS ORDER BY CODIGO_CUENCA").Rows.Cast(Of DataRow).Select(Function(r) CDbl(r(0))))
+    End Sub
+
+    <Fact>
+    Sub BorrarUnaSubcuencaConservaLosElementosDeOtroTipo()
+        AnyadeCuencas("A", "B")
+        f.mcBDA.InserSQL("INSERT INTO TAuxEscElem VALUES (1, 50, 20, 'Otro', 0, 0, 1)")
+        BorraFila(f, f.DG_Cuencas, 0, "DG_Cuencas")
+        Assert.Equal({"B", "Otro"}, Consulta("SELECT NomElem FROM TAuxEscElem ORDER BY CodElemento").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
+    End Sub
+
+End Class
