@@ -1,18 +1,9 @@
 Public Class LecturaDetalladaTests
 
-    Private Const Precipitacion As String =
-        "<NUMEROSERIES>" & vbCrLf & "2" & vbCrLf &
-        "<TITULOS>" & vbCrLf & """Mes"" ""Anyo"" ""Estacion A"" ""Estacion B""" & vbCrLf &
-        "<CONFIGTABLA>" & vbCrLf & "4" & vbCrLf &
-        "<SERIES>" & vbCrLf &
-        "10  1940  12.5  3.1" & vbCrLf &
-        "11" & vbTab & "1940" & vbTab & "20.0" & vbTab & "4.2" & vbCrLf &
-        "12  1940  31.0  5.0"
-
     <Fact>
     Sub UnArchivoCorrectoLlenaFechasAcumulacionYColumnas()
         Dim ruta As String = Path.GetTempFileName()
-        File.WriteAllText(ruta, Precipitacion)
+        File.WriteAllText(ruta, Proyecto.Precipitacion)
         Using f As New Form1, d As New Dialogos()
             f.LecturaDetallada(ruta, 1)
             Assert.Equal(0, d.Mostrados)
@@ -28,7 +19,7 @@ Public Class LecturaDetalladaTests
     <Fact>
     Sub UnArchivoSinSeccionSeRechazaConAviso()
         Dim ruta As String = Path.GetTempFileName()
-        File.WriteAllText(ruta, Precipitacion.Replace("<CONFIGTABLA>" & vbCrLf & "4" & vbCrLf, ""))
+        File.WriteAllText(ruta, Proyecto.Precipitacion.Replace("<CONFIGTABLA>" & vbCrLf & "4" & vbCrLf, ""))
         Using f As New Form1, d As New Dialogos()
             f.LecturaDetallada(ruta, 2)
             Assert.Equal(1, d.Mostrados)

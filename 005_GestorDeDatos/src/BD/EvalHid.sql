@@ -105,7 +105,7 @@ INSERT INTO APO_FECHA VALUES (-1, -1, -1);
 
 -- Surface and volume units; the Checked row's Valor, written into the config file, is the factor
 -- that turns mm over the surface unit into the volume unit.
-CREATE TABLE APO_UNIDADES (Codigo INT, Descripcion TEXT, Valor DOUBLE, Checked INT);
+CREATE TABLE APO_UNIDADES (Codigo INT PRIMARY KEY, Descripcion TEXT, Valor DOUBLE, Checked INT);
 INSERT INTO APO_UNIDADES VALUES (1, 'Superficie en km², volumen en hm³', 0.001, 1), (2, 'Superficie en km², volumen en m³', 1000, 0), (3, 'Superficie en ha, volumen en m³', 10, 0);
 
 -- Per model label, the factor each parameter is multiplied by in the config file's units.
