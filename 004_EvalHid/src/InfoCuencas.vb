@@ -427,7 +427,7 @@ Public Class InfoCuencas
     Public Sub GuardaGeneral()
 
         'Obtiene el código de la cuenca seleccionada
-        cuenc = CodigoElegido
+        cuenc = Form1.Dt_NomCuencas.Rows(CB_SelectCuenca.SelectedIndex).Item("CodElemento")
 
         Dim Supf As Double
         If TB_Superficie.Text = "" Then
