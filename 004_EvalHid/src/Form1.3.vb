@@ -691,11 +691,10 @@ Partial Public Class Form1
                 ' overwriting any earlier copy.
                 System.IO.File.Copy(System.Windows.Forms.Application.StartupPath & "\Apo_etiquetas.inp", rutadirectorio & "\Apo_etiquetas.inp", True)
             Catch ex As Exception
-                Exit Sub
             End Try
-            BT_EscrArch.Text = textoOriginal
-            BT_EscrArch.Enabled = True
         End If
+        BT_EscrArch.Text = textoOriginal
+        BT_EscrArch.Enabled = True
 
     End Sub
 End Class

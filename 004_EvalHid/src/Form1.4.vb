@@ -163,17 +163,16 @@ Partial Public Class Form1
                     ' E2S.exe runs hidden and only when E2S.config exists in the working folder.
                     ' The wait is capped at 10000000 ms, about 2.8 hours, after which the code
                     ' continues.
-                    Shell("""" & Application.StartupPath & "\E2S.exe" & """", vbHide, True, 10000000)
+                    Shell("""" & IO.Path.Combine(Application.StartupPath, "E2S.exe") & """", vbHide, True, 10000000)
                     Directory.SetCurrentDirectory(TEMP0)
 
                 End If
                 CargaCB_Resultados()
-
-124:
-                BT_Calcular.Text = My.Resources.Calcular
-                BT_Calcular.Enabled = True
             End If
 
+124:
+            BT_Calcular.Text = My.Resources.Calcular
+            BT_Calcular.Enabled = True
         End If
     End Sub
 

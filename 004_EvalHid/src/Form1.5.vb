@@ -287,7 +287,8 @@ Partial Public Class Form1
 
     ''' <summary>
     ''' Writes the model files in order and stops at the first writer that returns False.
-    ''' WriteArchE2S's result is not checked, so True means only the first three files were written.
+    ''' When WriteArchE2S returns False, E2S.config is deleted, so E2S does not run on an old or
+    ''' half-written one; True then means only the first three files were written.
     ''' </summary>
     Public Function EscribeModelo() As Object
         If WriteArchModelo() = False Then
@@ -308,7 +309,7 @@ Partial Public Class Form1
             Exit Function
         End If
 
-        WriteArchE2S()
+        If WriteArchE2S() = False Then File.Delete(rutadirectorio & "\E2S.config")
 
         EscribeModelo = True
     End Function

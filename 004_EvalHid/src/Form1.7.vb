@@ -95,8 +95,9 @@ Partial Public Class Form1
 
         Try
             ' False overwrites any previous E2S.config. Encoding.Default writes in the system ANSI
-            ' code page.
+            ' code page. E2S splits the values on CR LF, whatever the system's line end.
             Using dr As New System.IO.StreamWriter(configFile, False, System.Text.Encoding.Default)
+                dr.NewLine = vbCrLf
                 dr.WriteLine("<ARCHIVOCONFIGE2S>")
 
                 'Escribe ruta de la base de datos de Aquatool 
@@ -123,12 +124,11 @@ Partial Public Class Form1
 
                 'Archivo de Aportaciones EvalHid
                 dr.WriteLine("<ARCHIVOAPORTACIONESEVALHID>")
+                ' The engine writes its results in the project folder, where it runs.
                 mcBDA.AbrirBDA()
-                Resultado = mcBDA.dtConsultaBD("SELECT APO_ARCHIVOS_SIMULACION.* FROM(APO_ARCHIVOS_SIMULACION) WHERE(((APO_ARCHIVOS_SIMULACION.CodModelo) = 9) AND ((APO_ARCHIVOS_SIMULACION.ETIQUETA) = 'RUTA_ESCENARIO')) ORDER BY APO_ARCHIVOS_SIMULACION.CodArchivo;", False)
-                Dim RutaEscenario As String = Resultado.Rows(0)("RUTA").ToString
                 Resultado = mcBDA.dtConsultaBD("SELECT APO_ARCHIVOS_SIMULACION.* FROM(APO_ARCHIVOS_SIMULACION) WHERE(((APO_ARCHIVOS_SIMULACION.CodModelo) = 9) AND ((APO_ARCHIVOS_SIMULACION.ETIQUETA) = 'ARCHIVO_RES_APORTACIONES')) ORDER BY APO_ARCHIVOS_SIMULACION.CodArchivo;", False)
                 mcBDA.CerrarBDA()
-                CadRuta = "'" & RutaEscenario & "\" & Resultado.Rows(0)("RUTA").ToString & "'"
+                CadRuta = "'" & IO.Path.Combine(rutadirectorio, Resultado.Rows(0)("RUTA").ToString) & "'"
                 dr.WriteLine(CadRuta)
                 dr.WriteLine("</ARCHIVOAPORTACIONESEVALHID>")
 
@@ -137,7 +137,7 @@ Partial Public Class Form1
                 mcBDA.AbrirBDA()
                 Resultado = mcBDA.dtConsultaBD("SELECT APO_ARCHIVOS_SIMULACION.* FROM(APO_ARCHIVOS_SIMULACION) WHERE(((APO_ARCHIVOS_SIMULACION.CodModelo) = 9) AND ((APO_ARCHIVOS_SIMULACION.ETIQUETA) = 'ARCHIVO_RES_INFILTRACIONES')) ORDER BY APO_ARCHIVOS_SIMULACION.CodArchivo;", False)
                 mcBDA.CerrarBDA()
-                CadRuta = "'" & RutaEscenario & "\" & Resultado.Rows(0)("RUTA").ToString & "'"
+                CadRuta = "'" & IO.Path.Combine(rutadirectorio, Resultado.Rows(0)("RUTA").ToString) & "'"
                 dr.WriteLine(CadRuta)
                 dr.WriteLine("</ARCHIVOESCORRRENTIASUBTEVALHID>")
 
@@ -340,8 +340,8 @@ Partial Public Class Form1
             End Using
 
         Catch ex As Exception
-            ' Any failure while writing returns False, and the file may already be truncated or
-            ' partly written.
+            ' Any failure while writing returns False; EscribeModelo then deletes the partly written
+            ' file.
             Return False
         End Try
 
@@ -372,11 +372,11 @@ Partial Public Class Form1
         Dim NomArchRes2 As String = ArchSali.Rows(7)("RUTA").ToString
         Dim NomArchRes3 As String = ArchSali.Rows(8)("RUTA").ToString
 
-        ' GetFiles returns full paths, so a match needs rutadirectorio without a trailing
-        ' backslash.
-        Dim ArchRes1 As String = rutadirectorio & "\" & ArchSali.Rows(6)("RUTA").ToString
-        Dim ArchRes2 As String = rutadirectorio & "\" & ArchSali.Rows(7)("RUTA").ToString
-        Dim ArchRes3 As String = rutadirectorio & "\" & ArchSali.Rows(8)("RUTA").ToString
+        ' GetFiles returns full paths joined with the system's separator, so they are built the
+        ' same way.
+        Dim ArchRes1 As String = IO.Path.Combine(rutadirectorio, ArchSali.Rows(6)("RUTA").ToString)
+        Dim ArchRes2 As String = IO.Path.Combine(rutadirectorio, ArchSali.Rows(7)("RUTA").ToString)
+        Dim ArchRes3 As String = IO.Path.Combine(rutadirectorio, ArchSali.Rows(8)("RUTA").ToString)
 
         For i As Integer = 0 To archivos.Count - 1
             ' Each file found adds at most one entry. The combo order follows the directory
@@ -436,7 +436,7 @@ Partial Public Class Form1
             If My.Computer.FileSystem.FileExists(Application.StartupPath & "\eGraf.exe") = True Then
                 ' The tagged argument carries the model code 9 and both paths as they are. Shell
                 ' starts eGraf and returns without waiting for it.
-                Shell("""" & Application.StartupPath & "\eGraf.exe"" <egraf><CODIGOPROGRAMA>9</CODIGOPROGRAMA><ARCHIVO>" & narch & "</ARCHIVO><ARCHIVO2>" & narch2 & "</ARCHIVO2></egraf>", AppWinStyle.NormalFocus)
+                Shell("""" & IO.Path.Combine(Application.StartupPath, "eGraf.exe") & """ <egraf><CODIGOPROGRAMA>9</CODIGOPROGRAMA><ARCHIVO>" & narch & "</ARCHIVO><ARCHIVO2>" & narch2 & "</ARCHIVO2></egraf>", AppWinStyle.NormalFocus)
             Else
                 MsgBox(My.Resources.NoCharter, vbOKOnly, My.Resources.atencion)
             End If

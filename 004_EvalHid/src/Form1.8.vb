@@ -20,7 +20,9 @@ Partial Public Class Form1
 
         If fd.ShowDialog = Windows.Forms.DialogResult.OK Then
             Dim lectorC As New LectorXML
-            If lectorC.Lee(fd.FileName) Then
+            ' The model file is written in the ANSI code page with no XML declaration, so it is
+            ' read as text in that code page.
+            If lectorC.Lee(File.ReadAllText(fd.FileName, System.Text.Encoding.Default)) Then
                 Dim n As String = lectorC.DameValor("N_CUENCAS", 0)
                 ' A count of "False" or empty ends the import before any table is built or the
                 ' database is touched.
@@ -225,11 +227,13 @@ Partial Public Class Form1
 
         ' A missing results file means nothing has been accumulated, so no export is attempted.
         If System.IO.File.Exists(rutaResultEH) Then
+            ' Read without the FormatoFecha dialog: the export asks for no windows.
+            BDAD.refrescar = True
             BDAD.RutaArchivResult(0) = rutaResultEH
             ' The trailing backslash is removed from the scenario path. rutadirectorio itself is
             ' left unchanged.
             BDAD.rutaEscenario = rutadirectorio.TrimEnd("\"c)
-            BDAD.rutaBDAQT = rutaBD
+            BDAD.rutaBDAQT = tablaDatos.Rows(10).Item("RUTA").ToString
             BDAD.CodEscenario = Escenario
             BDAD.ExportarResultsToBD(False, Nothing, True, True)
         Else

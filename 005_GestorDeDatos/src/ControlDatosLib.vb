@@ -386,13 +386,14 @@ Public Class ControlDatosLib
                             ' line; the date columns are that total minus the series count. Unless
                             ' refrescar is set, the FormatoFecha dialog is shown with this
                             ' instance. On refresh, the code kept from the previous read is used
-                            ' instead.
+                            ' instead, or the file's own code when none was kept (a first read
+                            ' without the dialog, as EvalHid's export does).
                             CodFecha = Convert.ToDouble(codigoFecha)
                             logs(1) = True
                             If CodFecha > 0 Then
                                 If Not refrescar Then
                                     formFecha.ShowDialog()
-                                Else
+                                ElseIf Cod_fec_Refresh <> 0 Then
                                     CodFecha = Cod_fec_Refresh
                                 End If
                             End If
