@@ -1,5 +1,3 @@
-Imports System.Windows.Forms.DataVisualization.Charting
-
 ''' <summary>
 ''' Edits the name, chart type, line or marker style, Y axis and colour of the series picked in
 ''' CB_Series through EditarSerie, or deletes it through BorrarSerie. CB_Series lists the chart's

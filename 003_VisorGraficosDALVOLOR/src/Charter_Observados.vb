@@ -1,5 +1,3 @@
-Imports GestorDeDatos
-
 ''' <summary>
 ''' Lists the series of the observed file (ARCHIVO2) and adds the one picked to the chart. Observed
 ''' series follow the simulated ones in the reader, so series k has result index

@@ -1,5 +1,3 @@
-Imports System.Windows.Forms.DataVisualization.Charting
-
 ''' <summary>
 ''' The table of values: one row per X value and one column per chart series, built from the
 ''' points the chart shows when the control is first shown. Series with other X values, such as

@@ -3,8 +3,6 @@
 ' plain lines, points, columns and areas with axes and a legend, and answers HitTest, zoom,
 ' SaveImage, the Serializer and ExportSeriesValues from what it holds. Only the members eGraf
 ' calls are here.
-Imports System.ComponentModel
-Imports System.Drawing.Drawing2D
 
 Public Class Chart
     Inherits Control

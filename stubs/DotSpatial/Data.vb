@@ -1,8 +1,6 @@
 ' Stand-in for DotSpatial.Data (not served by any registry here): the feature set of a shapefile
 ' with the members EvalHid calls. NetTopologySuite.IO.Esri.Shapefile reads the geometry and the
 ' .dbf attributes, and writes the .dbf back.
-Imports NetTopologySuite.IO.Esri
-Imports NetTopologySuite.IO.Esri.Dbf.Fields
 
 Namespace Data
 

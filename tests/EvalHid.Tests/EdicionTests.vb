@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>
 ''' The editing jobs on a project made from the default database, opened in Form1's default
 ''' instance as the program opens it, so the forms reach it through Form1.mcBDA.
