@@ -216,7 +216,7 @@ Partial Public Class Form1
                 ' neither the count nor the pairs. FuenteDatos is taken from the first row only.
                 If esentido.Rows.Count <> 0 Then
 
-                    dr.WriteLine(numPuntos)
+                    Dim pares As New List(Of String)
                     Dim FuenteDatos As Integer = esentido.Rows(0)("FuenteDatos")
                     'En este momento en las tablas de Aportaciones miradas no se tiene la base de datos
                     mcBDA2.AbrirBDA()
@@ -232,6 +232,7 @@ Partial Public Class Form1
                     Dim indiceEvalhid As Integer
 
                     For i As Integer = 0 To numPuntos - 1 ' Se coloca para cada punto de la Aquatool
+                        indiceEvalhid = 0
                         For ii As Integer = 0 To Resultado.Rows.Count - 1 ' Se recorren los puntos de desague
                             If Resultado.Rows(ii)("COD_AQUATOOL").GetType <> System.Type.GetType("System.DBNull") Then
                                 If Resultado.Rows(ii)("COD_AQUATOOL").ToString = codigoEvalhid(i) Then
@@ -255,15 +256,21 @@ Partial Public Class Form1
                                 Exit For
                             End If
                         Next
-                        ' Each line pairs the EvalHid position with the Aquatool reference,
+                        ' Each pair joins the EvalHid position with the Aquatool reference,
                         ' separated by a tab. FuenteDatos 3 writes the Columna of the matched
-                        ' element, and FuenteDatos 2 writes its 1-based position.
+                        ' element, and FuenteDatos 2 writes its 1-based position. A point with no
+                        ' TipoDato 202 element gets no pair, and the count line counts the pairs.
+                        If indiceEvalhid = 0 Then Continue For
                         If FuenteDatos = 3 Then
-                            dr.WriteLine(indiceRes & vbTab & esentido.Rows(indiceEvalhid - 1)("Columna"))
+                            pares.Add(indiceRes & vbTab & esentido.Rows(indiceEvalhid - 1)("Columna"))
                         ElseIf FuenteDatos = 2 Then
-                            dr.WriteLine(indiceRes & vbTab & indiceEvalhid)
+                            pares.Add(indiceRes & vbTab & indiceEvalhid)
                         End If
 
+                    Next
+                    dr.WriteLine(pares.Count)
+                    For Each par As String In pares
+                        dr.WriteLine(par)
                     Next
                 End If
 
@@ -291,7 +298,7 @@ Partial Public Class Form1
 
                 If esentido.Rows.Count <> 0 Then
 
-                    dr.WriteLine(numAcuiferos)
+                    Dim pares As New List(Of String)
                     Dim FuenteDatos As Integer = esentido.Rows(0)("FuenteDatos")
                     'En este momento en las tablas de Aportaciones miradas no se tiene la base de datos
                     mcBDA2.AbrirBDA()
@@ -309,6 +316,7 @@ Partial Public Class Form1
                     Dim indiceEvalhid As Integer
 
                     For i As Integer = 0 To numAcuiferos - 1 ' Se coloca para cada punto de la Aquatool
+                        indiceEvalhid = 0
                         For ii As Integer = 0 To Resultado.Rows.Count - 1 ' Se recorren los puntos de desague
                             If Resultado.Rows(ii)("COD_AQUATOOL").GetType <> System.Type.GetType("System.DBNull") Then
                                 If Resultado.Rows(ii)("COD_AQUATOOL").ToString = codigoEvalhid2(i) Then
@@ -324,12 +332,17 @@ Partial Public Class Form1
                                 Exit For
                             End If
                         Next
+                        If indiceEvalhid = 0 Then Continue For
                         If FuenteDatos = 3 Then
-                            dr.WriteLine(indiceRes & vbTab & esentido.Rows(indiceEvalhid - 1)("Columna"))
+                            pares.Add(indiceRes & vbTab & esentido.Rows(indiceEvalhid - 1)("Columna"))
                         ElseIf FuenteDatos = 2 Then
-                            dr.WriteLine(indiceRes & vbTab & indiceEvalhid)
+                            pares.Add(indiceRes & vbTab & indiceEvalhid)
                         End If
 
+                    Next
+                    dr.WriteLine(pares.Count)
+                    For Each par As String In pares
+                        dr.WriteLine(par)
                     Next
                 End If
 

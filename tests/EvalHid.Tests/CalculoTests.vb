@@ -120,6 +120,24 @@ Public Class CalculoTests
     End Sub
 
     <Fact>
+    Sub EscribirArchivosNoEmparejaConSimgesUnElementoSinSerie()
+        ' Elements 22 and 23 have no TipoDato 202 column: the point on 22 (before the one on 20)
+        ' and the aquifer on 23 (after the one on 21) get no pair.
+        Ejecuta(aqt, "INSERT INTO TAuxEscElem VALUES (1, 22, 'Canal', 20, 3, 0), (1, 23, 'Manantial', 20, 4, 0)")
+        Ejecuta(rutaBD, "UPDATE APO_PUNTOS_DESAGUE SET COD_AQUATOOL = 22", "INSERT INTO APO_PUNTOS_DESAGUE VALUES (2, 'Rio', NULL, 20)",
+                "INSERT INTO APO_ACUIFEROS VALUES (8, 'Manantial', NULL, 23)", "UPDATE APO_CUENCAS SET COD_DESAGUE_SUP = CODIGO_CUENCA - 1000, COD_ACUIF_DESAGUE = 1009 - CODIGO_CUENCA")
+        Using d As New Dialogos(), f As Form1 = Proyecto.Abrir(rutaBD)
+            f.BT_EscrArch.PerformClick()
+
+            Dim lineas As List(Of String) = File.ReadAllLines(Path.Combine(carpeta, "E2S.config")).ToList()
+            Dim bloque = Function(etiqueta As String) lineas.Skip(lineas.IndexOf("<" & etiqueta & ">") + 1).TakeWhile(Function(l) l <> "</" & etiqueta & ">")
+            Assert.Equal({"1", "2" & vbTab & "1"}, bloque("SUSTITUCIONAPORTACIONES"))
+            Assert.Equal({"1", "1" & vbTab & "2"}, bloque("SUSTITUCIONINFILTRACIONES"))
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Sub CargarParametrosDevuelveLosValoresDeUnArchivoEscrito()
         Dim bda As GestorDeDatos.EditorBDA = Ejecuta(rutaBD)
         Dim consulta As String = "SELECT CODIGO_CUENCA, CODIGO_PARAMETRO, VALOR_PARAMETRO, TIPO_MODELO FROM APO_PARAMETROS UNION ALL SELECT CODIGO_CUENCA, CODIGO_VARIABLE_ESTADO, VALOR_VARIABLE_ESTADO, TIPO_MODELO + 10 FROM APO_VAR_ESTADO ORDER BY 1, 4, 2"
