@@ -82,12 +82,14 @@ Partial Class FormGIS
         '
         'TSP_Desag
         '
+        Me.TSP_Desag.CheckOnClick = True
         Me.TSP_Desag.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.TSP_Desag.Name = "TSP_Desag"
         resources.ApplyResources(Me.TSP_Desag, "TSP_Desag")
         '
         'TSB_Acuif
         '
+        Me.TSB_Acuif.CheckOnClick = True
         Me.TSB_Acuif.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
         Me.TSB_Acuif.Name = "TSB_Acuif"
         resources.ApplyResources(Me.TSB_Acuif, "TSB_Acuif")

@@ -36,6 +36,7 @@ Public Class FormGIS
 
     Private Sub FormGIS_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Gis1.dameFormGIS = Me
+        AddHandler Gis1.Map1.MouseUp, AddressOf Map1_MouseUp
         CargaCapas()
     End Sub
 
@@ -191,6 +192,51 @@ Public Class FormGIS
     End Sub
 
     ''' <summary>
+    ''' Links the point selected on the outlet layer (desague) or the aquifer layer to an outlet or
+    ''' aquifer the user picks among those with no point yet: its COD_GIS becomes the point's code, in
+    ''' the table PT_Desag or Acuiferos save and in the database. A point already linked is reported.
+    ''' </summary>
+    Public Sub VinculaPunto(ByVal desague As Boolean)
+        Dim capa As DotSpatial.Controls.MapPointLayer = Gis1.Map1.Layers(If(desague, numLayer3, numLayer2))
+        If capa.Selection.Count <> 1 Then Exit Sub
+        Dim punto As DataRow = CType(capa.Selection, DotSpatial.Data.IAttributeSource).GetAttributes(0, 1).Rows(0)
+        Dim codigo As Object = punto(If(desague, C_code_desag, C_code_acuif))
+        Dim dt As DataTable = If(desague, DT_desag, DT_acuif)
+        For Each fila As DataRow In dt.Rows
+            If Not IsDBNull(fila("COD_GIS")) AndAlso fila("COD_GIS") = codigo Then
+                MsgBox(If(desague, My.Resources.PtoDesagueYaAnyadido & fila(1), My.Resources.AcuiferoYaAnyadido1 & fila(1) & My.Resources.AcuiferoYaAnyadido2), , My.Resources.atencion)
+                Exit Sub
+            End If
+        Next
+
+        Dim libres As List(Of DataRow) = dt.Rows.Cast(Of DataRow).Where(Function(f) IsDBNull(f("COD_GIS"))).ToList()
+        Dim elegir As New FormEscenario
+        elegir.Text = If(desague, My.Resources.LinkPDSuper, My.Resources.LinkPDSubr) & ": " & punto(If(desague, C_name_desag, C_name_acuif)).ToString
+        elegir.Label1.Text = If(desague, My.Resources.SeleccionarPtoDesague, My.Resources.SeleccionarAcuifero)
+        For Each fila In libres
+            elegir.CB_Escenario.Items.Add(fila(1).ToString)
+        Next
+        elegir.ShowDialog()
+        If elegir.NoEscenario Then Exit Sub
+        Dim elegida As DataRow = libres(elegir.IndEscenario)
+        elegida("COD_GIS") = codigo
+
+        Dim tabla As String = If(desague, "APO_PUNTOS_DESAGUE", "APO_ACUIFEROS")
+        Form1.mcBDA.AbrirBDA()
+        Dim ds As DataSet = Form1.mcBDA.dtsetConsultaBD("SELECT * FROM " & tabla & ";", tabla)
+        For Each fila As DataRow In ds.Tables(tabla).Rows
+            If fila(0).Equals(elegida(0)) Then fila("COD_GIS") = codigo
+        Next
+        Form1.mcBDA.dtsetUpdateBD("SELECT * FROM " & tabla & ";", tabla, ds)
+        Form1.mcBDA.CerrarBDA()
+    End Sub
+
+    Private Sub Map1_MouseUp(sender As Object, e As MouseEventArgs)
+        If TSP_Desag.Checked AndAlso numLayer3 <> -1 Then VinculaPunto(True)
+        If TSB_Acuif.Checked AndAlso numLayer2 <> -1 Then VinculaPunto(False)
+    End Sub
+
+    ''' <summary>
     ''' Gives Gis1 the chosen sub-basin and outlet layers and columns. With no sub-basin layer
     ''' chosen, Gis1 keeps looking at the first layer, as it does before any choice.
     ''' </summary>
@@ -252,6 +298,8 @@ Public Class FormGIS
             LlamarFormInfo()
             If NewInfoAgregar Then
                 PasaInfoGis()
+                TSP_Desag.Checked = False
+                TSB_Acuif.Checked = False
                 TSB_Select.Checked = True
                 Gis1.Map1.FunctionMode = DotSpatial.Controls.FunctionMode.Select
             Else
@@ -269,18 +317,36 @@ Public Class FormGIS
         If NewInfoAgregar Then PasaInfoGis() Else If Gis1.Map1.Layers.Count = 0 Then MsgBox(My.Resources.AnyadirCapa, , My.Resources.atencion)
     End Sub
 
-    ''' <summary>Asks again for the outlet layer and its columns.</summary>
+    ''' <summary>
+    ''' Outlet mode: asks again for the outlet layer and its columns; then a click on one of its
+    ''' points links it to an outlet (VinculaPunto).
+    ''' </summary>
     Private Sub TSP_Desag_Click(sender As Object, e As EventArgs) Handles TSP_Desag.Click
+        If Not TSP_Desag.Checked Then Exit Sub
         numLayer3 = -1
         LlamarFormInfo3()
         If NewInfoAgregar3 Then PasaInfoGis() Else If Gis1.Map1.Layers.Count = 0 Then MsgBox(My.Resources.AnyadirCapa, , My.Resources.atencion)
+        TSP_Desag.Checked = NewInfoAgregar3
+        If NewInfoAgregar3 Then ModoVincular(TSB_Acuif)
     End Sub
 
-    ''' <summary>Asks again for the aquifer layer and its columns.</summary>
+    ''' <summary>Aquifer mode: the same for the aquifer layer.</summary>
     Private Sub TSB_Acuif_Click(sender As Object, e As EventArgs) Handles TSB_Acuif.Click
+        If Not TSB_Acuif.Checked Then Exit Sub
         numLayer2 = -1
         LlamarFormInfo2()
         If Not NewInfoAgregar2 AndAlso Gis1.Map1.Layers.Count = 0 Then MsgBox(My.Resources.AnyadirCapa, , My.Resources.atencion)
+        TSB_Acuif.Checked = NewInfoAgregar2
+        If NewInfoAgregar2 Then ModoVincular(TSP_Desag)
+    End Sub
+
+    ''' <summary>A linking mode starts: the other one and the info mode stop, and clicks select.</summary>
+    Private Sub ModoVincular(ByVal otro As ToolStripButton)
+        otro.Checked = False
+        TS_Prop.Checked = False
+        Gis1.Option_Prop = False
+        TSB_Select.Checked = True
+        Gis1.Map1.FunctionMode = DotSpatial.Controls.FunctionMode.Select
     End Sub
 
     ''' <summary>
@@ -298,6 +364,8 @@ Public Class FormGIS
             Exit Sub
         End If
         TS_Prop.Checked = False
+        TSP_Desag.Checked = False
+        TSB_Acuif.Checked = False
         Gis1.Option_Prop = False
         TS_Agregar.Enabled = False
         TSB_Acuif.Enabled = False

@@ -128,4 +128,59 @@ Public Class GisTests
         Directory.Delete(carpeta, True)
     End Sub
 
+    <Fact>
+    Sub VinculaPuntoEscribeElCodigoDelPuntoEnElDesagueElegido()
+        Dim carpeta As String = CarpetaNueva()
+        Dim puntos As New List(Of NetTopologySuite.Features.IFeature)
+        For i = 0 To 1
+            Dim atributos As New NetTopologySuite.Features.AttributesTable()
+            atributos.Add("NOMBRE", "Punto " & i)
+            atributos.Add("CODIGO", 30 + i)
+            puntos.Add(New NetTopologySuite.Features.Feature(New NetTopologySuite.Geometries.Point(i * 10, 5), atributos))
+        Next
+        Dim shp As String = Path.Combine(carpeta, "puntos.shp")
+        NetTopologySuite.IO.Esri.Shapefile.WriteAllFeatures(puntos, shp)
+        Dim ruta As String = Proyecto.Crear()
+        Dim bd As New GestorDeDatos.EditorBDA(ruta, 0)
+        bd.AbrirBDA()
+        bd.InserSQL("INSERT INTO APO_PUNTOS_DESAGUE VALUES (1, 'Desague A', 31, Null), (2, 'Desague B', Null, Null)")
+        bd.CerrarBDA()
+
+        Dim principal As Form1 = EvalHid.My.MyProject.Forms.Form1
+        Dim mapa As FormGIS = EvalHid.My.MyProject.Forms.FormGIS
+        Dim reloj As New Timer With {.Interval = 50}
+        AddHandler reloj.Tick, Sub()
+                                   For Each fe As FormEscenario In Application.OpenForms.OfType(Of FormEscenario).Where(Function(x) x.Modal).ToList()
+                                       fe.BT_Aceptar.PerformClick()
+                                   Next
+                               End Sub
+        reloj.Start()
+        Using d As New Dialogos()
+            principal.Show()
+            principal.rutaBD = ruta
+            principal.AbrirProyecto()
+            mapa.Dame_DT_desag = principal.Dt_DesAgues
+            Dim capa As DotSpatial.Controls.MapPointLayer = mapa.Gis1.Map1.AddLayer(shp)
+            mapa.numLayer3 = 0
+            mapa.C_name_desag = "NOMBRE"
+            mapa.C_code_desag = "CODIGO"
+            capa.SelectByAttribute("CODIGO = 31")
+            mapa.VinculaPunto(True)
+            Assert.Equal({EvalHid.My.Resources.PtoDesagueYaAnyadido & "Desague A"}, d.Textos)
+            capa.SelectByAttribute("CODIGO = 30")
+            mapa.VinculaPunto(True)
+
+            principal.mcBDA.AbrirBDA()
+            Dim desagues As DataTable = principal.mcBDA.dtConsultaBD("SELECT Cod_puntos_desague, COD_GIS FROM APO_PUNTOS_DESAGUE ORDER BY Cod_puntos_desague;", False)
+            principal.mcBDA.CerrarBDA()
+            Assert.Equal({31, 30}, desagues.Rows.Cast(Of DataRow).Select(Function(f) CInt(f("COD_GIS"))))
+            Assert.Equal(30, CInt(principal.Dt_DesAgues.Rows(1)("COD_GIS")))
+            principal.Close()
+        End Using
+        reloj.Dispose()
+        mapa.Dispose()
+        Directory.Delete(carpeta, True)
+        Directory.Delete(Path.GetDirectoryName(ruta), True)
+    End Sub
+
 End Class

@@ -94,9 +94,10 @@ INSERT INTO APO_DEF_VAR_ESTADO VALUES
  (2, 1, 21, 'Ho', 0, 'mm', 'Equivalente en agua inicial de la nieve'),
  (2, 1, 22, 'O', 0, 'mm', 'Agua líquida inicial retenida en la nieve');
 
--- Aquifers and outflow points, read by column position; COD_AQUATOOL links them to the basin-model database.
-CREATE TABLE APO_ACUIFEROS (cod_acuifero INT, Nombre_acuifero TEXT, COD_GIS INT, COD_AQUATOOL INT);
-CREATE TABLE APO_PUNTOS_DESAGUE (Cod_puntos_desague INT, Nombre_puntos_desague TEXT, COD_GIS INT, COD_AQUATOOL INT);
+-- Aquifers and outflow points, read by column position; COD_AQUATOOL links them to the basin-model database,
+-- COD_GIS to a point of the map. The keys let the map (FormGIS.VinculaPunto) write back a COD_GIS.
+CREATE TABLE APO_ACUIFEROS (cod_acuifero INT PRIMARY KEY, Nombre_acuifero TEXT, COD_GIS INT, COD_AQUATOOL INT);
+CREATE TABLE APO_PUNTOS_DESAGUE (Cod_puntos_desague INT PRIMARY KEY, Nombre_puntos_desague TEXT, COD_GIS INT, COD_AQUATOOL INT);
 
 -- The chosen first date, last date and accumulation, as indices of the series' date lists (one row;
 -- -1 = none chosen yet).
