@@ -611,7 +611,7 @@ Public Class ControlDatosLib
                 If IO.File.Exists(subcadena(campo)) Then
                     rutaArchivoValores = subcadena(campo)
                 Else
-                    rutaArchivoValores = Left(RutaArchiv, InStrRev(RutaArchiv, "\")) & subcadena(campo)
+                    rutaArchivoValores = Left(RutaArchiv, Math.Max(InStrRev(RutaArchiv, "\"), InStrRev(RutaArchiv, "/"))) & subcadena(campo)
                     If Not IO.File.Exists(rutaArchivoValores) Then
                         MsgBox(My.Resources.NoArchivoSeries, MsgBoxStyle.Critical, My.Resources.msgAtencion)
                         LectCorrecta = False

@@ -33,4 +33,15 @@ Public Class ControlDatosLibTests
         Assert.Equal(New Date(2002, 9, 1), CType(lector.DameLeyendaX(3), Date())(23))
     End Sub
 
+    <Fact>
+    Public Sub LeeLaTablaDeValoresEnLaCarpetaDelResultado()
+        ' SERIESTABLA names B_valores.txt, beside the result file and not in the working folder.
+        Dim lector As New ControlDatosLib
+        lector.RutaArchivResult(0) = Path.Combine(Datos, "B_diaria.txt")
+
+        Assert.True(lector.LecturaCorrecta)
+        Assert.Equal(60, lector(0).Length)
+        Assert.Equal("3.95", lector(1)(59))
+    End Sub
+
 End Class
