@@ -32,8 +32,9 @@ Public Class Charter_Analisis
             CB_Fexas.Items.Add(LectorDatos.DameTitulosAcumula(n))
         Next
         ' Setting these indexes raises SelectedIndexChanged, so FromSIMGES and FromGESCAL must
-        ' already be set. A file of code 0 has no period to group by.
+        ' already be set. A file of code 0 has no period to group by, so the module is disabled.
         If I > 0 Then CB_Fexas.SelectedIndex = 0
+        Enabled = I > 0
         CB_Agrupac.SelectedIndex = 0
 
         If FromSIMGES Then GB_SIMGES.Visible = True

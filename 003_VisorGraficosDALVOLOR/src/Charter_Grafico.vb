@@ -466,10 +466,11 @@ Public Class Charter_Grafico
     Public Sub CrearNuevoGraf(ByVal aTipoG As Integer, ByVal Agrupacion As Integer, Optional ByVal mesIni As Integer = 0)
 
         Dim LeyendaAcum As String = ""
+        ' A file of code 0 has no period titles; the table of values still rebuilds its series.
         If Agrupacion = 0 Then
-            LeyendaAcum = TituloParentForm & "- Series acumuladas por " & LectorDatos.DameTitulosAcumula(aTipoG)
+            LeyendaAcum = TituloParentForm & "- Series acumuladas por " & LectorDatos.DameTitulosAcumula.ElementAtOrDefault(aTipoG)
         ElseIf Agrupacion = 1 Then
-            LeyendaAcum = TituloParentForm & "- " & LectorDatos.DameTitulosAcumula(aTipoG) & " promedio"
+            LeyendaAcum = TituloParentForm & "- " & LectorDatos.DameTitulosAcumula.ElementAtOrDefault(aTipoG) & " promedio"
         Else
             LeyendaAcum = TituloParentForm
         End If
@@ -859,7 +860,10 @@ Terminar:
         AjustarDisenyo(TipoDeSerie)
 
         ' Fixes the X range to the first and last points of series 0, which assumes that series 0
-        ' has points and that they are in X order. Text X values, all 0, have no range to fix.
+        ' has points and that they are in X order. Text X values, all 0, have no range to fix and
+        ' return it to automatic, which a previous grouping may have fixed.
+        Chart1.ChartAreas.Item(0).AxisX.Minimum = Double.NaN
+        Chart1.ChartAreas.Item(0).AxisX.Maximum = Double.NaN
         If Chart1.Series(0).Points(0).XValue < Chart1.Series(0).Points(Chart1.Series(0).Points.Count() - 1).XValue Then
             Chart1.ChartAreas.Item(0).AxisX.Minimum = Chart1.Series(0).Points(0).XValue
             Chart1.ChartAreas.Item(0).AxisX.Maximum = Chart1.Series(0).Points(Chart1.Series(0).Points.Count() - 1).XValue

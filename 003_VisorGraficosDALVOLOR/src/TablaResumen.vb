@@ -31,12 +31,16 @@ Public Class TablaResumen
         Dim Filas As New Dictionary(Of String, DataRow)
         For Each Serie As Series In GrafPrincipal.Chart1.Series
             Dim Columna As DataColumn = Tabla.Columns.Add(Serie.Name, GetType(Double))
+            ' An X repeated within a series, as code 0's "Valor Promedio", takes a row each time.
+            Dim Veces As New Dictionary(Of String, Integer)
             For Each Punto As DataPoint In Serie.Points
                 Dim X As String = TextoX(Serie, Punto)
-                If Not Filas.ContainsKey(X) Then
-                    Filas(X) = Tabla.Rows.Add(X)
+                Veces(X) = If(Veces.ContainsKey(X), Veces(X) + 1, 0)
+                Dim Clave As String = X & vbTab & Veces(X)
+                If Not Filas.ContainsKey(Clave) Then
+                    Filas(Clave) = Tabla.Rows.Add(X)
                 End If
-                Filas(X)(Columna) = Punto.YValues(0)
+                Filas(Clave)(Columna) = Punto.YValues(0)
             Next
         Next
         DGV_Tabla.DataSource = Tabla

@@ -54,7 +54,7 @@ Public Class Chart
         Dim resumen As New Text.StringBuilder(BackColor.ToArgb() & "|")
         For Each s As Series In Series
             resumen.Append(String.Join(",", s.Name, s.ChartType, ColorDe(s).ToArgb(), s.MarkerStyle, s.MarkerBorderColor.ToArgb(), s.BorderDashStyle, s.BorderWidth, s.YAxisType, s.Enabled, s.IsVisibleInLegend, s.Points.Count, "|"))
-            If s.Points.Count > 0 Then resumen.Append(String.Join(",", PosicionX(s, 0), s.Points(0).YValues(0), PosicionX(s, s.Points.Count - 1), s.Points(s.Points.Count - 1).YValues(0), "|"))
+            If s.Points.Count > 0 Then resumen.Append(String.Join(",", PosicionX(s, 0), s.Points(0).AxisLabel, s.Points(0).YValues(0), PosicionX(s, s.Points.Count - 1), s.Points(s.Points.Count - 1).YValues(0), "|"))
         Next
         For Each t As Title In Titles
             resumen.Append(t.Text & "|")
@@ -659,8 +659,12 @@ End Class
 Public Class PrintingManager
     Friend Chart As Chart
 
+    ''' <summary>
+    ''' With no printer installed there is nothing to print on, and no dialog is offered.
+    ''' </summary>
     Public Sub Print(ByVal showPrintDialog As Boolean)
         Using documento As New Drawing.Printing.PrintDocument
+            If Not documento.PrinterSettings.IsValid Then Exit Sub
             AddHandler documento.PrintPage, Sub(s, e) Chart.Dibujar(e.Graphics, e.MarginBounds)
             If showPrintDialog Then
                 Using dialogo As New PrintDialog With {.Document = documento}

@@ -158,7 +158,7 @@ Public Class DataPointCollection
         If TypeOf xValue Is Date Then
             punto.XValue = CDate(xValue).ToOADate()
             If Serie IsNot Nothing AndAlso Serie.XValueType = ChartValueType.Auto Then Serie.XValueType = ChartValueType.DateTime
-        ElseIf TypeOf xValue Is String AndAlso Not IsNumeric(xValue) Then
+        ElseIf TypeOf xValue Is String Then
             punto.AxisLabel = xValue
         Else
             punto.XValue = Convert.ToDouble(xValue)

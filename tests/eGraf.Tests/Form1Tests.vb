@@ -60,6 +60,39 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub ElPromedioTrasUnaSumaDevuelveElEjeXAutomatico()
+        Dim ventana As Form1 = Abre(Path.Combine(DatosGestor, "A_mensual.txt"))
+        ventana.Add.BT_Anyadir.PerformClick()
+        ventana.TB_Menus.SelectedTab = ventana.TP_Analysis
+        ventana.Analisis.CB_Fexas.SelectedItem = "Año"
+        ventana.Analisis.CB_Agrupac.SelectedIndex = 0
+        ventana.Analisis.BT_Mostrar.PerformClick()
+        ventana.Analisis.CB_Agrupac.SelectedIndex = 1
+        ventana.Analisis.BT_Mostrar.PerformClick()
+
+        ' The "Año Promedio" point, first by position, sets the X range instead of the years that
+        ' the sums fixed.
+        Dim eje As Axis = ventana.Grafico.Chart1.ChartAreas(0).AxisX
+        Assert.Equal("Año Promedio", ventana.Grafico.Chart1.Series(0).Points.Single().AxisLabel)
+        Assert.Equal({1.0, 1.0}, {eje.Minimum, eje.Maximum})
+    End Sub
+
+    <Fact>
+    Public Sub TablaDeValoresDeUnArchivoDeCodigoCero()
+        Dim ventana As Form1 = Abre(Path.Combine(Datos, "G_cero.txt"))
+        ventana.Add.BT_Anyadir.PerformClick()
+        ventana.Grafico.BT_Table.PerformClick()
+        Application.DoEvents()
+
+        ' No period to group by; the table keeps all ten values under the same X label.
+        Dim formulario As Form = Application.OpenForms.Cast(Of Form).Single(Function(f) f.Text = "Tabla de valores")
+        Dim tabla As DataTable = DirectCast(formulario.Controls.OfType(Of TablaResumen).Single().DGV_Tabla.DataSource, DataTable)
+        formulario.Dispose()
+        Assert.False(ventana.Analisis.Enabled)
+        Assert.Equal({0, 1.5, 3, 4.5, 6, 7.5, 9, 10.5, 12, 13.5}, tabla.Rows.Cast(Of DataRow).Select(Function(r) CDbl(r("Serie 1"))))
+    End Sub
+
+    <Fact>
     Public Sub UnaPlantillaGuardadaRehaceElGrafico()
         Dim plantilla As String = Path.GetTempFileName()
         Dim origen As Form1 = Abre(Path.Combine(DatosGestor, "A_mensual.txt"), Path.Combine(DatosGestor, "A_obs.txt"))
