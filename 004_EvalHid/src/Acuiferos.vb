@@ -191,6 +191,10 @@ Public Class Acuiferos
 
     End Sub
 
+    Private Sub DG_Acuiferos_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles DG_Acuiferos.KeyDown
+        FuncionesEspeciales.BorraFilas(DG_Acuiferos, e, AddressOf DG_Acuiferos_UserDeletingRow, AddressOf DG_Acuiferos_UserDeletedRow)
+    End Sub
+
     Private Sub DG_Acuiferos_UserAddedRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowEventArgs) Handles DG_Acuiferos.UserAddedRow
     End Sub
 

@@ -300,6 +300,9 @@ Partial Public Class Form1
         ActualizaTablaCuencas()
 
     End Sub
+    Private Sub DG_Cuencas_KeyDown(sender As Object, e As KeyEventArgs) Handles DG_Cuencas.KeyDown
+        FuncionesEspeciales.BorraFilas(DG_Cuencas, e, AddressOf DG_Cuencas_UserDeletingRow, AddressOf DG_Cuencas_UserDeletedRow)
+    End Sub
     Private Sub DG_Cuencas_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles DG_Cuencas.CellDoubleClick
 
 

@@ -37,4 +37,23 @@ Friend Class FuncionesEspeciales
         Catch ex As Exception
         End Try
     End Function
+
+    ''' <summary>
+    ''' Mono's grid deletes the selected rows on the Delete key with no UserDeletingRow nor
+    ''' UserDeletedRow, whatever its KeyDown handlers answer. The grid's KeyDown runs them here for
+    ''' each selected row, as the key does on other runtimes, and leaves it no row to delete.
+    ''' </summary>
+    Public Shared Sub BorraFilas(ByVal grid As DataGridView, ByVal e As KeyEventArgs, ByVal borrando As DataGridViewRowCancelEventHandler, ByVal borrada As DataGridViewRowEventHandler)
+        If e.KeyCode <> Keys.Delete Then Exit Sub
+        For Each fila As DataGridViewRow In grid.SelectedRows.Cast(Of DataGridViewRow).Where(Function(f) Not f.IsNewRow).ToList()
+            Dim borrar As New DataGridViewRowCancelEventArgs(fila)
+            borrando(grid, borrar)
+            If Not borrar.Cancel Then
+                CType(fila.DataBoundItem, DataRowView).Delete()
+                borrada(grid, New DataGridViewRowEventArgs(fila))
+            End If
+        Next
+        grid.ClearSelection()
+        e.Handled = True
+    End Sub
 End Class

@@ -216,6 +216,10 @@ Public Class PT_Desag
 
     End Sub
 
+    Private Sub DG_Desagues_KeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles DG_Desagues.KeyDown
+        FuncionesEspeciales.BorraFilas(DG_Desagues, e, AddressOf DG_Desagues_UserDeletingRow, AddressOf DG_Desagues_UserDeletedRow)
+    End Sub
+
     Private Sub DG_Desagues_UserAddedRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowEventArgs) Handles DG_Desagues.UserAddedRow
 
     End Sub
