@@ -205,6 +205,14 @@ Partial Public Class Form1
             ' Dt_NomCuencas.Rows directly, so grid order must match table order.
             DG_Cuencas.Columns(x).SortMode = DataGridViewColumnSortMode.NotSortable
         Next
+        ' Binding again (GuardaCuencas) leaves the button column of AbrirProyecto first, and Mono's
+        ' grid fills the widths only as columns come and go, not when some are hidden: the
+        ' description goes after the name, the button last, and the grid is laid out again.
+        If DG_Cuencas.Columns.Contains("Botón") Then
+            DG_Cuencas.Columns("DESCRIPCION").DisplayIndex = DG_Cuencas.Columns("NomElem").DisplayIndex + 1
+            DG_Cuencas.Columns("Botón").DisplayIndex = DG_Cuencas.Columns.Count - 1
+        End If
+        DG_Cuencas.PerformLayout()
     End Sub
 
     Public Sub UpdateDGs()
