@@ -117,6 +117,7 @@ Public Class GisTests
             info.DameGIS = mapa.Gis1.Map1
             info.Show()
             info.CB_Layers.SelectedIndex = 0
+            Assert.True(info.Button1.Bottom <= info.ClientSize.Height)
             info.CB_Codigo.SelectedItem = "NOMBRE"
             Assert.Equal(1, d.Mostrados)
             Assert.Equal("ID_EvalHid", CStr(info.CB_Codigo.SelectedItem))
