@@ -511,15 +511,15 @@ Partial Public Class Form1
         AddHandler Application.Idle, AddressOf GuardaFilaNueva
     End Sub
     ''' <summary>
-    ''' Once the user's click or key is done: when Mono's grid has a new row under way that is no
-    ''' longer the current row (a name typed in it was finished in CellEndEdit, or it was left with
-    ''' no name and begun again), its rows no longer follow Dt_NomCuencas, and the sub-basins are
-    ''' saved, which binds the grid again (GuardaCuencas).
+    ''' Once the user's click or key is done and no dialog holds the form: when Mono's grid has a
+    ''' new row under way that is no longer the current row (a name typed in it was finished in
+    ''' CellEndEdit, or it was left with no name and begun again), its rows no longer follow
+    ''' Dt_NomCuencas, and the sub-basins are saved, which binds the grid again (GuardaCuencas).
     ''' </summary>
     Private Sub GuardaFilaNueva(sender As Object, e As EventArgs)
-        If MouseButtons <> MouseButtons.None Then Exit Sub
+        If MouseButtons <> MouseButtons.None OrElse Not (CanFocus OrElse IsDisposed) Then Exit Sub
         RemoveHandler Application.Idle, AddressOf GuardaFilaNueva
-        If filaNuevaEnCurso Is Nothing OrElse Not filaNuevaEnCurso.GetValue(DG_Cuencas) Then Exit Sub
+        If IsDisposed OrElse filaNuevaEnCurso Is Nothing OrElse Not filaNuevaEnCurso.GetValue(DG_Cuencas) Then Exit Sub
         Dim dato As DataRowView = TryCast(DG_Cuencas.CurrentRow?.DataBoundItem, DataRowView)
         If dato Is Nothing OrElse dato.Row.RowState <> DataRowState.Detached Then GuardaCuencas()
     End Sub
