@@ -22,6 +22,8 @@ Public Class Acuiferos
         DG_Acuiferos.Columns(3).Visible = False
         DG_Acuiferos.Columns(1).HeaderText = My.Resources.HeaderNom
         DG_Acuiferos.RowHeadersWidth = 20
+        ' Mono's grid fills the widths only as columns come and go, not when some are hidden.
+        DG_Acuiferos.PerformLayout()
 
         For i As Integer = 0 To DG_Acuiferos.Columns.Count - 1
             DG_Acuiferos.Columns(i).SortMode = DataGridViewColumnSortMode.NotSortable
@@ -195,6 +197,14 @@ Public Class Acuiferos
         FuncionesEspeciales.BorraFilas(DG_Acuiferos, e, AddressOf DG_Acuiferos_UserDeletingRow, AddressOf DG_Acuiferos_UserDeletedRow)
     End Sub
 
+    Private Sub DG_Acuiferos_CellEndEdit(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles DG_Acuiferos.CellEndEdit
+        FuncionesEspeciales.TerminaFilaNueva(DG_Acuiferos, e.RowIndex, AddressOf GuardaAcuiferos)
+    End Sub
+
+    Private Sub DG_Acuiferos_CurrentCellChanged(ByVal sender As Object, ByVal e As EventArgs) Handles DG_Acuiferos.CurrentCellChanged
+        FuncionesEspeciales.GuardaFilaNueva(DG_Acuiferos, AddressOf GuardaAcuiferos)
+    End Sub
+
     Private Sub DG_Acuiferos_UserAddedRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowEventArgs) Handles DG_Acuiferos.UserAddedRow
     End Sub
 
@@ -299,6 +309,7 @@ Public Class Acuiferos
     End Function
 
     Public Sub GuardaAcuiferos()
+        FuncionesEspeciales.SueltaFilaNueva(DG_Acuiferos, Form1.Dt_Acuiferos, "Nombre_acuifero")
         Form1.Dt_Acuiferos.AcceptChanges()
         Dim NomAcuiferos As DataTable = Form1.Dt_Acuiferos
         Dim ReadQuery As String
@@ -359,6 +370,7 @@ Public Class Acuiferos
         DG_Acuiferos.Columns(2).Visible = False
         DG_Acuiferos.Columns(3).Visible = False
         DG_Acuiferos.Columns(1).HeaderText = My.Resources.HeaderNom
+        DG_Acuiferos.PerformLayout()
 
         If iguales Then
             MsgBox(My.Resources.ACuifDupli)

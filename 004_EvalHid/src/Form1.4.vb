@@ -463,14 +463,7 @@ Partial Public Class Form1
     End Sub
     Private Sub DG_Cuencas_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles DG_Cuencas.CellEndEdit
         Try
-            ' Mono's grid keeps a name typed in its new row in an unfinished row of the table's view,
-            ' which it drops when it ends that row itself, or shows twice once it is finished: the
-            ' row is finished here, and saved once the grid is done with the key (GuardaFilaNueva).
-            Dim dato As DataRowView = TryCast(DG_Cuencas.Rows(e.RowIndex).DataBoundItem, DataRowView)
-            If dato IsNot Nothing AndAlso dato.Row.RowState = DataRowState.Detached Then
-                dato.EndEdit()
-                AddHandler Application.Idle, AddressOf GuardaFilaNueva
-            End If
+            FuncionesEspeciales.TerminaFilaNueva(DG_Cuencas, e.RowIndex, AddressOf GuardaCuencas)
             ' If the next row is not the placeholder, this is an existing row. An empty name or a
             ' name over 50 characters is reverted to the value saved in CellBeginEdit. On the last
             ' row before the placeholder, an empty name removes the row instead.
@@ -508,20 +501,7 @@ Partial Public Class Form1
         End Try
     End Sub
     Private Sub DG_Cuencas_CurrentCellChanged(sender As Object, e As EventArgs) Handles DG_Cuencas.CurrentCellChanged
-        AddHandler Application.Idle, AddressOf GuardaFilaNueva
-    End Sub
-    ''' <summary>
-    ''' Once the user's click or key is done and no dialog holds the form: when Mono's grid has a
-    ''' new row under way that is no longer the current row (a name typed in it was finished in
-    ''' CellEndEdit, or it was left with no name and begun again), its rows no longer follow
-    ''' Dt_NomCuencas, and the sub-basins are saved, which binds the grid again (GuardaCuencas).
-    ''' </summary>
-    Private Sub GuardaFilaNueva(sender As Object, e As EventArgs)
-        If MouseButtons <> MouseButtons.None OrElse Not (CanFocus OrElse IsDisposed) Then Exit Sub
-        RemoveHandler Application.Idle, AddressOf GuardaFilaNueva
-        If IsDisposed OrElse filaNuevaEnCurso Is Nothing OrElse Not filaNuevaEnCurso.GetValue(DG_Cuencas) Then Exit Sub
-        Dim dato As DataRowView = TryCast(DG_Cuencas.CurrentRow?.DataBoundItem, DataRowView)
-        If dato Is Nothing OrElse dato.Row.RowState <> DataRowState.Detached Then GuardaCuencas()
+        FuncionesEspeciales.GuardaFilaNueva(DG_Cuencas, AddressOf GuardaCuencas)
     End Sub
     Private Sub DG_Cuencas_CellBeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs) Handles DG_Cuencas.CellBeginEdit
         ' Keeps the name before editing so CellEndEdit can restore it. An empty cell leaves the
@@ -530,22 +510,9 @@ Partial Public Class Form1
 
     End Sub
 
-    ' Mono's grid begins a new row of the table's view as soon as its new row is entered, twice
-    ' over, and keeps it under way in a field that only its own new-row code clears (Nothing on
-    ' other runtimes).
-    Private Shared ReadOnly filaNuevaEnCurso As Reflection.FieldInfo = GetType(DataGridView).GetField("new_row_editing", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-
     Public Sub GuardaCuencas()
-        ' Meanwhile Mono's grid leaves blank rows in Dt_NomCuencas and rows of its own: it lets go
-        ' of the table, with no new row under way, and the blank rows go before saving;
-        ' CreaDataTables binds it again below.
-        If (filaNuevaEnCurso IsNot Nothing AndAlso filaNuevaEnCurso.GetValue(DG_Cuencas)) OrElse Dt_NomCuencas.Select("NomElem IS NULL").Length > 0 Then
-            filaNuevaEnCurso?.SetValue(DG_Cuencas, False)
-            DG_Cuencas.DataSource = Nothing
-            For Each fila As DataRow In Dt_NomCuencas.Select("NomElem IS NULL")
-                fila.Delete()
-            Next
-        End If
+        ' CreaDataTables binds the grid again below.
+        FuncionesEspeciales.SueltaFilaNueva(DG_Cuencas, Dt_NomCuencas, "NomElem")
         Dt_NomCuencas.AcceptChanges()
         Dim sSQL As String = ""
         Dim avisoNombresDuplicados As Boolean = False

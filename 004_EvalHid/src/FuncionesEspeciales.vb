@@ -56,4 +56,55 @@ Friend Class FuncionesEspeciales
         grid.ClearSelection()
         e.Handled = True
     End Sub
+
+    ' Mono's grid begins a new row of the table's view as soon as its new row is entered, twice
+    ' over, and keeps it under way in a field that only its own new-row code clears (Nothing on
+    ' other runtimes).
+    Private Shared ReadOnly filaNuevaEnCurso As Reflection.FieldInfo = GetType(DataGridView).GetField("new_row_editing", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+
+    ''' <summary>
+    ''' From a grid's CellEndEdit: Mono's grid keeps a name typed in its new row in an unfinished
+    ''' row of the table's view, which it drops when it ends that row itself, or shows twice once it
+    ''' is finished: the row is finished here, and saved once the grid is done with the key.
+    ''' </summary>
+    Public Shared Sub TerminaFilaNueva(ByVal grid As DataGridView, ByVal fila As Integer, ByVal guarda As Action)
+        Dim dato As DataRowView = TryCast(grid.Rows(fila).DataBoundItem, DataRowView)
+        If dato IsNot Nothing AndAlso dato.Row.RowState = DataRowState.Detached Then
+            dato.EndEdit()
+            GuardaFilaNueva(grid, guarda)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Once the user's click or key is done and no dialog holds the form: when Mono's grid has a
+    ''' new row under way that is no longer the current row (a name typed in it was finished in
+    ''' CellEndEdit, or it was left with no name and begun again), its rows no longer follow its
+    ''' table, and guarda saves the table, which binds the grid again (SueltaFilaNueva).
+    ''' </summary>
+    Public Shared Sub GuardaFilaNueva(ByVal grid As DataGridView, ByVal guarda As Action)
+        Dim espera As EventHandler = Nothing
+        espera = Sub()
+                     If Control.MouseButtons <> MouseButtons.None OrElse Not (grid.IsDisposed OrElse grid.FindForm().CanFocus) Then Exit Sub
+                     RemoveHandler Application.Idle, espera
+                     If grid.IsDisposed OrElse filaNuevaEnCurso Is Nothing OrElse Not filaNuevaEnCurso.GetValue(grid) Then Exit Sub
+                     Dim dato As DataRowView = TryCast(grid.CurrentRow?.DataBoundItem, DataRowView)
+                     If dato Is Nothing OrElse dato.Row.RowState <> DataRowState.Detached Then guarda()
+                 End Sub
+        AddHandler Application.Idle, espera
+    End Sub
+
+    ''' <summary>
+    ''' Before a grid's table is saved: meanwhile Mono's grid leaves blank rows in the table and
+    ''' rows of its own. It lets go of the table, with no new row under way, and the rows with no
+    ''' name (columna) go; the save binds the grid again.
+    ''' </summary>
+    Public Shared Sub SueltaFilaNueva(ByVal grid As DataGridView, ByVal tabla As DataTable, ByVal columna As String)
+        If (filaNuevaEnCurso IsNot Nothing AndAlso filaNuevaEnCurso.GetValue(grid)) OrElse tabla.Select(columna & " IS NULL").Length > 0 Then
+            filaNuevaEnCurso?.SetValue(grid, False)
+            grid.DataSource = Nothing
+            For Each fila As DataRow In tabla.Select(columna & " IS NULL")
+                fila.Delete()
+            Next
+        End If
+    End Sub
 End Class

@@ -22,6 +22,8 @@ Public Class PT_Desag
         Me.DG_Desagues.Columns(3).Visible = False
         Me.DG_Desagues.Columns(1).HeaderText = My.Resources.HeaderNom
         Me.DG_Desagues.RowHeadersWidth = 20
+        ' Mono's grid fills the widths only as columns come and go, not when some are hidden.
+        Me.DG_Desagues.PerformLayout()
         Dim i As Integer
         For i = 0 To DG_Desagues.Columns.Count - 1
             DG_Desagues.Columns(i).SortMode = DataGridViewColumnSortMode.NotSortable
@@ -220,6 +222,14 @@ Public Class PT_Desag
         FuncionesEspeciales.BorraFilas(DG_Desagues, e, AddressOf DG_Desagues_UserDeletingRow, AddressOf DG_Desagues_UserDeletedRow)
     End Sub
 
+    Private Sub DG_Desagues_CellEndEdit(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles DG_Desagues.CellEndEdit
+        FuncionesEspeciales.TerminaFilaNueva(DG_Desagues, e.RowIndex, AddressOf GuardaDesagues)
+    End Sub
+
+    Private Sub DG_Desagues_CurrentCellChanged(ByVal sender As Object, ByVal e As EventArgs) Handles DG_Desagues.CurrentCellChanged
+        FuncionesEspeciales.GuardaFilaNueva(DG_Desagues, AddressOf GuardaDesagues)
+    End Sub
+
     Private Sub DG_Desagues_UserAddedRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowEventArgs) Handles DG_Desagues.UserAddedRow
 
     End Sub
@@ -328,6 +338,7 @@ Public Class PT_Desag
 
         ''''''''''''''''''''''''''''''''''''
         'FUNCION PARA GUARDAR LOS DESAGUES DE LOS DRENAJES EXTERIORES.
+        FuncionesEspeciales.SueltaFilaNueva(DG_Desagues, Form1.Dt_DesAgues, "Nombre_puntos_desague")
 
         '''''''''CHEQUEA QUE LOS DESAGUES NO TENGAN EL MISMO NOMBRE
         Form1.Dt_DesAgues.AcceptChanges()
@@ -396,6 +407,7 @@ Public Class PT_Desag
         Me.DG_Desagues.Columns(2).Visible = False
         Me.DG_Desagues.Columns(3).Visible = False
         Me.DG_Desagues.Columns(1).HeaderText = My.Resources.HeaderNom
+        Me.DG_Desagues.PerformLayout()
 
         If ha_camb Then
             MsgBox(My.Resources.DesagDupli)

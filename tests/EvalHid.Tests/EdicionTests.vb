@@ -173,6 +173,20 @@ Public Class EdicionTests
     End Sub
 
     <Fact>
+    Sub UnNombreEscritoEnLaFilaNuevaDeAcuiferosSeGuardaAlCerrar()
+        Using a As New Acuiferos
+            a.Show()
+            a.DG_Acuiferos.CurrentCell = a.DG_Acuiferos.Rows(a.DG_Acuiferos.NewRowIndex).Cells("Nombre_acuifero")
+            a.DG_Acuiferos.BeginEdit(True)
+            a.DG_Acuiferos.EditingControl.Text = "Norte"
+            a.DG_Acuiferos.EndEdit()
+            a.Close()
+        End Using
+        Assert.Equal("Norte", Consulta("SELECT Nombre_acuifero FROM APO_ACUIFEROS").Rows.Cast(Of DataRow).Single()(0))
+        Assert.Empty(dialogos.Textos)
+    End Sub
+
+    <Fact>
     Sub FormEscenarioDevuelveElEscenarioElegidoONingunoSiSeCancela()
         Using fe As New FormEscenario
             fe.CB_Escenario.Items.AddRange({"Base", "Futuro"})
