@@ -41,11 +41,19 @@ Friend Class FuncionesEspeciales
     ''' <summary>
     ''' Mono's grid deletes the selected rows on the Delete key with no UserDeletingRow nor
     ''' UserDeletedRow, whatever its KeyDown handlers answer. The grid's KeyDown runs them here for
-    ''' each selected row, as the key does on other runtimes, and leaves it no row to delete.
+    ''' each selected row, as the key does on other runtimes, and leaves it no row to delete. When
+    ''' the last row goes with the current cell in it, Mono's grid moves that cell onto its new row
+    ''' and then replaces the row, keeping a cell that binding the grid again trips over: the grid
+    ''' lets go of its current cell first, and the rows stay selected.
     ''' </summary>
     Public Shared Sub BorraFilas(ByVal grid As DataGridView, ByVal e As KeyEventArgs, ByVal borrando As DataGridViewRowCancelEventHandler, ByVal borrada As DataGridViewRowEventHandler)
         If e.KeyCode <> Keys.Delete Then Exit Sub
-        For Each fila As DataGridViewRow In grid.SelectedRows.Cast(Of DataGridViewRow).Where(Function(f) Not f.IsNewRow).ToList()
+        Dim filas As List(Of DataGridViewRow) = grid.SelectedRows.Cast(Of DataGridViewRow).Where(Function(f) Not f.IsNewRow).ToList()
+        If filas.Contains(grid.CurrentRow) Then
+            grid.CurrentCell = Nothing
+            filas.ForEach(Sub(f) f.Selected = True)
+        End If
+        For Each fila As DataGridViewRow In filas
             Dim borrar As New DataGridViewRowCancelEventArgs(fila)
             borrando(grid, borrar)
             If Not borrar.Cancel Then

@@ -187,6 +187,20 @@ Public Class EdicionTests
     End Sub
 
     <Fact>
+    Sub SuprimirElUltimoDesagueConLaCeldaActualEnElLoBorra()
+        f.mcBDA.InserSQL("INSERT INTO APO_PUNTOS_DESAGUE (Cod_puntos_desague, Nombre_puntos_desague) VALUES (1, 'A'), (2, 'B')")
+        f.Dt_DesAgues = Consulta("SELECT * FROM APO_PUNTOS_DESAGUE")
+        Using d As New PT_Desag
+            d.Show()
+            d.DG_Desagues.CurrentCell = d.DG_Desagues.Rows(1).Cells("Nombre_puntos_desague")
+            d.DG_Desagues.Rows(1).Selected = True
+            GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(d.DG_Desagues, {New KeyEventArgs(Keys.Delete)})
+            d.Close()
+        End Using
+        Assert.Equal("A", Consulta("SELECT Nombre_puntos_desague FROM APO_PUNTOS_DESAGUE").Rows.Cast(Of DataRow).Single()(0))
+    End Sub
+
+    <Fact>
     Sub FormEscenarioDevuelveElEscenarioElegidoONingunoSiSeCancela()
         Using fe As New FormEscenario
             fe.CB_Escenario.Items.AddRange({"Base", "Futuro"})
