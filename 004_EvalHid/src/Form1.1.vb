@@ -78,7 +78,7 @@ Partial Public Class Form1
         LB_Cargando.Visible = False
     End Sub
 
-    Private Function RutaProyecto(ByVal ruta As String) As String
+    Friend Function RutaProyecto(ByVal ruta As String) As String
         'Una RUTA es un nombre de archivo de la carpeta del proyecto o una ruta absoluta
         If ruta = "" OrElse Path.IsPathRooted(ruta) Then
             Return ruta

@@ -18,8 +18,7 @@ Public Class ResumenSub
 
         'Series de precipitación, ETP y temperatura del proyecto
         For tipo As Integer = 0 To 2
-            Dim ruta As String = dtArchivos.Rows(tipo + 3).Item("RUTA").ToString
-            If ruta <> "" Then ruta = IO.Path.Combine(Form1.rutadirectorio, ruta)
+            Dim ruta As String = Form1.RutaProyecto(dtArchivos.Rows(tipo + 3).Item("RUTA").ToString)
             If IO.File.Exists(ruta) Then series(tipo) = LeeSeries(ruta, titulos(tipo))
         Next
 
