@@ -327,6 +327,10 @@ internal partial class Module1
             case 4:
                 fixed (Modelo_gr2m* m = &c.Gr2m)
                 {
+                    // ETR is the store after rain less the store after evaporation, by Gr2m_Temp's formulas.
+                    double rainTanh = tanh(liquid / m->X1), evapTanh = tanh(e / m->X1);
+                    double afterRain = (rainTanh * m->X1 + m->S) / (m->S * rainTanh / m->X1 + 1.0);
+                    etr = afterRain - (1.0 - evapTanh) * afterRain / ((1.0 - afterRain / m->X1) * evapTanh + 1.0);
                     Gr2m_Temp(liquid, e, &m->S, &m->R, m->X1, m->X5, &total);
                 }
                 surface = total;

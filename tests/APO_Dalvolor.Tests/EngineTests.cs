@@ -63,6 +63,18 @@ public class EngineTests
         Assert.Equal(new[] { 5, 2.7425, 2.7425, 1.27425, 11.46825, 115 }, new[] { etr, ii, esup, esub, vacu, v3 }.Select(x => Math.Round(x, 6)));
     }
 
+    [Fact]
+    public void Paso_GivesAGr2mBasinItsEvapotranspiration()
+    {
+        // P 80, E 60, S 100, X1 300: after rain (300·tanh(80/300) + 100)/(1 + 100·tanh(80/300)/300)
+        // = 163.9212; after evaporation (1 - tanh(0.2))·163.9212/(1 + (1 - 163.9212/300)·tanh(0.2))
+        // = 120.7561; ETR is the difference.
+        Cuenca c = new Cuenca();
+        c.Datos.TIPO_MODELO_CUENCA = 4;
+        c.Gr2m = new Modelo_gr2m { S = 100, R = 20, X1 = 300, X5 = 1 };
+        Assert.Equal(43.1651, Math.Round(Module1.Paso(c, 80, 60, 0)[4], 4));
+    }
+
     [Theory]
     [InlineData(1, "100 0.5 20 0.1", "150 0", 0, "", "", 303)]
     [InlineData(1, "100 0.5 20 0.1", "50", 0, "", "", 1)]
