@@ -1158,14 +1158,14 @@ Terminar:
     Private Sub BT_Refresh_Click(sender As System.Object, e As System.EventArgs) Handles BT_Refresh.Click
 
         Me.ParentForm.Enabled = False
-        GuardaTemp(IO.Path.Combine(IO.Path.GetDirectoryName(Arch1), "TempRefresh.gat"))
+        GuardaTemp(IO.Path.GetDirectoryName(Arch1) & IO.Path.DirectorySeparatorChar & "TempRefresh.gat")
 
         ' Set only for the duration of the reload.
         LectorDatos.refrescar = True
 
         Try
 
-            If CargaTemp(IO.Path.Combine(IO.Path.GetDirectoryName(Arch1), "TempRefresh.gat")) Then
+            If CargaTemp(IO.Path.GetDirectoryName(Arch1) & IO.Path.DirectorySeparatorChar & "TempRefresh.gat") Then
                 ModuleEdicion.Charter_Edicion_Load()
                 ModuleAdd.Charter_Add_Load()
                 ModuleObservados.Charter_Observados_Load()
@@ -1181,7 +1181,7 @@ Terminar:
         End Try
 
         Try
-            IO.File.Delete(IO.Path.Combine(IO.Path.GetDirectoryName(Arch1), "TempRefresh.gat"))
+            IO.File.Delete(IO.Path.GetDirectoryName(Arch1) & IO.Path.DirectorySeparatorChar & "TempRefresh.gat")
         Catch ex As Exception
 
         End Try
@@ -2203,7 +2203,7 @@ Terminar:
         copiardata = copiardata & "Fechas" & vbTab & result.Series.Name.ToString
         copiardata = copiardata & vbCrLf
 
-        For i = 0 To datos.Tables(0).Rows.Count - 1
+        For i = 0 To datos.Tables(Chart1.Series.IndexOf(result.Series.Name.ToString)).Rows.Count - 1
             copiardata = copiardata & datos.Tables(Chart1.Series.IndexOf(result.Series.Name.ToString)).Rows(i).Item(0).ToString() & vbTab & datos.Tables(Chart1.Series.IndexOf(result.Series.Name.ToString)).Rows(i).Item(1).ToString()
             copiardata = copiardata & vbCrLf
         Next

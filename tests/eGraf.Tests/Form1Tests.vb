@@ -45,6 +45,37 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
+    Public Sub CopiarDatosDeUnaSerieMasCortaQueLaPrimera()
+        Dim ventana As Form1 = Abre(Path.Combine(DatosGestor, "A_mensual.txt"), Path.Combine(Datos, "A_obs_12.txt"))
+        ventana.Add.BT_Anyadir.PerformClick()
+        ventana.TB_Menus.SelectedTab = ventana.TP_Observed
+        ventana.Observados.BT_Anyadir.PerformClick()
+
+        ' The pointer rests on the 12-month observed series, as before its legend menu opens.
+        Dim grafico As Chart = ventana.Grafico.Chart1
+        grafico.Refresh()
+        Dim punto As Point = (From x In Enumerable.Range(0, grafico.Width), y In Enumerable.Range(0, grafico.Height) Where grafico.HitTest(x, y).Series Is grafico.Series(1) Select New Point(x, y)).First()
+        GetType(Control).GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grafico, {New MouseEventArgs(MouseButtons.None, 0, punto.X, punto.Y, 0)})
+        ventana.Grafico.CopiarToolStripMenuItem.PerformClick()
+
+        Dim lineas As String() = Clipboard.GetText().Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
+        Assert.Equal(13, lineas.Length)
+        Assert.EndsWith(vbTab & "6.774", lineas(12))
+    End Sub
+
+    <Fact>
+    Public Sub ActualizarSinArchivoSigueAdelante()
+        Dim ventana As Form1 = Abre("")
+        ventana.Grafico.BT_Refresh.PerformClick()
+
+        ' With no file behind the chart the reload fails in its own Try, and the window is usable. The
+        ' temp file, saved at the root, stays, as in the first commit: loading it emptied Arch1, so
+        ' the delete's path can't be formed.
+        Assert.True(ventana.Enabled)
+        File.Delete(Path.DirectorySeparatorChar & "TempRefresh.gat")
+    End Sub
+
+    <Fact>
     Public Sub AgrupaPorAnyoSumandoHastaElUltimoMesSuelto()
         Dim ventana As Form1 = Abre(Path.Combine(Datos, "I_ultimo_mes.txt"))
         ventana.Add.BT_Anyadir.PerformClick()
