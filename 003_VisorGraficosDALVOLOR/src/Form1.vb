@@ -49,6 +49,8 @@ Public Class Form1
             If Comandos.DameValor("RUTAESCENARIO") <> "False" Then LectorDatos.rutaEscenario = Comandos.DameValor("RUTAESCENARIO")
             If Comandos.DameValor("RUTABDAQT") <> "False" Then LectorDatos.rutaBDAQT = Comandos.DameValor("RUTABDAQT")
             If IsNumeric(Comandos.DameValor("CODESCENARIO")) Then LectorDatos.CodEscenario = Comandos.DameValor("CODESCENARIO")
+            ' It may also name an element to chart at once: its type, and its code or -1 to find it by name.
+            If IsNumeric(Comandos.DameValor("TIPOELEMENTO")) And IsNumeric(Comandos.DameValor("CODELEMENTO")) Then Add.FromAquatool(Comandos.DameValor("TIPOELEMENTO"), Comandos.DameValor("NOMBREELEMENTO"), Comandos.DameValor("CODELEMENTO"), Comandos.DameValor("MODELO")) = True
         End If
         If Arch1 = "" Or Arch1 = "False" Then
             Grafico.DeshabilitarModulos()

@@ -9,9 +9,9 @@ Public Class Form1Tests
     Private Shared ReadOnly DatosGestor As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "tests", "GestorDeDatos.Tests", "Datos")
     Private ReadOnly Ventanas As New List(Of Form1)
 
-    Private Function Abre(ByVal archivo As String, Optional ByVal archivo2 As String = "") As Form1
+    Private Function Abre(ByVal archivo As String, Optional ByVal archivo2 As String = "", Optional ByVal etiquetas As String = "") As Form1
         Dim ventana As New Form1
-        ventana.Comando = "<egraf><CODIGOPROGRAMA>9</CODIGOPROGRAMA><ARCHIVO>" & archivo & "</ARCHIVO><ARCHIVO2>" & archivo2 & "</ARCHIVO2></egraf>"
+        ventana.Comando = "<egraf><CODIGOPROGRAMA>9</CODIGOPROGRAMA><ARCHIVO>" & archivo & "</ARCHIVO><ARCHIVO2>" & archivo2 & "</ARCHIVO2>" & etiquetas & "</egraf>"
         ventana.Show()
         Application.DoEvents()
         Ventanas.Add(ventana)
@@ -73,6 +73,16 @@ Public Class Form1Tests
         ' the delete's path can't be formed.
         Assert.True(ventana.Enabled)
         File.Delete(Path.DirectorySeparatorChar & "TempRefresh.gat")
+    End Sub
+
+    <Fact>
+    Public Sub ElElementoQuePideElModeloSeDibujaAlAbrir()
+        Dim ventana As Form1 = Abre(Path.Combine(Datos, "D_simges.txt"), "", "<MODELO>SIMGES</MODELO><TIPOELEMENTO>12</TIPOELEMENTO><CODELEMENTO>101</CODELEMENTO>")
+
+        ' The reservoir of code 101 and its volume, result 322.
+        Dim serie As Series = ventana.Grafico.Chart1.Series.Single()
+        Assert.Equal("Embalse - Embalse Norte - Volumen", serie.Name)
+        Assert.Equal(20.0, serie.Points(0).YValues(0))
     End Sub
 
     <Fact>
