@@ -30,11 +30,13 @@ Partial Public Class Form1
                 If datos = Nothing Then
                     datos = archivolink.ReadLine()
                 End If
-                ' After the first series row, every further line is taken as a series row without
-                ' looking at its text.
+                ' After the first series row, every further line is taken as a series row, up to
+                ' the closing </SERIES>.
                 If hayseries = False Then
                     datos = datos.Trim 'obteniendo la línea correspondiente a las columnas
                     titulo = datos
+                ElseIf datos.Trim = "</SERIES>" Then
+                    Exit While
                 Else
                     titulo = "<SERIES>"
                 End If

@@ -17,6 +17,18 @@ Public Class LecturaDetalladaTests
     End Sub
 
     <Fact>
+    Sub ElCierreDeLasSeriesNoEsUnaFecha()
+        Dim ruta As String = Path.GetTempFileName()
+        File.WriteAllText(ruta, Proyecto.Precipitacion & vbCrLf & "</SERIES>" & vbCrLf)
+        Using f As New Form1, d As New Dialogos()
+            f.LecturaDetallada(ruta, 1)
+            Assert.Equal({"10 1940", "11 1940", "12 1940"}, f.CB_FechIni.Items.Cast(Of String))
+            Assert.Equal(3, f.CB_FechFin.Items.Count)
+        End Using
+        File.Delete(ruta)
+    End Sub
+
+    <Fact>
     Sub UnArchivoSinSeccionSeRechazaConAviso()
         Dim ruta As String = Path.GetTempFileName()
         File.WriteAllText(ruta, Proyecto.Precipitacion.Replace("<CONFIGTABLA>" & vbCrLf & "4" & vbCrLf, ""))
