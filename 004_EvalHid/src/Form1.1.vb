@@ -87,7 +87,7 @@ Partial Public Class Form1
     End Function
 
     Friend Function PideArchivoSeries(ByVal tipo As Integer) As String
-        'Pide el archivo de series del tipo indicado (1=precipitación; 2=ETP; 3=temperatura) y guarda su RUTA en el proyecto
+        'Pide el archivo de series del tipo indicado (1=precipitación; 2=ETP; 3=temperatura) y, si es correcto, guarda su RUTA en el proyecto
         Dim ofd As New OpenFileDialog
         Dim ruta As String
         Select Case tipo
@@ -102,6 +102,13 @@ Partial Public Class Form1
             Return ""
         End If
         ruta = ofd.FileName
+        'Un archivo mal formado se rechaza con su aviso y no se guarda: se lee antes en un formulario aparte
+        Dim prueba As New Form1
+        prueba.LecturaDetallada(ruta, tipo)
+        prueba.Dispose()
+        If prueba.ArchIncorr Then
+            Return ""
+        End If
 
         'Fuera de la carpeta del proyecto se guarda la ruta absoluta, salvo que se copie en ella
         Dim rutaGuardada As String = ruta

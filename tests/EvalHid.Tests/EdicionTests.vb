@@ -230,6 +230,18 @@ Public Class EdicionTests
     End Sub
 
     <Fact>
+    Sub UnArchivoDeSeriesRechazadoNoSeGuardaEnElProyecto()
+        dialogos.Archivo = Path.Combine(carpeta, "mal.txt")
+        File.WriteAllText(dialogos.Archivo, "1940 10 12.5")
+        Using t As New Tools
+            t.Show()
+            t.BT_Precip.PerformClick()
+        End Using
+        Assert.Equal({Global.EvalHid.My.Resources.ErrorPrec}, dialogos.Textos)
+        Assert.Equal("", Consulta("SELECT RUTA FROM APO_ARCHIVOS_SIMULACION WHERE CodArchivo = 3").Rows(0)(0).ToString)
+    End Sub
+
+    <Fact>
     Sub UnaSubcuencaSinModeloNoPideColumnasDePrecipitacionNiETP()
         AnyadeCuencas("A", "B")
         f.mcBDA.InserSQL("UPDATE APO_CUENCAS SET TIPO_MODELO_CUENCA = 1, COL_PRECIP = 1, COL_EVAPO = 1 WHERE CODIGO_CUENCA = 1")
