@@ -22,6 +22,10 @@ Partial Public Class Form1
             mcBDA = Nothing
             Exit Sub
         End If
+        'El escenario es el de la base de datos del modelo de cuenca (fila 10), si lo tiene, como en Acuíferos y Puntos de desagüe
+        If dtArchivos.Rows(10).Item("EXTRA").ToString <> "" Then
+            Escenario = dtArchivos.Rows(10).Item("EXTRA").ToString
+        End If
 
         'Copias de seguridad de la base de datos y de las capas: al cerrar se conservan los cambios o se restauran
         If EsNuevo = False Then

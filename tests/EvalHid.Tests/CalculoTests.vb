@@ -171,4 +171,18 @@ Public Class CalculoTests
         End Using
     End Sub
 
+    <Fact>
+    Sub ExportarNadaMasAbrirUsaElEscenarioDelProyecto()
+        Using d As New Dialogos(), f As Form1 = Proyecto.Abrir(rutaBD)
+            f.BT_Calcular.PerformClick()
+            f.Close()
+        End Using
+        Ejecuta(rutaBD, "UPDATE APO_ARCHIVOS_SIMULACION SET EXTRA = '2' WHERE CodArchivo = 10")
+        Using d As New Dialogos(), f As Form1 = Proyecto.Abrir(rutaBD)
+            f.ExportarResultadosABDToolStripMenuItem.PerformClick()
+            Assert.Equal({"2"}, Ejecuta(aqt).dtConsultaBD("SELECT DISTINCT CodEscenario FROM ResulMensualHistor", False).Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
+            f.Close()
+        End Using
+    End Sub
+
 End Class
