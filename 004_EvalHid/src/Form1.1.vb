@@ -36,6 +36,13 @@ Partial Public Class Form1
             End If
         End If
 
+        'La carpeta del proyecto va en la RUTA de la fila 0 (RUTA_ESCENARIO): E2S.config nombra en ella los archivos de resultados
+        mcBDA.AbrirBDA()
+        Dim dts As DataSet = mcBDA.dtsetConsultaBD("SELECT APO_ARCHIVOS_SIMULACION.* FROM APO_ARCHIVOS_SIMULACION WHERE APO_ARCHIVOS_SIMULACION.CodModelo = 9 ORDER BY APO_ARCHIVOS_SIMULACION.CodArchivo;", "APO_ARCHIVOS_SIMULACION")
+        dts.Tables("APO_ARCHIVOS_SIMULACION").Rows(0).Item("RUTA") = rutadirectorio
+        mcBDA.dtsetUpdateBD("SELECT APO_ARCHIVOS_SIMULACION.* FROM APO_ARCHIVOS_SIMULACION;", "APO_ARCHIVOS_SIMULACION", dts)
+        mcBDA.CerrarBDA()
+
         'Archivos de series: precipitación (tipo 1, fila 3), ETP (tipo 2, fila 4) y temperatura (tipo 3, fila 5)
         LimpiaVariables()
         CB_FechIni.Items.Clear()

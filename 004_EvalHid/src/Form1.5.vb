@@ -7,7 +7,7 @@ Partial Public Class Form1
 
     Public Sub ActualizaTablaCuencas()
 
-        If mcBDA.ActualizaTabla(Dt_NomCuencas, "Delete TAuxEscElem.* FROM TAuxEscElem WHERE (((TAuxEscElem.CodTipoElem)=200));", "CodElemento", _
+        If mcBDA.ActualizaTabla(Dt_NomCuencas, "Delete TAuxEscElem.* FROM TAuxEscElem;", "CodElemento", _
                        "INSERT INTO TAuxEscElem(CodEscenario, CodElemento, CodTipoElem,  NomElem, NumUser) VALUES (", _
                                 SCampos_NomCuencas) = False Then
             ' A failed refresh is only reported, and the cleanup deletes below still run.
@@ -270,7 +270,7 @@ Partial Public Class Form1
 
         mcBDA.AbrirBDA()
         Dim Tabla As Data.DataTable = mcBDA.dtConsultaBD("SELECT TAuxEscElem.NomElem, APO_CUENCAS.* FROM APO_CUENCAS INNER JOIN TAuxEscElem ON APO_CUENCAS.CODIGO_CUENCA = TAuxEscElem.CodElemento " _
-                                                         & "WHERE (((APO_CUENCAS.TIPO_MODELO_CUENCA)>0) AND (((APO_CUENCAS.COL_PRECIP)=0) OR ((APO_CUENCAS.COL_EVAPO)=0)));", False)
+                                                         & "WHERE (((APO_CUENCAS.TIPO_MODELO_CUENCA)>0) AND ((APO_CUENCAS.COL_PRECIP)=0) OR ((APO_CUENCAS.COL_EVAPO)=0));", False)
         mcBDA.CerrarBDA()
 
         If Tabla.Rows.Count > 0 Then

@@ -124,11 +124,12 @@ Partial Public Class Form1
 
                 'Archivo de Aportaciones EvalHid
                 dr.WriteLine("<ARCHIVOAPORTACIONESEVALHID>")
-                ' The engine writes its results in the project folder, where it runs.
                 mcBDA.AbrirBDA()
+                Resultado = mcBDA.dtConsultaBD("SELECT APO_ARCHIVOS_SIMULACION.* FROM(APO_ARCHIVOS_SIMULACION) WHERE(((APO_ARCHIVOS_SIMULACION.CodModelo) = 9) AND ((APO_ARCHIVOS_SIMULACION.ETIQUETA) = 'RUTA_ESCENARIO')) ORDER BY APO_ARCHIVOS_SIMULACION.CodArchivo;", False)
+                Dim RutaEscenario As String = Resultado.Rows(0)("RUTA").ToString
                 Resultado = mcBDA.dtConsultaBD("SELECT APO_ARCHIVOS_SIMULACION.* FROM(APO_ARCHIVOS_SIMULACION) WHERE(((APO_ARCHIVOS_SIMULACION.CodModelo) = 9) AND ((APO_ARCHIVOS_SIMULACION.ETIQUETA) = 'ARCHIVO_RES_APORTACIONES')) ORDER BY APO_ARCHIVOS_SIMULACION.CodArchivo;", False)
                 mcBDA.CerrarBDA()
-                CadRuta = "'" & IO.Path.Combine(rutadirectorio, Resultado.Rows(0)("RUTA").ToString) & "'"
+                CadRuta = "'" & RutaEscenario & "\" & Resultado.Rows(0)("RUTA").ToString & "'"
                 dr.WriteLine(CadRuta)
                 dr.WriteLine("</ARCHIVOAPORTACIONESEVALHID>")
 
@@ -137,7 +138,7 @@ Partial Public Class Form1
                 mcBDA.AbrirBDA()
                 Resultado = mcBDA.dtConsultaBD("SELECT APO_ARCHIVOS_SIMULACION.* FROM(APO_ARCHIVOS_SIMULACION) WHERE(((APO_ARCHIVOS_SIMULACION.CodModelo) = 9) AND ((APO_ARCHIVOS_SIMULACION.ETIQUETA) = 'ARCHIVO_RES_INFILTRACIONES')) ORDER BY APO_ARCHIVOS_SIMULACION.CodArchivo;", False)
                 mcBDA.CerrarBDA()
-                CadRuta = "'" & IO.Path.Combine(rutadirectorio, Resultado.Rows(0)("RUTA").ToString) & "'"
+                CadRuta = "'" & RutaEscenario & "\" & Resultado.Rows(0)("RUTA").ToString & "'"
                 dr.WriteLine(CadRuta)
                 dr.WriteLine("</ARCHIVOESCORRRENTIASUBTEVALHID>")
 

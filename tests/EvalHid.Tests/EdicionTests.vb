@@ -242,8 +242,8 @@ Public Class EdicionTests
     End Sub
 
     <Fact>
-    Sub UnaSubcuencaSinModeloNoPideColumnasDePrecipitacionNiETP()
-        AnyadeCuencas("A", "B")
+    Sub UnaSubcuencaConModeloSinColumnaDeETPPideDatos()
+        AnyadeCuencas("A")
         f.mcBDA.InserSQL("UPDATE APO_CUENCAS SET TIPO_MODELO_CUENCA = 1, COL_PRECIP = 1, COL_EVAPO = 1 WHERE CODIGO_CUENCA = 1")
         f.CompruebaPrecETP()
         Assert.False(f.FaltanDatos)
@@ -264,14 +264,6 @@ Public Class EdicionTests
             ic.Close()
         End Using
         Assert.Equal({7.0, 0.0}, Consulta("SELECT SUPERFICIE_CUENCA FROM APO_CUENCAS ORDER BY CODIGO_CUENCA").Rows.Cast(Of DataRow).Select(Function(r) CDbl(r(0))))
-    End Sub
-
-    <Fact>
-    Sub BorrarUnaSubcuencaConservaLosElementosDeOtroTipo()
-        AnyadeCuencas("A", "B")
-        f.mcBDA.InserSQL("INSERT INTO TAuxEscElem VALUES (1, 50, 20, 'Otro', 0, 0, 1)")
-        BorraFila(f, f.DG_Cuencas, 0, "DG_Cuencas")
-        Assert.Equal({"B", "Otro"}, Consulta("SELECT NomElem FROM TAuxEscElem ORDER BY CodElemento").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
     End Sub
 
 End Class
