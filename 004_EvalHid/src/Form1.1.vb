@@ -22,6 +22,10 @@ Partial Public Class Form1
             mcBDA = Nothing
             Exit Sub
         End If
+        'El escenario es el de la base de datos del modelo de cuenca (fila 10), si lo tiene, como en Acuíferos y Puntos de desagüe
+        If dtArchivos.Rows(10).Item("EXTRA").ToString <> "" Then
+            Escenario = dtArchivos.Rows(10).Item("EXTRA").ToString
+        End If
 
         'Copias de seguridad de la base de datos y de las capas: al cerrar se conservan los cambios o se restauran
         If EsNuevo = False Then
@@ -31,6 +35,13 @@ Partial Public Class Form1
                 File.Copy(ruta, ruta & ".bak", True)
             End If
         End If
+
+        'La carpeta del proyecto va en la RUTA de la fila 0 (RUTA_ESCENARIO): E2S.config nombra en ella los archivos de resultados
+        mcBDA.AbrirBDA()
+        Dim dts As DataSet = mcBDA.dtsetConsultaBD("SELECT APO_ARCHIVOS_SIMULACION.* FROM APO_ARCHIVOS_SIMULACION WHERE APO_ARCHIVOS_SIMULACION.CodModelo = 9 ORDER BY APO_ARCHIVOS_SIMULACION.CodArchivo;", "APO_ARCHIVOS_SIMULACION")
+        dts.Tables("APO_ARCHIVOS_SIMULACION").Rows(0).Item("RUTA") = rutadirectorio
+        mcBDA.dtsetUpdateBD("SELECT APO_ARCHIVOS_SIMULACION.* FROM APO_ARCHIVOS_SIMULACION;", "APO_ARCHIVOS_SIMULACION", dts)
+        mcBDA.CerrarBDA()
 
         'Archivos de series: precipitación (tipo 1, fila 3), ETP (tipo 2, fila 4) y temperatura (tipo 3, fila 5)
         LimpiaVariables()
@@ -87,7 +98,7 @@ Partial Public Class Form1
     End Function
 
     Friend Function PideArchivoSeries(ByVal tipo As Integer) As String
-        'Pide el archivo de series del tipo indicado (1=precipitación; 2=ETP; 3=temperatura) y guarda su RUTA en el proyecto
+        'Pide el archivo de series del tipo indicado (1=precipitación; 2=ETP; 3=temperatura) y, si es correcto, guarda su RUTA en el proyecto
         Dim ofd As New OpenFileDialog
         Dim ruta As String
         Select Case tipo
@@ -102,6 +113,13 @@ Partial Public Class Form1
             Return ""
         End If
         ruta = ofd.FileName
+        'Un archivo mal formado se rechaza con su aviso y no se guarda: se lee antes en un formulario aparte
+        Dim prueba As New Form1
+        prueba.LecturaDetallada(ruta, tipo)
+        prueba.Dispose()
+        If prueba.ArchIncorr Then
+            Return ""
+        End If
 
         'Fuera de la carpeta del proyecto se guarda la ruta absoluta, salvo que se copie en ella
         Dim rutaGuardada As String = ruta

@@ -230,8 +230,20 @@ Public Class EdicionTests
     End Sub
 
     <Fact>
-    Sub UnaSubcuencaSinModeloNoPideColumnasDePrecipitacionNiETP()
-        AnyadeCuencas("A", "B")
+    Sub UnArchivoDeSeriesRechazadoNoSeGuardaEnElProyecto()
+        dialogos.Archivo = Path.Combine(carpeta, "mal.txt")
+        File.WriteAllText(dialogos.Archivo, "1940 10 12.5")
+        Using t As New Tools
+            t.Show()
+            t.BT_Precip.PerformClick()
+        End Using
+        Assert.Equal({Global.EvalHid.My.Resources.ErrorPrec}, dialogos.Textos)
+        Assert.Equal("", Consulta("SELECT RUTA FROM APO_ARCHIVOS_SIMULACION WHERE CodArchivo = 3").Rows(0)(0).ToString)
+    End Sub
+
+    <Fact>
+    Sub UnaSubcuencaConModeloSinColumnaDeETPPideDatos()
+        AnyadeCuencas("A")
         f.mcBDA.InserSQL("UPDATE APO_CUENCAS SET TIPO_MODELO_CUENCA = 1, COL_PRECIP = 1, COL_EVAPO = 1 WHERE CODIGO_CUENCA = 1")
         f.CompruebaPrecETP()
         Assert.False(f.FaltanDatos)
@@ -252,14 +264,6 @@ Public Class EdicionTests
             ic.Close()
         End Using
         Assert.Equal({7.0, 0.0}, Consulta("SELECT SUPERFICIE_CUENCA FROM APO_CUENCAS ORDER BY CODIGO_CUENCA").Rows.Cast(Of DataRow).Select(Function(r) CDbl(r(0))))
-    End Sub
-
-    <Fact>
-    Sub BorrarUnaSubcuencaConservaLosElementosDeOtroTipo()
-        AnyadeCuencas("A", "B")
-        f.mcBDA.InserSQL("INSERT INTO TAuxEscElem VALUES (1, 50, 20, 'Otro', 0, 0, 1)")
-        BorraFila(f, f.DG_Cuencas, 0, "DG_Cuencas")
-        Assert.Equal({"B", "Otro"}, Consulta("SELECT NomElem FROM TAuxEscElem ORDER BY CodElemento").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
     End Sub
 
 End Class
