@@ -464,35 +464,39 @@ Partial Public Class Form1
     Private Sub DG_Cuencas_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles DG_Cuencas.CellEndEdit
         Try
             FuncionesEspeciales.TerminaFilaNueva(DG_Cuencas, e.RowIndex, AddressOf GuardaCuencas)
-            ' If the next row is not the placeholder, this is an existing row. An empty name or a
-            ' name over 50 characters is reverted to the value saved in CellBeginEdit. On the last
-            ' row before the placeholder, an empty name removes the row instead.
-            If DG_Cuencas.Rows(DG_Cuencas.CurrentRow.Index + 1).IsNewRow = False Then
+            ' Mono's grid keeps an emptied name as "" where other runtimes give DBNull.
+            If DG_Cuencas.Rows(e.RowIndex).Cells("NomElem").Value.ToString = "" Then DG_Cuencas.Rows(e.RowIndex).Cells("NomElem").Value = DBNull.Value
+            ' A row with a code is an existing sub-basin, the last one too: an empty name or a name
+            ' over 50 characters is reverted to the value saved in CellBeginEdit. On a row being
+            ' added, which has no code yet, an empty name removes the row instead. The changes are
+            ' accepted once the grid has moved on: accepting them binds Mono's grid again, and its
+            ' move to the next cell (Enter) then ends the program.
+            If Not DG_Cuencas.Rows(e.RowIndex).Cells("CodElemento").Value.GetType Is Type.GetType("System.DBNull") Then
                 If DG_Cuencas.Rows(e.RowIndex).Cells("NomElem").Value.GetType Is Type.GetType("System.DBNull") Then
                     MsgBox(My.Resources.NomNoBlanco, 0, My.Resources.atencion)
                     DG_Cuencas.Rows(e.RowIndex).Cells("NomElem").Value = nomsubcuenca
                     DG_Cuencas.Refresh()
                     'Codigo para refresccar los cambios
-                    Dt_NomCuencas.AcceptChanges()
+                    BeginInvoke(New MethodInvoker(AddressOf Dt_NomCuencas.AcceptChanges))
                 ElseIf CStr(DG_Cuencas.Rows(e.RowIndex).Cells("NomElem").Value).Length > 50 Then
                     MsgBox(My.Resources.NomNoMas50, 0, My.Resources.atencion)
                     DG_Cuencas.Rows(e.RowIndex).Cells("NomElem").Value = nomsubcuenca
                     DG_Cuencas.Refresh()
                     'Codigo para refresccar los cambios
-                    Dt_NomCuencas.AcceptChanges()
+                    BeginInvoke(New MethodInvoker(AddressOf Dt_NomCuencas.AcceptChanges))
                 End If
             Else
                 If DG_Cuencas.Rows(e.RowIndex).Cells("NomElem").Value.GetType Is Type.GetType("System.DBNull") Then
                     DG_Cuencas.Rows.RemoveAt(e.RowIndex)
                     DG_Cuencas.Refresh()
                     'Codigo para refresccar los cambios
-                    Dt_NomCuencas.AcceptChanges()
+                    BeginInvoke(New MethodInvoker(AddressOf Dt_NomCuencas.AcceptChanges))
                 ElseIf CStr(DG_Cuencas.Rows(e.RowIndex).Cells("NomElem").Value).Length > 50 Then
                     MsgBox(My.Resources.NomNoMas50, 0, My.Resources.atencion)
                     DG_Cuencas.Rows(e.RowIndex).Cells("NomElem").Value = nomsubcuenca
                     DG_Cuencas.Refresh()
                     'Codigo para refresccar los cambios
-                    Dt_NomCuencas.AcceptChanges()
+                    BeginInvoke(New MethodInvoker(AddressOf Dt_NomCuencas.AcceptChanges))
                 End If
             End If
 
