@@ -325,7 +325,9 @@ Partial Public Class Form1
             GuardaCuencas()
             GuardaFechas()
             DG_Cuencas.Rows(index).Selected = True
-            DG_Cuencas.CurrentCell = DG_Cuencas.Rows(index).Cells("NomElem")
+            If DG_Cuencas.Rows(index).IsNewRow = False Then
+                DG_Cuencas.CurrentCell = DG_Cuencas.Rows(index).Cells("NomElem")
+            End If
 
             'Si hay un formGIS abierto de un proyecto sin modificaciones posteriores al 26-06-2012
             'habría que cerrarlo y almacenar su estado en el radiofile
@@ -446,8 +448,12 @@ Partial Public Class Form1
             FormGIS.WindowState = FormWindowState.Normal
         End If
 
+        ' Here and in the other buttons the new row (that of an empty project) is not made the
+        ' current row: Mono's grid would add blank rows to Dt_NomCuencas.
         DG_Cuencas.Rows(index).Selected = True
-        DG_Cuencas.CurrentCell = DG_Cuencas.Rows(index).Cells("NomElem")
+        If DG_Cuencas.Rows(index).IsNewRow = False Then
+            DG_Cuencas.CurrentCell = DG_Cuencas.Rows(index).Cells("NomElem")
+        End If
     End Sub
     Private Sub BT_PuntDes_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_PuntDes.Click
         Dim index As Integer
@@ -473,7 +479,9 @@ Partial Public Class Form1
 
 
         DG_Cuencas.Rows(index).Selected = True
-        DG_Cuencas.CurrentCell = DG_Cuencas.Rows(index).Cells("NomElem")
+        If DG_Cuencas.Rows(index).IsNewRow = False Then
+            DG_Cuencas.CurrentCell = DG_Cuencas.Rows(index).Cells("NomElem")
+        End If
     End Sub
     Private Sub BT_Acuif_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Acuif.Click
         Dim index As Integer
@@ -497,7 +505,9 @@ Partial Public Class Form1
         Acuiferos.Show()
 
         DG_Cuencas.Rows(index).Selected = True
-        DG_Cuencas.CurrentCell = DG_Cuencas.Rows(index).Cells("NomElem")
+        If DG_Cuencas.Rows(index).IsNewRow = False Then
+            DG_Cuencas.CurrentCell = DG_Cuencas.Rows(index).Cells("NomElem")
+        End If
     End Sub
     Private Sub BT_Modelos_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Modelos.Click
         Dim index As Integer
@@ -518,7 +528,9 @@ Partial Public Class Form1
             Exit Sub
         End If
         DG_Cuencas.Rows(index).Selected = True
-        DG_Cuencas.CurrentCell = DG_Cuencas.Rows(index).Cells("NomElem")
+        If DG_Cuencas.Rows(index).IsNewRow = False Then
+            DG_Cuencas.CurrentCell = DG_Cuencas.Rows(index).Cells("NomElem")
+        End If
 
         Modelos.ShowDialog()
     End Sub
@@ -543,7 +555,9 @@ Partial Public Class Form1
         End If
 
         DG_Cuencas.Rows(index).Selected = True
-        DG_Cuencas.CurrentCell = DG_Cuencas.Rows(index).Cells("NomElem")
+        If DG_Cuencas.Rows(index).IsNewRow = False Then
+            DG_Cuencas.CurrentCell = DG_Cuencas.Rows(index).Cells("NomElem")
+        End If
 
 
         Parametros.ShowDialog()
@@ -574,7 +588,9 @@ Partial Public Class Form1
         End If
 
         DG_Cuencas.Rows(index).Selected = True
-        DG_Cuencas.CurrentCell = DG_Cuencas.Rows(index).Cells("NomElem")
+        If DG_Cuencas.Rows(index).IsNewRow = False Then
+            DG_Cuencas.CurrentCell = DG_Cuencas.Rows(index).Cells("NomElem")
+        End If
 
         ResumenSub.ShowDialog()
         ' Disposing lets the next ShowDialog build a fresh ResumenSub through its default
@@ -589,7 +605,9 @@ Partial Public Class Form1
         'Esa información se recuperará de los DataTables previa a la creación del DT_CuencasDA
 
         DG_Cuencas.Rows(index).Selected = True
-        DG_Cuencas.CurrentCell = DG_Cuencas.Rows(index).Cells("NomElem")
+        If DG_Cuencas.Rows(index).IsNewRow = False Then
+            DG_Cuencas.CurrentCell = DG_Cuencas.Rows(index).Cells("NomElem")
+        End If
     End Sub
     Private Sub BT_ResumModelos_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_ResumParam.Click
         'Permite cargar en una tabla nueva los resultados más importantes de cada modelo
@@ -615,7 +633,9 @@ Partial Public Class Form1
         End If
 
         DG_Cuencas.Rows(index).Selected = True
-        DG_Cuencas.CurrentCell = DG_Cuencas.Rows(index).Cells("NomElem")
+        If DG_Cuencas.Rows(index).IsNewRow = False Then
+            DG_Cuencas.CurrentCell = DG_Cuencas.Rows(index).Cells("NomElem")
+        End If
         ResumenParam.ShowDialog()
 
     End Sub
@@ -643,7 +663,9 @@ Partial Public Class Form1
 
         GuardaCuencas() 'Guardamos los datos de las cuencas en el DataTable correspondiente
         DG_Cuencas.Rows(index).Selected = True
-        DG_Cuencas.CurrentCell = DG_Cuencas.Rows(index).Cells("NomElem")
+        If DG_Cuencas.Rows(index).IsNewRow = False Then
+            DG_Cuencas.CurrentCell = DG_Cuencas.Rows(index).Cells("NomElem")
+        End If
 
         'Chequeamos que hay introducidas fechas a los ComboBox
         If GB_Fechas.Enabled = False Then

@@ -35,7 +35,9 @@ Partial Public Class Form1
 
 
             DG_Cuencas.Rows(fil).Selected = True
-            DG_Cuencas.CurrentCell = DG_Cuencas.Rows(fil).Cells("NomElem")
+            If DG_Cuencas.Rows(fil).IsNewRow = False Then
+                DG_Cuencas.CurrentCell = DG_Cuencas.Rows(fil).Cells("NomElem")
+            End If
 
 
             If GB_Fechas.Enabled = False Then
@@ -365,9 +367,10 @@ Partial Public Class Form1
                 ' Normally the grid has one row more than the table, the new-row placeholder. For
                 ' example, 5 table rows show as 6 grid rows. When the counts differ, the name in
                 ' the clicked row is added to the table as a new row so GuardaCuencas stores it.
+                ' A blank row of Mono's grid gives a row with no name (DBNull), which it drops.
                 If Not (DG_Cuencas.Rows.Count - 1 = Dt_NomCuencas.Rows.Count) Then
 
-                    Dim elem As String = DG_Cuencas.Rows.Item(e.RowIndex).Cells("NomElem").Value
+                    Dim elem As Object = DG_Cuencas.Rows.Item(e.RowIndex).Cells("NomElem").Value
 
                     Dt_NomCuencas.AcceptChanges()
                     Dt_NomCuencas.Rows.Add()

@@ -77,7 +77,7 @@ Public Class GisTests
     End Sub
 
     <Fact>
-    Sub NewCuencasCreaLaSubcuencaConElCodigoYElAreaDelPoligono()
+    Sub ElPrimerPoligonoDeUnProyectoVacioEsLaSubcuenca1ConSuCodigoYArea()
         Dim carpeta As String = CarpetaNueva()
         Dim shp As String = EscribeCuencas(carpeta)
         Dim principal As Form1 = EvalHid.My.MyProject.Forms.Form1
@@ -87,7 +87,7 @@ Public Class GisTests
             principal.Show()
             principal.rutaBD = Path.Combine(carpeta, "Proy.mdb")
             principal.AbrirProyecto()
-            mapa.Dame_DT = principal.Dt_NomCuencas
+            principal.BT_GIS.PerformClick()
             Dim capa As DotSpatial.Controls.MapPolygonLayer = mapa.Gis1.Map1.AddLayer(shp)
             mapa.Gis1.ColumName = "NOMBRE"
             mapa.Gis1.ColumArea = "AREA"
@@ -96,11 +96,12 @@ Public Class GisTests
             mapa.NewCuencas(CType(capa.Selection, DotSpatial.Data.IAttributeSource).GetAttributes(0, 1))
 
             principal.mcBDA.AbrirBDA()
-            Dim cuenca As DataTable = principal.mcBDA.dtConsultaBD("SELECT TAuxEscElem.NomElem, APO_CUENCAS.SUPERFICIE_CUENCA FROM APO_CUENCAS INNER JOIN TAuxEscElem ON APO_CUENCAS.CODIGO_CUENCA = TAuxEscElem.CodElemento WHERE APO_CUENCAS.COD_GIS = 8;", False)
+            Dim cuenca As DataTable = principal.mcBDA.dtConsultaBD("SELECT TAuxEscElem.NomElem, APO_CUENCAS.SUPERFICIE_CUENCA, APO_CUENCAS.CODIGO_CUENCA FROM APO_CUENCAS INNER JOIN TAuxEscElem ON APO_CUENCAS.CODIGO_CUENCA = TAuxEscElem.CodElemento WHERE APO_CUENCAS.COD_GIS = 8;", False)
             principal.mcBDA.CerrarBDA()
             Assert.Equal(1, cuenca.Rows.Count)
             Assert.Equal("Cuenca B", CStr(cuenca.Rows(0)("NomElem")))
             Assert.Equal(13.5, CDbl(cuenca.Rows(0)("SUPERFICIE_CUENCA")))
+            Assert.Equal(1, CInt(cuenca.Rows(0)("CODIGO_CUENCA")))
             Assert.Equal("Cuenca B", CStr(principal.Dt_NomCuencas.Rows(principal.Dt_NomCuencas.Rows.Count - 1)("NomElem")))
             principal.Close()
         End Using
