@@ -710,6 +710,15 @@ Public Class InfoCuencas
     End Sub
 
     ''' <summary>
+    ''' Mono's grid builds its columns again when it is first shown, after Parametros and
+    ''' ParametrosNieve have formatted them: the tab shown formats its grids again.
+    ''' </summary>
+    Private Sub TC_Cuencas_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TC_Cuencas.SelectedIndexChanged
+        If TC_Cuencas.SelectedTab Is TB_Param Then Call FormatoDG(DG_Param, DG_VE)
+        If TC_Cuencas.SelectedTab Is TB_ParamNieve Then Call FormatoDG(DG_ParamNieve, DG_VENieve)
+    End Sub
+
+    ''' <summary>
     ''' Writes every row of both tables back one UPDATE at a time, whatever its RowState, keyed by
     ''' basin, code and TIPO_MODELO.
     ''' </summary>
@@ -746,6 +755,7 @@ Public Class InfoCuencas
         Else
             MsgBox(My.Resources.ValorErroneo, MsgBoxStyle.OkOnly, My.Resources.atencion)
         End If
+        CType(sender, DataGridView).CancelEdit()
 
     End Sub
 
@@ -761,12 +771,15 @@ Public Class InfoCuencas
         Else
             MsgBox(My.Resources.ValorErroneo, MsgBoxStyle.OkOnly, My.Resources.atencion)
         End If
+        CType(sender, DataGridView).CancelEdit()
 
     End Sub
 
     ''' <summary>
     ''' Sets errorr so the next close, click or tab leave skips saving. TopMost is dropped while the
-    ''' box is shown so it is not hidden behind the form, then restored.
+    ''' box is shown so it is not hidden behind the form, then restored. The refused text is then
+    ''' dropped and the cell shows its kept value again: left in the editor, it would fail every
+    ''' later commit (a click, the next close) in turn.
     ''' </summary>
     Private Sub DataGridView_param_Edit(ByVal sender As Object, ByVal e As System.EventArgs) Handles DG_Param.DataError
         errorr = True
@@ -777,6 +790,7 @@ Public Class InfoCuencas
         Else
             MsgBox(My.Resources.ValorErroneo, MsgBoxStyle.OkOnly, My.Resources.atencion)
         End If
+        CType(sender, DataGridView).CancelEdit()
 
     End Sub
 
@@ -792,6 +806,7 @@ Public Class InfoCuencas
         Else
             MsgBox(My.Resources.ValorErroneo, MsgBoxStyle.OkOnly, My.Resources.atencion)
         End If
+        CType(sender, DataGridView).CancelEdit()
 
     End Sub
 

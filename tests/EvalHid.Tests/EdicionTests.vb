@@ -123,6 +123,31 @@ Public Class EdicionTests
     End Sub
 
     <Fact>
+    Sub LasRejillasDeParametrosMuestranSusValoresDesdeLaPrimeraVistaYRechazanUnoErroneo()
+        AnyadeCuencas("A")
+        Using m As New Modelos
+            m.AsignarModParamVD("A", 1, 0)
+        End Using
+        f.IndCuenca = 0
+        Using ic As New InfoCuencas
+            ic.Show()
+            ic.TB_Superficie.Focus()
+            ic.TC_Cuencas.SelectedTab = ic.TB_Param
+            For Each rejilla As DataGridView In {ic.DG_Param, ic.DG_VE}
+                Assert.Equal({Global.EvalHid.My.Resources.HeaderNom, Global.EvalHid.My.Resources.HeaderValor, Global.EvalHid.My.Resources.HeaderUnid, Global.EvalHid.My.Resources.HeaderDescrip}, rejilla.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).Select(Function(c) c.HeaderText))
+            Next
+            ic.DG_Param.CurrentCell = ic.DG_Param.Rows(0).Cells("VALOR_PARAMETRO")
+            ic.DG_Param.BeginEdit(True)
+            ic.DG_Param.EditingControl.Text = "abc"
+            ic.DG_Param.EndEdit()
+            Assert.Equal({Global.EvalHid.My.Resources.ValorErroneo}, dialogos.Textos)
+            Assert.False(ic.DG_Param.IsCurrentCellInEditMode)
+            Assert.Equal(150.0, CDbl(ic.DG_Param.Rows(0).Cells("VALOR_PARAMETRO").Value))
+            ic.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Sub ParametrosCopiaSusValoresPorDefecto()
         AnyadeCuencas("A")
         Using m As New Modelos
