@@ -424,7 +424,7 @@ Public Class Acuiferos
                 If Not dr2.Item("COD_AQUATOOL").GetType Is System.Type.GetType("System.DBNull") Then
                     If CodAquatool = dr2.Item("COD_AQUATOOL").ToString Then
                         MsgBox(My.Resources.PDSubtAgregado & LB_Acuif.SelectedItems(ind), vbOKOnly, My.Resources.atencion)
-                        LB_Acuif.Items.Remove(LB_Acuif.SelectedItems(ind))
+                        FuncionesEspeciales.QuitaElemento(LB_Acuif, LB_Acuif.SelectedItems(ind))
 
                         ' An element already linked by COD_AQUATOOL is only removed from the list.
                         ' No row is added for it.
@@ -439,7 +439,7 @@ Public Class Acuiferos
             Form1.Dt_Acuiferos.Rows(Form1.Dt_Acuiferos.Rows.Count - 1).Item(3) = CodAquatool
 
 
-            LB_Acuif.Items.Remove(LB_Acuif.SelectedItems(ind))
+            FuncionesEspeciales.QuitaElemento(LB_Acuif, LB_Acuif.SelectedItems(ind))
 
             codigo += 1
 

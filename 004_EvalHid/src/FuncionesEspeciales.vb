@@ -115,4 +115,20 @@ Friend Class FuncionesEspeciales
             Next
         End If
     End Sub
+
+    ''' <summary>
+    ''' Removes an item of a list walked through its selection. Mono's ListBox keeps the other
+    ''' selected indices as they were, so they then point one item further on (or past the end):
+    ''' those after the item removed are selected again one place up.
+    ''' </summary>
+    Public Shared Sub QuitaElemento(ByVal lista As ListBox, ByVal elemento As Object)
+        Dim quitado As Integer = lista.Items.IndexOf(elemento)
+        Dim seleccion As New ArrayList(lista.SelectedIndices)
+        lista.Items.RemoveAt(quitado)
+        lista.ClearSelected()
+        For Each indice As Integer In seleccion
+            If indice < quitado Then lista.SetSelected(indice, True)
+            If indice > quitado Then lista.SetSelected(indice - 1, True)
+        Next
+    End Sub
 End Class

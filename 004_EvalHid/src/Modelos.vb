@@ -255,7 +255,7 @@ Public Class Modelos
                     '
                     AsignarModParamVD(CuencaAlBuscar, ModeloElegido, tipoModelo)
                     'After selecting the ListBox1's selected items into Listbox2, Remove those selected items from listbox1 otherwise it will display both listbox1 as well as listbox2
-                    LB_Cuencas_Sin.Items.Remove(LB_Cuencas_Sin.SelectedItems(j))
+                    FuncionesEspeciales.QuitaElemento(LB_Cuencas_Sin, LB_Cuencas_Sin.SelectedItems(j))
                 End While
             End If
         End If
@@ -291,7 +291,7 @@ Public Class Modelos
                     '
                     DesAsignarModParamVD(CuencaAlBuscar, tipoModelo)
                     'After selecting the ListBox2's selected items into Listbox1, Remove those selected items from listbox2 otherwise it will display both listbox1 as well as listbox2
-                    LB_Cuencas_Con.Items.Remove(LB_Cuencas_Con.SelectedItems(j))
+                    FuncionesEspeciales.QuitaElemento(LB_Cuencas_Con, LB_Cuencas_Con.SelectedItems(j))
                 End While
             End If
         End If

@@ -463,7 +463,7 @@ Public Class PT_Desag
                     If Not row("COD_AQUATOOL").GetType() Is System.Type.GetType("System.DBNull") Then
                         If cod_elem = row("COD_AQUATOOL").ToString Then
                             MsgBox(My.Resources.PDSuperAgregado & LB_Desagues.SelectedItems(i_inf), MsgBoxStyle.OkOnly, My.Resources.atencion)
-                            LB_Desagues.Items.Remove(LB_Desagues.SelectedItems(i_inf))
+                            FuncionesEspeciales.QuitaElemento(LB_Desagues, LB_Desagues.SelectedItems(i_inf))
                             GoTo 45
                         End If
                     End If
@@ -473,7 +473,7 @@ Public Class PT_Desag
                 Form1.Dt_DesAgues.Rows(Form1.Dt_DesAgues.Rows.Count - 1)(0) = cod_de + 1
                 Form1.Dt_DesAgues.Rows(Form1.Dt_DesAgues.Rows.Count - 1)(1) = LB_Desagues.SelectedItems(i_inf)
                 Form1.Dt_DesAgues.Rows(Form1.Dt_DesAgues.Rows.Count - 1)(3) = cod_elem
-                LB_Desagues.Items.Remove(LB_Desagues.SelectedItems(i_inf))
+                FuncionesEspeciales.QuitaElemento(LB_Desagues, LB_Desagues.SelectedItems(i_inf))
                 cod_de = cod_de + 1
 45:
             Loop

@@ -109,17 +109,19 @@ Public Class EdicionTests
 
     <Fact>
     Sub ModelosAsignaElModeloConSusValoresPorDefecto()
-        AnyadeCuencas("A", "B")
+        AnyadeCuencas("A", "B", "C")
         Using m As New Modelos
             m.Show()
             m.CB_NomModel2.SelectedIndex = 0
+            m.LB_Cuencas_Sin.SetSelected(0, True)
             m.LB_Cuencas_Sin.SetSelected(1, True)
             m.BT_Right.PerformClick()
-            Assert.Equal({"B"}, m.LB_Cuencas_Con.Items.Cast(Of String))
+            Assert.Equal({"A", "B"}, m.LB_Cuencas_Con.Items.Cast(Of String))
+            Assert.Equal({"C"}, m.LB_Cuencas_Sin.Items.Cast(Of String))
         End Using
         Assert.Equal({150.0, 0.3, 100.0, 0.05}, Consulta("SELECT VALOR_PARAMETRO FROM APO_PARAMETROS WHERE CODIGO_CUENCA = 2 AND TIPO_MODELO = 0 ORDER BY CODIGO_PARAMETRO").Rows.Cast(Of DataRow).Select(Function(r) CDbl(r(0))))
         Assert.Equal(2, Consulta("SELECT * FROM APO_VAR_ESTADO WHERE CODIGO_CUENCA = 2").Rows.Count)
-        Assert.Equal(1, CInt(Consulta("SELECT TIPO_MODELO_CUENCA FROM APO_CUENCAS WHERE CODIGO_CUENCA = 2").Rows(0)(0)))
+        Assert.Equal({1, 1}, Consulta("SELECT TIPO_MODELO_CUENCA FROM APO_CUENCAS WHERE CODIGO_CUENCA < 3").Rows.Cast(Of DataRow).Select(Function(r) CInt(r(0))))
     End Sub
 
     <Fact>
