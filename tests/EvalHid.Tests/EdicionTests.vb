@@ -109,17 +109,44 @@ Public Class EdicionTests
 
     <Fact>
     Sub ModelosAsignaElModeloConSusValoresPorDefecto()
-        AnyadeCuencas("A", "B")
+        AnyadeCuencas("A", "B", "C")
         Using m As New Modelos
             m.Show()
             m.CB_NomModel2.SelectedIndex = 0
+            m.LB_Cuencas_Sin.SetSelected(0, True)
             m.LB_Cuencas_Sin.SetSelected(1, True)
             m.BT_Right.PerformClick()
-            Assert.Equal({"B"}, m.LB_Cuencas_Con.Items.Cast(Of String))
+            Assert.Equal({"A", "B"}, m.LB_Cuencas_Con.Items.Cast(Of String))
+            Assert.Equal({"C"}, m.LB_Cuencas_Sin.Items.Cast(Of String))
         End Using
         Assert.Equal({150.0, 0.3, 100.0, 0.05}, Consulta("SELECT VALOR_PARAMETRO FROM APO_PARAMETROS WHERE CODIGO_CUENCA = 2 AND TIPO_MODELO = 0 ORDER BY CODIGO_PARAMETRO").Rows.Cast(Of DataRow).Select(Function(r) CDbl(r(0))))
         Assert.Equal(2, Consulta("SELECT * FROM APO_VAR_ESTADO WHERE CODIGO_CUENCA = 2").Rows.Count)
-        Assert.Equal(1, CInt(Consulta("SELECT TIPO_MODELO_CUENCA FROM APO_CUENCAS WHERE CODIGO_CUENCA = 2").Rows(0)(0)))
+        Assert.Equal({1, 1}, Consulta("SELECT TIPO_MODELO_CUENCA FROM APO_CUENCAS WHERE CODIGO_CUENCA < 3").Rows.Cast(Of DataRow).Select(Function(r) CInt(r(0))))
+    End Sub
+
+    <Fact>
+    Sub LasRejillasDeParametrosMuestranSusValoresDesdeLaPrimeraVistaYRechazanUnoErroneo()
+        AnyadeCuencas("A")
+        Using m As New Modelos
+            m.AsignarModParamVD("A", 1, 0)
+        End Using
+        f.IndCuenca = 0
+        Using ic As New InfoCuencas
+            ic.Show()
+            ic.TB_Superficie.Focus()
+            ic.TC_Cuencas.SelectedTab = ic.TB_Param
+            For Each rejilla As DataGridView In {ic.DG_Param, ic.DG_VE}
+                Assert.Equal({Global.EvalHid.My.Resources.HeaderNom, Global.EvalHid.My.Resources.HeaderValor, Global.EvalHid.My.Resources.HeaderUnid, Global.EvalHid.My.Resources.HeaderDescrip}, rejilla.Columns.Cast(Of DataGridViewColumn).Where(Function(c) c.Visible).Select(Function(c) c.HeaderText))
+            Next
+            ic.DG_Param.CurrentCell = ic.DG_Param.Rows(0).Cells("VALOR_PARAMETRO")
+            ic.DG_Param.BeginEdit(True)
+            ic.DG_Param.EditingControl.Text = "abc"
+            ic.DG_Param.EndEdit()
+            Assert.Equal({Global.EvalHid.My.Resources.ValorErroneo}, dialogos.Textos)
+            Assert.False(ic.DG_Param.IsCurrentCellInEditMode)
+            Assert.Equal(150.0, CDbl(ic.DG_Param.Rows(0).Cells("VALOR_PARAMETRO").Value))
+            ic.Close()
+        End Using
     End Sub
 
     <Fact>
