@@ -53,14 +53,24 @@ Public Class FormGIS
     ''' restores this file through its .bak copy.
     ''' </summary>
     Public Sub guardaCapas()
-        Dim capas = <Capas>
-                        <%= From c In Gis1.Map1.Layers Select <Capa><%= c.DataSet.Filename %></Capa> %>
-                        <Subcuencas capa=<%= numLayer %> nombre=<%= C_name %> area=<%= C_area %> codigo=<%= C_code %>/>
-                        <Acuiferos capa=<%= numLayer2 %> nombre=<%= C_name_acuif %> codigo=<%= C_code_acuif %>/>
-                        <Desagues capa=<%= numLayer3 %> nombre=<%= C_name_desag %> codigo=<%= C_code_desag %>/>
-                    </Capas>
+        Dim capas As New XElement("Capas")
+        For Each c In Gis1.Map1.Layers
+            capas.Add(New XElement("Capa", c.DataSet.Filename))
+        Next
+        capas.Add(CapaElegida("Subcuencas", numLayer, C_name, C_code))
+        capas.Element("Subcuencas").SetAttributeValue("area", C_area)
+        capas.Add(CapaElegida("Acuiferos", numLayer2, C_name_acuif, C_code_acuif))
+        capas.Add(CapaElegida("Desagues", numLayer3, C_name_desag, C_code_desag))
         capas.Save(RutaCapas())
     End Sub
+
+    ''' <summary>A chosen layer with its name and code columns; a column not chosen is left out.</summary>
+    Private Function CapaElegida(ByVal elemento As String, ByVal capa As Integer, ByVal nombre As String, ByVal codigo As String) As XElement
+        CapaElegida = New XElement(elemento)
+        CapaElegida.SetAttributeValue("capa", capa)
+        CapaElegida.SetAttributeValue("nombre", nombre)
+        CapaElegida.SetAttributeValue("codigo", codigo)
+    End Function
 
     ''' <summary>
     ''' Loads the layers saved for this project. The chosen layers and columns come back only when
@@ -71,7 +81,7 @@ Public Class FormGIS
         Dim capas As XElement = XElement.Load(RutaCapas())
         Dim noEncontradas As String = ""
         Dim noCargadas As String = ""
-        For Each capa In capas.<Capa>
+        For Each capa In capas.Elements("Capa")
             If Not System.IO.File.Exists(capa.Value) Then
                 noEncontradas &= vbCrLf & capa.Value
             ElseIf Not AnyadeCapa(capa.Value, False) Then
@@ -81,16 +91,16 @@ Public Class FormGIS
         If noEncontradas <> "" Then MsgBox(My.Resources.CapasNoEncontradas & noEncontradas, , My.Resources.atencion)
         If noCargadas <> "" Then MsgBox(My.Resources.CapasNoCargadas & noCargadas, , My.Resources.atencion)
         If noEncontradas & noCargadas <> "" Then Return
-        numLayer = capas.<Subcuencas>.@capa
-        C_name = capas.<Subcuencas>.@nombre
-        C_area = capas.<Subcuencas>.@area
-        C_code = capas.<Subcuencas>.@codigo
-        numLayer2 = capas.<Acuiferos>.@capa
-        C_name_acuif = capas.<Acuiferos>.@nombre
-        C_code_acuif = capas.<Acuiferos>.@codigo
-        numLayer3 = capas.<Desagues>.@capa
-        C_name_desag = capas.<Desagues>.@nombre
-        C_code_desag = capas.<Desagues>.@codigo
+        numLayer = CStr(capas.Element("Subcuencas").Attribute("capa"))
+        C_name = CStr(capas.Element("Subcuencas").Attribute("nombre"))
+        C_area = CStr(capas.Element("Subcuencas").Attribute("area"))
+        C_code = CStr(capas.Element("Subcuencas").Attribute("codigo"))
+        numLayer2 = CStr(capas.Element("Acuiferos").Attribute("capa"))
+        C_name_acuif = CStr(capas.Element("Acuiferos").Attribute("nombre"))
+        C_code_acuif = CStr(capas.Element("Acuiferos").Attribute("codigo"))
+        numLayer3 = CStr(capas.Element("Desagues").Attribute("capa"))
+        C_name_desag = CStr(capas.Element("Desagues").Attribute("nombre"))
+        C_code_desag = CStr(capas.Element("Desagues").Attribute("codigo"))
         PasaInfoGis()
     End Sub
 
@@ -197,22 +207,46 @@ Public Class FormGIS
     ''' the table PT_Desag or Acuiferos save and in the database. A point already linked is reported.
     ''' </summary>
     Public Sub VinculaPunto(ByVal desague As Boolean)
-        Dim capa As DotSpatial.Controls.MapPointLayer = Gis1.Map1.Layers(If(desague, numLayer3, numLayer2))
+        Dim capa As DotSpatial.Controls.MapPointLayer
+        Dim dt As DataTable
+        Dim columnaCodigo, columnaNombre, tabla, titulo, etiqueta As String
+        If desague Then
+            capa = Gis1.Map1.Layers(numLayer3)
+            dt = DT_desag
+            columnaCodigo = C_code_desag
+            columnaNombre = C_name_desag
+            tabla = "APO_PUNTOS_DESAGUE"
+            titulo = My.Resources.LinkPDSuper
+            etiqueta = My.Resources.SeleccionarPtoDesague
+        Else
+            capa = Gis1.Map1.Layers(numLayer2)
+            dt = DT_acuif
+            columnaCodigo = C_code_acuif
+            columnaNombre = C_name_acuif
+            tabla = "APO_ACUIFEROS"
+            titulo = My.Resources.LinkPDSubr
+            etiqueta = My.Resources.SeleccionarAcuifero
+        End If
         If capa.Selection.Count <> 1 Then Exit Sub
         Dim punto As DataRow = CType(capa.Selection, DotSpatial.Data.IAttributeSource).GetAttributes(0, 1).Rows(0)
-        Dim codigo As Object = punto(If(desague, C_code_desag, C_code_acuif))
-        Dim dt As DataTable = If(desague, DT_desag, DT_acuif)
+        Dim codigo As Object = punto(columnaCodigo)
+        Dim libres As New List(Of DataRow)
         For Each fila As DataRow In dt.Rows
-            If Not IsDBNull(fila("COD_GIS")) AndAlso fila("COD_GIS") = codigo Then
-                MsgBox(If(desague, My.Resources.PtoDesagueYaAnyadido & fila(1), My.Resources.AcuiferoYaAnyadido1 & fila(1) & My.Resources.AcuiferoYaAnyadido2), , My.Resources.atencion)
+            If fila("COD_GIS").GetType Is Type.GetType("System.DBNull") Then
+                libres.Add(fila)
+            ElseIf fila("COD_GIS") = codigo Then
+                If desague Then
+                    MsgBox(My.Resources.PtoDesagueYaAnyadido & fila(1), , My.Resources.atencion)
+                Else
+                    MsgBox(My.Resources.AcuiferoYaAnyadido1 & fila(1) & My.Resources.AcuiferoYaAnyadido2, , My.Resources.atencion)
+                End If
                 Exit Sub
             End If
         Next
 
-        Dim libres As List(Of DataRow) = dt.Rows.Cast(Of DataRow).Where(Function(f) IsDBNull(f("COD_GIS"))).ToList()
         Dim elegir As New FormEscenario
-        elegir.Text = If(desague, My.Resources.LinkPDSuper, My.Resources.LinkPDSubr) & ": " & punto(If(desague, C_name_desag, C_name_acuif)).ToString
-        elegir.Label1.Text = If(desague, My.Resources.SeleccionarPtoDesague, My.Resources.SeleccionarAcuifero)
+        elegir.Text = titulo & ": " & punto(columnaNombre).ToString
+        elegir.Label1.Text = etiqueta
         For Each fila In libres
             elegir.CB_Escenario.Items.Add(fila(1).ToString)
         Next
@@ -221,7 +255,6 @@ Public Class FormGIS
         Dim elegida As DataRow = libres(elegir.IndEscenario)
         elegida("COD_GIS") = codigo
 
-        Dim tabla As String = If(desague, "APO_PUNTOS_DESAGUE", "APO_ACUIFEROS")
         Form1.mcBDA.AbrirBDA()
         Dim ds As DataSet = Form1.mcBDA.dtsetConsultaBD("SELECT * FROM " & tabla & ";", tabla)
         For Each fila As DataRow In ds.Tables(tabla).Rows
@@ -268,12 +301,19 @@ Public Class FormGIS
             MsgBox(My.Resources.NoShapeBorrar, , My.Resources.atencion)
         ElseIf MsgBox(My.Resources.BorrarShapes, MsgBoxStyle.YesNo, My.Resources.atencion) = MsgBoxResult.Yes Then
             Gis1.Map1.Layers.RemoveAt(i)
-            numLayer = If(numLayer = i, -1, If(numLayer > i, numLayer - 1, numLayer))
-            numLayer2 = If(numLayer2 = i, -1, If(numLayer2 > i, numLayer2 - 1, numLayer2))
-            numLayer3 = If(numLayer3 = i, -1, If(numLayer3 > i, numLayer3 - 1, numLayer3))
+            numLayer = CapaTrasQuitar(numLayer, i)
+            numLayer2 = CapaTrasQuitar(numLayer2, i)
+            numLayer3 = CapaTrasQuitar(numLayer3, i)
             PasaInfoGis()
         End If
     End Sub
+
+    ''' <summary>The position of a chosen layer once layer i is removed: -1 for layer i itself.</summary>
+    Private Function CapaTrasQuitar(ByVal capa As Integer, ByVal i As Integer) As Integer
+        If capa = i Then Return -1
+        If capa > i Then Return capa - 1
+        Return capa
+    End Function
 
     ''' <summary>Shows the attribute table of the layer chosen in the legend (or the first one).</summary>
     Private Sub TSB_Atributos_Click(sender As Object, e As EventArgs) Handles TSB_Atributos.Click
@@ -289,7 +329,11 @@ Public Class FormGIS
     End Sub
 
     Private Sub TSB_Select_Click(sender As Object, e As EventArgs) Handles TSB_Select.Click
-        Gis1.Map1.FunctionMode = If(TSB_Select.Checked, DotSpatial.Controls.FunctionMode.Select, DotSpatial.Controls.FunctionMode.None)
+        If TSB_Select.Checked Then
+            Gis1.Map1.FunctionMode = DotSpatial.Controls.FunctionMode.Select
+        Else
+            Gis1.Map1.FunctionMode = DotSpatial.Controls.FunctionMode.None
+        End If
     End Sub
 
     ''' <summary>Info mode: a click on a sub-basin opens its InfoCuencas, or offers to add it.</summary>

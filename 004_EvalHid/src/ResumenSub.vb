@@ -26,7 +26,8 @@ Public Class ResumenSub
         For Each fila As DataRow In dtCuencas.Rows
             For tipo As Integer = 0 To 2
                 Dim col As Integer = fila(campos(tipo))
-                If series(tipo) Is Nothing OrElse col < 1 OrElse col > titulos(tipo).Length Then Continue For
+                If series(tipo) Is Nothing Then Continue For
+                If col < 1 Or col > titulos(tipo).Length Then Continue For
                 Dim valores As New List(Of Double)
                 For Each valoresFila As Double() In series(tipo)
                     valores.Add(valoresFila(col - 1))
@@ -53,7 +54,11 @@ Public Class ResumenSub
             Dim campos() As String = lineas(i).Split(New Char() {" "c, Chr(9)}, StringSplitOptions.RemoveEmptyEntries)
             If enSeries Then
                 If campos.Length = numColumnas Then
-                    filas.Add(Array.ConvertAll(campos.Skip(numColumnas - numSeries).ToArray(), Function(c) Val(c)))
+                    Dim valores As New List(Of Double)
+                    For j As Integer = Math.Max(numColumnas - numSeries, 0) To numColumnas - 1
+                        valores.Add(Val(campos(j)))
+                    Next
+                    filas.Add(valores.ToArray())
                 End If
             ElseIf lineas(i).Trim = "<NUMEROSERIES>" Then
                 numSeries = Val(lineas(i + 1))
@@ -66,7 +71,11 @@ Public Class ResumenSub
             End If
         Next
         'Los títulos están entre comillas: ocupan las posiciones impares de la división
-        titulos = todos.Where(Function(t, j) j Mod 2 = 1).Skip(numColumnas - numSeries).ToArray()
+        Dim nombres As New List(Of String)
+        For j As Integer = 2 * Math.Max(numColumnas - numSeries, 0) + 1 To todos.Length - 1 Step 2
+            nombres.Add(todos(j))
+        Next
+        titulos = nombres.ToArray()
         Return filas
     End Function
 End Class

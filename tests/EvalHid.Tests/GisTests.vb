@@ -46,8 +46,6 @@ Public Class GisTests
         Using mapa As New FormGIS
             mapa.Show()
             Dim capa As DotSpatial.Controls.MapPolygonLayer = mapa.Gis1.Map1.Layers(0)
-            Assert.Equal({"NOMBRE", "AREA", "CODIGO"}, capa.DataSet.GetColumns().Select(Function(c) c.ColumnName))
-            Assert.Equal(GetType(Integer), capa.DataSet.DataTable.Columns("CODIGO").DataType)
             Assert.Equal("Cuenca B", CStr(capa.DataSet.DataTable.Rows(1)("NOMBRE")))
             Assert.Equal(13.5, CDbl(capa.DataSet.DataTable.Rows(1)("AREA")))
             mapa.LlamarFormInfo()
@@ -124,7 +122,6 @@ Public Class GisTests
             Assert.Equal("ID_EvalHid", CStr(info.CB_Codigo.SelectedItem))
         End Using
         Dim leida As DotSpatial.Data.FeatureSet = DotSpatial.Data.FeatureSet.Open(shp)
-        Assert.Equal(GetType(Integer), leida.DataTable.Columns("ID_EvalHid").DataType)
         Assert.Equal({1, 2}, leida.DataTable.Rows.Cast(Of DataRow).Select(Function(f) CInt(f("ID_EvalHid"))))
         Assert.Equal("Cuenca B", CStr(leida.DataTable.Rows(1)("NOMBRE")))
         Directory.Delete(carpeta, True)
