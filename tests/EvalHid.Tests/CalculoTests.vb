@@ -15,15 +15,10 @@ Public Class CalculoTests
         File.WriteAllText(Path.Combine(carpeta, "Temperatura.txt"), Proyecto.Precipitacion.Replace("Estacion", "T"))
         File.WriteAllText(simges, "Cabecera 1" & vbCrLf & "Cabecera 2" & vbCrLf & "Cabecera 3" & vbCrLf & "Cabecera 4" & vbCrLf & "Cabecera 5" & vbCrLf &
                           "1940" & vbTab & "10" & vbTab & "0" & vbTab & "0" & vbCrLf & "1940" & vbTab & "11" & vbTab & "0" & vbTab & "0")
-        File.Copy(Path.Combine(Application.StartupPath, "bdDALVOLOR.0"), aqt)
-        Ejecuta(aqt, "CREATE TABLE Escenario (CodEscenario INT, NomEscenario TEXT, PathEscenario TEXT, ArchAport TEXT)",
-                "INSERT INTO Escenario VALUES (1, 'Base', '.', 'aport.txt')",
-                "CREATE TABLE Aportacion (CodEscenario INT, CodElemento INT, FuenteDatos INT)",
-                "INSERT INTO Aportacion VALUES (1, 20, 3)",
-                "CREATE TABLE TAuxEscElem (CodEscenario INT, CodElemento INT, NomElem TEXT, CodTipoElem INT, NumUser INT, NudoDestino INT)",
-                "INSERT INTO TAuxEscElem VALUES (1, 20, 'Rio', 20, 1, 0), (1, 21, 'Acuifero', 20, 2, 0)",
-                "CREATE TABLE TauxArchivos (CodEscenario INT, CodDato INT, TipoDato INT, Columna INT)",
-                "INSERT INTO TauxArchivos VALUES (1, 20, 202, 1), (1, 21, 202, 2)")
+        CreaModeloAQT(aqt, "INSERT INTO Escenario VALUES (1, 'Base', '.', 'aport.txt')",
+                      "INSERT INTO Aportacion VALUES (1, 20, 3)",
+                      "INSERT INTO TAuxEscElem VALUES (1, 20, 'Rio', 20, 1, 0), (1, 21, 'Acuifero', 20, 2, 0)",
+                      "INSERT INTO TauxArchivos VALUES (1, 20, 202, 1), (1, 21, 202, 2)")
         Ejecuta(rutaBD, "INSERT INTO TAuxEscElem VALUES (1, 1001, 200, 'Alta', 0, 0, 1), (1, 1002, 200, 'Baja', 0, 0, 1)",
                 "INSERT INTO APO_CUENCAS VALUES (1001, 100, 1, 1, 1, 1, 1, 1, 1, 1, 0, 1, 1, '', NULL), (1002, 50, 2, 2, 2, 0, 1, 1, 1, 1, 7, 3, 0, '', NULL)",
                 "INSERT INTO APO_PARAMETROS SELECT 1001, CODIGO_PARAMETRO, VALORES_DEFECTO, TIPO_MODELO FROM APO_DEF_PARAMETROS WHERE CODIGO_TIPO_MODELO = 1",

@@ -6,22 +6,12 @@ Partial Public Class E2STests
         File.WriteAllText(config, File.ReadAllText(config).Replace("<SUSTITUCION>" & vbCrLf & "1", "<SUSTITUCION>" & vbCrLf & "2"))
         ' A small basin-model database: scenario 1 has inflow elements 20, 21 and 22 (TipoDato 202),
         ' with old records from September 1980 to January 1981; scenario 2 has one record.
-        File.WriteAllBytes(Path.Combine(carpeta, "aqt.mdb"), {})
-        Dim aqt As New EditorBDA(Path.Combine(carpeta, "aqt.mdb"), 1)
-        aqt.AbrirBDA()
-        For Each sql As String In {"CREATE TABLE Escenario (CodEscenario INT, NomEscenario TEXT, PathEscenario TEXT, ArchAport TEXT)",
-                                   "INSERT INTO Escenario VALUES (1, 'Base', '.', 'aport.txt')",
-                                   "CREATE TABLE Aportacion (CodEscenario INT, CodElemento INT, FuenteDatos INT)",
-                                   "INSERT INTO Aportacion VALUES (1, 20, 2)",
-                                   "CREATE TABLE TAuxEscElem (CodEscenario INT, CodElemento INT, NomElem TEXT, CodTipoElem INT, NumUser INT, NudoDestino INT)",
-                                   "INSERT INTO TAuxEscElem VALUES (1, 20, 'A', 20, 1, 0), (1, 21, 'B', 20, 2, 0), (1, 22, 'C', 20, 3, 0)",
-                                   "CREATE TABLE TauxArchivos (CodEscenario INT, CodDato INT, TipoDato INT, Columna INT)",
-                                   "INSERT INTO TauxArchivos VALUES (1, 20, 202, 1), (1, 21, 202, 2), (1, 22, 202, 3)",
-                                   "CREATE TABLE TAuxMensualHistor (CodEscenario INT, CodElemento INT, Annio INT, Mes INT, Valor DOUBLE, TipoDato INT)",
-                                   "INSERT INTO TAuxMensualHistor VALUES (1, 20, 1980, 9, 5, 202), (1, 20, 1980, 10, 0, 202), (1, 21, 1980, 11, 0, 202), (1, 22, 1981, 1, 0, 202), (2, 20, 1980, 10, 0, 202)"}
-            Assert.True(aqt.InserSQL2(sql))
-        Next
-        aqt.CerrarBDA()
+        Dim aqt As EditorBDA = CreaModeloAQT(Path.Combine(carpeta, "aqt.mdb"),
+                                             "INSERT INTO Escenario VALUES (1, 'Base', '.', 'aport.txt')",
+                                             "INSERT INTO Aportacion VALUES (1, 20, 2)",
+                                             "INSERT INTO TAuxEscElem VALUES (1, 20, 'A', 20, 1, 0), (1, 21, 'B', 20, 2, 0), (1, 22, 'C', 20, 3, 0)",
+                                             "INSERT INTO TauxArchivos VALUES (1, 20, 202, 1), (1, 21, 202, 2), (1, 22, 202, 3)",
+                                             "INSERT INTO TAuxMensualHistor VALUES (1, 20, 1980, 9, 5, 202), (1, 20, 1980, 10, 0, 202), (1, 21, 1980, 11, 0, 202), (1, 22, 1981, 1, 0, 202), (2, 20, 1980, 10, 0, 202)")
 
         Assert.Contains("Fin: ", EjecutaE2S())
 

@@ -66,11 +66,13 @@ Public Class Form1Tests
     <Fact>
     Public Sub ActualizarSinArchivoSigueAdelante()
         Dim ventana As Form1 = Abre("")
-        ventana.Grafico.BT_Refresh.PerformClick()
+        Using d As New Dialogos()
+            ventana.Grafico.BT_Refresh.PerformClick()
+        End Using
 
         ' With no file behind the chart the reload fails in its own Try, and the window is usable. The
-        ' temp file, saved at the root, stays, as in the first commit: loading it emptied Arch1, so
-        ' the delete's path can't be formed.
+        ' temp file, saved at the root (or refused there with a message), stays, as in the first
+        ' commit: loading it emptied Arch1, so the delete's path can't be formed.
         Assert.True(ventana.Enabled)
         File.Delete(Path.DirectorySeparatorChar & "TempRefresh.gat")
     End Sub
