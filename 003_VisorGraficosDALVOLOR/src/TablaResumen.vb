@@ -27,7 +27,11 @@ Public Class TablaResumen
 
     Private Sub TablaResumen_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim Tabla As New DataTable
-        Tabla.Columns.Add(If(LectorDatos.DameTituloEjeX <> "", LectorDatos.DameTituloEjeX, "X"))
+        If LectorDatos.DameTituloEjeX <> "" Then
+            Tabla.Columns.Add(LectorDatos.DameTituloEjeX)
+        Else
+            Tabla.Columns.Add("X")
+        End If
         Dim Filas As New Dictionary(Of String, DataRow)
         For Each Serie As Series In GrafPrincipal.Chart1.Series
             Dim Columna As DataColumn = Tabla.Columns.Add(Serie.Name, GetType(Double))
@@ -35,7 +39,11 @@ Public Class TablaResumen
             Dim Veces As New Dictionary(Of String, Integer)
             For Each Punto As DataPoint In Serie.Points
                 Dim X As String = TextoX(Serie, Punto)
-                Veces(X) = If(Veces.ContainsKey(X), Veces(X) + 1, 0)
+                If Veces.ContainsKey(X) Then
+                    Veces(X) = Veces(X) + 1
+                Else
+                    Veces(X) = 0
+                End If
                 Dim Clave As String = X & vbTab & Veces(X)
                 If Not Filas.ContainsKey(Clave) Then
                     Filas(Clave) = Tabla.Rows.Add(X)

@@ -168,7 +168,8 @@ Public Class Acuiferos
 
     Private Sub DG_Acuiferos_UserDeletedRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowEventArgs) Handles DG_Acuiferos.UserDeletedRow
         ' Mono also raises this event when the edit of the new row is cancelled: that is no deletion.
-        If e.Row Is Nothing OrElse e.Row.IsNewRow Then Exit Sub
+        If e.Row Is Nothing Then Exit Sub
+        If e.Row.IsNewRow Then Exit Sub
 
         ' The table is saved first so that deleted aquifers are gone from APO_ACUIFEROS. The right
         ' join then finds the basins whose COD_ACUIF_DESAGUE no longer matches any aquifer, and

@@ -9,7 +9,8 @@ Partial Public Class Atributtes
 
     ''' <summary>Selects on the map, in layer NumShape, the feature of the chosen row.</summary>
     Private Sub DG_Atributtes_SelectionChanged(sender As Object, e As EventArgs)
-        If DG_Atributtes.CurrentRow Is Nothing OrElse DG_Atributtes.CurrentRow.DataBoundItem Is Nothing Then Exit Sub
+        If DG_Atributtes.CurrentRow Is Nothing Then Exit Sub
+        If DG_Atributtes.CurrentRow.DataBoundItem Is Nothing Then Exit Sub
         Dim fila As DataRow = CType(DG_Atributtes.CurrentRow.DataBoundItem, DataRowView).Row
         Dim capa As DotSpatial.Controls.MapFeatureLayer = FormGIS.Gis1.Map1.Layers(NumShape)
         capa.ClearSelection()

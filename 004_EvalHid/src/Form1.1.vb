@@ -16,7 +16,9 @@ Partial Public Class Form1
         mcBDA.AbrirBDA()
         dtArchivos = mcBDA.dtConsultaBD("SELECT APO_ARCHIVOS_SIMULACION.* FROM(APO_ARCHIVOS_SIMULACION) WHERE(((APO_ARCHIVOS_SIMULACION.CodModelo) = 9)) ORDER BY APO_ARCHIVOS_SIMULACION.CodArchivo;", False)
         mcBDA.CerrarBDA()
-        If dtArchivos Is Nothing OrElse dtArchivos.Rows.Count < 12 Then
+        Dim filasArchivos As Integer = 0
+        If dtArchivos IsNot Nothing Then filasArchivos = dtArchivos.Rows.Count
+        If filasArchivos < 12 Then
             MsgBox(My.Resources.BDIncorrecta, MsgBoxStyle.OkOnly, My.Resources.atencion)
             LB_Cargando.Visible = False
             mcBDA = Nothing
@@ -91,7 +93,7 @@ Partial Public Class Form1
 
     Friend Function RutaProyecto(ByVal ruta As String) As String
         'Una RUTA es un nombre de archivo de la carpeta del proyecto o una ruta absoluta
-        If ruta = "" OrElse Path.IsPathRooted(ruta) Then
+        If ruta = "" Or Path.IsPathRooted(ruta) Then
             Return ruta
         End If
         Return rutadirectorio & "\" & ruta
@@ -226,7 +228,11 @@ Partial Public Class Form1
         mcBDA.AbrirBDA()
         dts = mcBDA.dtsetConsultaBD("SELECT APO_UNIDADES.* FROM APO_UNIDADES;", "APO_UNIDADES")
         For i As Integer = 0 To dts.Tables("APO_UNIDADES").Rows.Count - 1
-            dts.Tables("APO_UNIDADES").Rows(i).Item("Checked") = If(i = elegida, 1, 0)
+            If i = elegida Then
+                dts.Tables("APO_UNIDADES").Rows(i).Item("Checked") = 1
+            Else
+                dts.Tables("APO_UNIDADES").Rows(i).Item("Checked") = 0
+            End If
         Next
         correcto = mcBDA.dtsetUpdateBD("SELECT APO_UNIDADES.* FROM APO_UNIDADES;", "APO_UNIDADES", dts)
         mcBDA.CerrarBDA()

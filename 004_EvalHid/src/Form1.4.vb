@@ -278,7 +278,8 @@ Partial Public Class Form1
     End Sub
     Private Sub DG_Cuencas_UserDeletedRow(sender As Object, e As System.Windows.Forms.DataGridViewRowEventArgs) Handles DG_Cuencas.UserDeletedRow
         ' Mono also raises this event when the edit of the new row is cancelled: that is no deletion.
-        If e.Row Is Nothing OrElse e.Row.IsNewRow Then Exit Sub
+        If e.Row Is Nothing Then Exit Sub
+        If e.Row.IsNewRow Then Exit Sub
 
         ' In a batch, saving waits while two or more rows are still selected. With one left, it
         ' saves only if that row's name is DBNull or the check throws.
@@ -513,7 +514,9 @@ Partial Public Class Form1
     Private Sub DG_Cuencas_CellBeginEdit(sender As Object, e As DataGridViewCellCancelEventArgs) Handles DG_Cuencas.CellBeginEdit
         ' Keeps the name before editing so CellEndEdit can restore it. An empty cell leaves the
         ' previous value in nomsubcuenca.
-        If Not (IsNothing(DG_Cuencas.Rows(e.RowIndex).Cells("NomElem").Value) OrElse DG_Cuencas.Rows(e.RowIndex).Cells("NomElem").Value.GetType Is Type.GetType("System.DBNull")) Then nomsubcuenca = DG_Cuencas.Rows(e.RowIndex).Cells("NomElem").Value
+        If Not IsNothing(DG_Cuencas.Rows(e.RowIndex).Cells("NomElem").Value) Then
+            If Not (DG_Cuencas.Rows(e.RowIndex).Cells("NomElem").Value.GetType Is Type.GetType("System.DBNull")) Then nomsubcuenca = DG_Cuencas.Rows(e.RowIndex).Cells("NomElem").Value
+        End If
 
     End Sub
 

@@ -14,7 +14,7 @@ Public Class FormEscenario
 
     Private Sub FormEscenario_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         'Cancelar o cerrar la ventana deja el escenario sin elegir
-        NoEscenario = Me.DialogResult <> Windows.Forms.DialogResult.OK OrElse CB_Escenario.SelectedIndex = -1
+        NoEscenario = Me.DialogResult <> Windows.Forms.DialogResult.OK Or CB_Escenario.SelectedIndex = -1
         IndEscenario = CB_Escenario.SelectedIndex
     End Sub
 End Class

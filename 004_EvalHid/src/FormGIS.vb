@@ -127,7 +127,7 @@ Public Class FormGIS
     ''' </summary>
     Public Sub LlamarFormInfo()
         NewInfoAgregar = CapaValida(numLayer, GetType(DotSpatial.Controls.MapPolygonLayer), C_code)
-        If NewInfoAgregar OrElse Gis1.Map1.Layers.Count = 0 Then Return
+        If NewInfoAgregar Or Gis1.Map1.Layers.Count = 0 Then Return
         Dim info As New InfoAgregarSubCuenc
         info.DameGIS = Gis1.Map1
         info.ShowDialog()
@@ -143,7 +143,7 @@ Public Class FormGIS
     ''' <summary>The same for the aquifer point layer (InfoAgregarAcuif).</summary>
     Public Sub LlamarFormInfo2()
         NewInfoAgregar2 = CapaValida(numLayer2, GetType(DotSpatial.Controls.MapPointLayer), C_code_acuif)
-        If NewInfoAgregar2 OrElse Gis1.Map1.Layers.Count = 0 Then Return
+        If NewInfoAgregar2 Or Gis1.Map1.Layers.Count = 0 Then Return
         Dim info As New InfoAgregarAcuif
         info.DameGIS = Gis1.Map1
         info.ShowDialog()
@@ -158,7 +158,7 @@ Public Class FormGIS
     ''' <summary>The same for the outlet point layer (InfoAgregarDesag).</summary>
     Public Sub LlamarFormInfo3()
         NewInfoAgregar3 = CapaValida(numLayer3, GetType(DotSpatial.Controls.MapPointLayer), C_code_desag)
-        If NewInfoAgregar3 OrElse Gis1.Map1.Layers.Count = 0 Then Return
+        If NewInfoAgregar3 Or Gis1.Map1.Layers.Count = 0 Then Return
         Dim info As New InfoAgregarDesag
         info.DameGIS = Gis1.Map1
         info.ShowDialog()

@@ -48,10 +48,15 @@ Friend Class FuncionesEspeciales
     ''' </summary>
     Public Shared Sub BorraFilas(ByVal grid As DataGridView, ByVal e As KeyEventArgs, ByVal borrando As DataGridViewRowCancelEventHandler, ByVal borrada As DataGridViewRowEventHandler)
         If e.KeyCode <> Keys.Delete Then Exit Sub
-        Dim filas As List(Of DataGridViewRow) = grid.SelectedRows.Cast(Of DataGridViewRow).Where(Function(f) Not f.IsNewRow).ToList()
+        Dim filas As New List(Of DataGridViewRow)
+        For Each fila As DataGridViewRow In grid.SelectedRows
+            If Not fila.IsNewRow Then filas.Add(fila)
+        Next
         If filas.Contains(grid.CurrentRow) Then
             grid.CurrentCell = Nothing
-            filas.ForEach(Sub(f) f.Selected = True)
+            For Each fila As DataGridViewRow In filas
+                fila.Selected = True
+            Next
         End If
         For Each fila As DataGridViewRow In filas
             Dim borrar As New DataGridViewRowCancelEventArgs(fila)
@@ -90,16 +95,35 @@ Friend Class FuncionesEspeciales
     ''' table, and guarda saves the table, which binds the grid again (SueltaFilaNueva).
     ''' </summary>
     Public Shared Sub GuardaFilaNueva(ByVal grid As DataGridView, ByVal guarda As Action)
-        Dim espera As EventHandler = Nothing
-        espera = Sub()
-                     If Control.MouseButtons <> MouseButtons.None OrElse Not (grid.IsDisposed OrElse grid.FindForm().CanFocus) Then Exit Sub
-                     RemoveHandler Application.Idle, espera
-                     If grid.IsDisposed OrElse filaNuevaEnCurso Is Nothing OrElse Not filaNuevaEnCurso.GetValue(grid) Then Exit Sub
-                     Dim dato As DataRowView = TryCast(grid.CurrentRow?.DataBoundItem, DataRowView)
-                     If dato Is Nothing OrElse dato.Row.RowState <> DataRowState.Detached Then guarda()
-                 End Sub
-        AddHandler Application.Idle, espera
+        Dim espera As New EsperaGuardado
+        espera.grid = grid
+        espera.guarda = guarda
+        AddHandler Application.Idle, AddressOf espera.Intenta
     End Sub
+
+    ''' <summary>The save GuardaFilaNueva leaves until the application is idle.</summary>
+    Private Class EsperaGuardado
+        Public grid As DataGridView
+        Public guarda As Action
+
+        Public Sub Intenta(ByVal sender As Object, ByVal e As EventArgs)
+            If Control.MouseButtons <> MouseButtons.None Then Exit Sub
+            If Not grid.IsDisposed Then
+                If Not grid.FindForm().CanFocus Then Exit Sub
+            End If
+            RemoveHandler Application.Idle, AddressOf Intenta
+            If grid.IsDisposed Then Exit Sub
+            If filaNuevaEnCurso Is Nothing Then Exit Sub
+            If Not filaNuevaEnCurso.GetValue(grid) Then Exit Sub
+            Dim dato As DataRowView = Nothing
+            If grid.CurrentRow IsNot Nothing Then dato = TryCast(grid.CurrentRow.DataBoundItem, DataRowView)
+            If dato Is Nothing Then
+                guarda()
+            ElseIf dato.Row.RowState <> DataRowState.Detached Then
+                guarda()
+            End If
+        End Sub
+    End Class
 
     ''' <summary>
     ''' Before a grid's table is saved: meanwhile Mono's grid leaves blank rows in the table and
@@ -107,8 +131,10 @@ Friend Class FuncionesEspeciales
     ''' name (columna) go; the save binds the grid again.
     ''' </summary>
     Public Shared Sub SueltaFilaNueva(ByVal grid As DataGridView, ByVal tabla As DataTable, ByVal columna As String)
-        If (filaNuevaEnCurso IsNot Nothing AndAlso filaNuevaEnCurso.GetValue(grid)) OrElse tabla.Select(columna & " IS NULL").Length > 0 Then
-            filaNuevaEnCurso?.SetValue(grid, False)
+        Dim enCurso As Boolean = False
+        If filaNuevaEnCurso IsNot Nothing Then enCurso = filaNuevaEnCurso.GetValue(grid)
+        If enCurso Or tabla.Select(columna & " IS NULL").Length > 0 Then
+            If filaNuevaEnCurso IsNot Nothing Then filaNuevaEnCurso.SetValue(grid, False)
             grid.DataSource = Nothing
             For Each fila As DataRow In tabla.Select(columna & " IS NULL")
                 fila.Delete()

@@ -183,7 +183,8 @@ Public Class PT_Desag
 
     Private Sub DG_Desagues_UserDeletedRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowEventArgs) Handles DG_Desagues.UserDeletedRow
         ' Mono also raises this event when the edit of the new row is cancelled: that is no deletion.
-        If e.Row Is Nothing OrElse e.Row.IsNewRow Then Exit Sub
+        If e.Row Is Nothing Then Exit Sub
+        If e.Row.IsNewRow Then Exit Sub
         '''''''''''''''''''''''''''''
         'DESPUES DE BORRAR UNA FILA DEL DATAGRID
 

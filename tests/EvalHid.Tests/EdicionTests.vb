@@ -31,23 +31,6 @@ Public Class EdicionTests
         Return f.mcBDA.dtConsultaBD(sql, False)
     End Function
 
-    ''' <summary>Names typed in the grid's new row, as the grid adds them to its table.</summary>
-    Private Sub AnyadeCuencas(ParamArray nombres() As String)
-        For Each nombre As String In nombres
-            f.Dt_NomCuencas.Rows.Add().Item("NomElem") = nombre
-        Next
-        f.GuardaCuencas()
-    End Sub
-
-    ''' <summary>The grid deletes the row and raises its deletion events, as a user's Delete key does.</summary>
-    Private Sub BorraFila(ByVal formulario As Form, ByVal grid As DataGridView, ByVal fila As Integer, ByVal nombre As String)
-        Dim row As DataGridViewRow = grid.Rows(fila)
-        row.Selected = True
-        formulario.GetType().GetMethod(nombre & "_UserDeletingRow", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(formulario, {grid, New DataGridViewRowCancelEventArgs(row)})
-        CType(row.DataBoundItem, DataRowView).Delete()
-        formulario.GetType().GetMethod(nombre & "_UserDeletedRow", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(formulario, {grid, New DataGridViewRowEventArgs(row)})
-    End Sub
-
     ''' <summary>Answers FormEscenario with the given index, or cancels it when it is -1.</summary>
     Private Function EligeEscenario(ByVal indice As Integer) As Timer
         Dim reloj As New Timer With {.Interval = 50}
@@ -63,34 +46,21 @@ Public Class EdicionTests
         Return reloj
     End Function
 
-    ''' <summary>A basin-model database with two scenarios and type 20 elements in the second.</summary>
-    Private Function ModeloAQT() As String
-        Dim ruta As String = Path.Combine(carpeta, "Modelo.mdb")
-        File.Copy(f.rutaBD, ruta)
-        Dim bd As New GestorDeDatos.EditorBDA(ruta, 0)
-        bd.AbrirBDA()
-        bd.InserSQL("CREATE TABLE Escenario (CodEscenario INT, NomEscenario TEXT, PathEscenario TEXT, ArchAport TEXT)")
-        bd.InserSQL("INSERT INTO Escenario VALUES (1, 'Base', '', ''), (2, 'Futuro', '', '')")
-        bd.InserSQL("INSERT INTO TAuxEscElem VALUES (1, 10, 20, 'Rio Base', 0, 0, 1), (2, 20, 20, 'Rio Alto', 0, 0, 1), (2, 21, 20, 'Acuifero Sur', 0, 0, 1)")
-        bd.CerrarBDA()
-        Return ruta
-    End Function
-
     <Fact>
     Sub LaTablaDeSubcuencasAnyadeRenombraYBorra()
-        AnyadeCuencas("A", "B", "A")
+        AnyadirSubcuencas(f, "A", "B", "A")
         Assert.Equal({"A", "B", "A_(2)"}, f.Dt_NomCuencas.Rows.Cast(Of DataRow).Select(Function(r) r("NomElem").ToString))
         Assert.Equal(3, Consulta("SELECT * FROM APO_CUENCAS").Rows.Count)
         f.Dt_NomCuencas.Rows(1)("NomElem") = "C"
         f.GuardaCuencas()
-        BorraFila(f, f.DG_Cuencas, 0, "DG_Cuencas")
+        Suprime(f.DG_Cuencas, 0)
         Assert.Equal({"C", "A_(2)"}, Consulta("SELECT NomElem FROM TAuxEscElem ORDER BY CodElemento").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString))
         Assert.Equal({2, 3}, Consulta("SELECT CODIGO_CUENCA FROM APO_CUENCAS ORDER BY CODIGO_CUENCA").Rows.Cast(Of DataRow).Select(Function(r) CInt(r(0))))
     End Sub
 
     <Fact>
     Sub InfoCuencasGuardaLaSubcuencaConSuModelo()
-        AnyadeCuencas("A", "B")
+        AnyadirSubcuencas(f, "A", "B")
         f.IndCuenca = 1
         Using ic As New InfoCuencas
             ic.Show()
@@ -109,7 +79,7 @@ Public Class EdicionTests
 
     <Fact>
     Sub ModelosAsignaElModeloConSusValoresPorDefecto()
-        AnyadeCuencas("A", "B", "C")
+        AnyadirSubcuencas(f, "A", "B", "C")
         Using m As New Modelos
             m.Show()
             m.CB_NomModel2.SelectedIndex = 0
@@ -126,7 +96,7 @@ Public Class EdicionTests
 
     <Fact>
     Sub LasRejillasDeParametrosMuestranSusValoresDesdeLaPrimeraVistaYRechazanUnoErroneo()
-        AnyadeCuencas("A")
+        AnyadirSubcuencas(f, "A")
         Using m As New Modelos
             m.AsignarModParamVD("A", 1, 0)
         End Using
@@ -151,7 +121,7 @@ Public Class EdicionTests
 
     <Fact>
     Sub ParametrosCopiaSusValoresPorDefecto()
-        AnyadeCuencas("A")
+        AnyadirSubcuencas(f, "A")
         Using m As New Modelos
             m.AsignarModParamVD("A", 1, 0)
         End Using
@@ -168,8 +138,11 @@ Public Class EdicionTests
 
     <Fact>
     Sub UnAcuiferoYUnDesagueSeAnyadenEnlazadosYSeBorran()
-        AnyadeCuencas("A")
-        Dim modelo As String = ModeloAQT()
+        AnyadirSubcuencas(f, "A")
+        ' A basin-model database with two scenarios and type 20 elements in the second.
+        Dim modelo As String = Path.Combine(carpeta, "Modelo.mdb")
+        CreaModeloAQT(modelo, "INSERT INTO Escenario VALUES (1, 'Base', '', ''), (2, 'Futuro', '', '')",
+                      "INSERT INTO TAuxEscElem VALUES (1, 10, 'Rio Base', 20, 0, 0), (2, 20, 'Rio Alto', 20, 0, 0), (2, 21, 'Acuifero Sur', 20, 0, 0)")
         Using a As New Acuiferos, reloj As Timer = EligeEscenario(1)
             a.Show()
             a.CargaBD_Aquatool(modelo)
@@ -179,7 +152,7 @@ Public Class EdicionTests
             Dim acuifero As DataRow = Consulta("SELECT Nombre_acuifero, COD_AQUATOOL FROM APO_ACUIFEROS").Rows(0)
             Assert.Equal({"Acuifero Sur", "21"}, {acuifero(0).ToString, acuifero(1).ToString})
             f.mcBDA.InserSQL("UPDATE APO_CUENCAS SET COD_ACUIF_DESAGUE = 1")
-            BorraFila(a, a.DG_Acuiferos, 0, "DG_Acuiferos")
+            Suprime(a.DG_Acuiferos, 0)
         End Using
         Assert.Equal(0, Consulta("SELECT * FROM APO_ACUIFEROS").Rows.Count)
         Assert.Equal(0, CInt(Consulta("SELECT COD_ACUIF_DESAGUE FROM APO_CUENCAS").Rows(0)(0)))
@@ -193,24 +166,10 @@ Public Class EdicionTests
             d.BT_Left.PerformClick()
             Assert.Equal("20", Consulta("SELECT COD_AQUATOOL FROM APO_PUNTOS_DESAGUE WHERE Nombre_puntos_desague = 'Rio Alto'").Rows(0)(0).ToString)
             f.mcBDA.InserSQL("UPDATE APO_CUENCAS SET COD_DESAGUE_SUP = 1")
-            BorraFila(d, d.DG_Desagues, 0, "DG_Desagues")
+            Suprime(d.DG_Desagues, 0)
         End Using
         Assert.Equal(0, Consulta("SELECT * FROM APO_PUNTOS_DESAGUE").Rows.Count)
         Assert.Equal(0, CInt(Consulta("SELECT COD_DESAGUE_SUP FROM APO_CUENCAS").Rows(0)(0)))
-    End Sub
-
-    <Fact>
-    Sub UnNombreEscritoEnLaFilaNuevaDeAcuiferosSeGuardaAlCerrar()
-        Using a As New Acuiferos
-            a.Show()
-            a.DG_Acuiferos.CurrentCell = a.DG_Acuiferos.Rows(a.DG_Acuiferos.NewRowIndex).Cells("Nombre_acuifero")
-            a.DG_Acuiferos.BeginEdit(True)
-            a.DG_Acuiferos.EditingControl.Text = "Norte"
-            a.DG_Acuiferos.EndEdit()
-            a.Close()
-        End Using
-        Assert.Equal("Norte", Consulta("SELECT Nombre_acuifero FROM APO_ACUIFEROS").Rows.Cast(Of DataRow).Single()(0))
-        Assert.Empty(dialogos.Textos)
     End Sub
 
     <Fact>
@@ -220,8 +179,7 @@ Public Class EdicionTests
         Using d As New PT_Desag
             d.Show()
             d.DG_Desagues.CurrentCell = d.DG_Desagues.Rows(1).Cells("Nombre_puntos_desague")
-            d.DG_Desagues.Rows(1).Selected = True
-            GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(d.DG_Desagues, {New KeyEventArgs(Keys.Delete)})
+            Suprime(d.DG_Desagues, 1)
             d.Close()
         End Using
         Assert.Equal("A", Consulta("SELECT Nombre_puntos_desague FROM APO_PUNTOS_DESAGUE").Rows.Cast(Of DataRow).Single()(0))
@@ -247,7 +205,7 @@ Public Class EdicionTests
     Sub ResumenSubResumeLaSerieDeCadaSubcuenca()
         File.WriteAllText(Path.Combine(carpeta, "precip.txt"), "<NUMEROSERIES>" & vbCrLf & "2" & vbCrLf & "<TITULOS>" & vbCrLf & """Mes"" ""Anyo"" ""E1"" ""E2""" & vbCrLf & "<CONFIGTABLA>" & vbCrLf & "4" & vbCrLf & "<SERIES>" & vbCrLf & "10  1940  1.5  3" & vbCrLf & "11  1940  2.5  9" & vbCrLf)
         f.mcBDA.InserSQL("UPDATE APO_ARCHIVOS_SIMULACION SET RUTA = 'precip.txt' WHERE CodArchivo = 3")
-        AnyadeCuencas("A")
+        AnyadirSubcuencas(f, "A")
         f.mcBDA.InserSQL("UPDATE APO_CUENCAS SET COL_PRECIP = 2")
         Using r As New ResumenSub
             r.Show()
@@ -270,7 +228,7 @@ Public Class EdicionTests
 
     <Fact>
     Sub UnaSubcuencaConModeloSinColumnaDeETPPideDatos()
-        AnyadeCuencas("A")
+        AnyadirSubcuencas(f, "A")
         f.mcBDA.InserSQL("UPDATE APO_CUENCAS SET TIPO_MODELO_CUENCA = 1, COL_PRECIP = 1, COL_EVAPO = 1 WHERE CODIGO_CUENCA = 1")
         f.CompruebaPrecETP()
         Assert.False(f.FaltanDatos)
@@ -281,7 +239,7 @@ Public Class EdicionTests
 
     <Fact>
     Sub InfoCuencasGuardaLaSubcuencaElegidaAunqueLaTablaEsteEnOtroOrden()
-        AnyadeCuencas("A", "B")
+        AnyadirSubcuencas(f, "A", "B")
         f.mcBDA.InserSQL("DELETE FROM APO_CUENCAS WHERE CODIGO_CUENCA = 1")
         f.mcBDA.InserSQL("INSERT INTO APO_CUENCAS(CODIGO_CUENCA, SUPERFICIE_CUENCA, COL_PRECIP, COL_EVAPO, COL_TEMP, RES_PARCIALES, AJ_PRECIP, AJ_ETP, AJ_TEMP, COD_DESAGUE_SUP, COD_ACUIF_DESAGUE, TIPO_MODELO_NIEVE, DESCRIPCION) VALUES (1, 0, 0, 0, 0, 0, 1, 1, 1, 0, 0, 0, '')")
         f.IndCuenca = 0

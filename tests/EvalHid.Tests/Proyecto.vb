@@ -49,4 +49,10 @@ Friend Module Proyecto
         f.GuardaCuencas()
     End Sub
 
+    ''' <summary>Selects a row and presses Delete on the grid, as a user deletes it.</summary>
+    Friend Sub Suprime(grid As DataGridView, fila As Integer)
+        grid.Rows(fila).Selected = True
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New KeyEventArgs(Keys.Delete)})
+    End Sub
+
 End Module

@@ -40,8 +40,7 @@ Public Class RejillaTests
     <Fact>
     Sub SuprimirPideConfirmacionYBorraLaSubcuencaConSusDatos()
         AnyadirSubcuencas(f, "A", "B")
-        f.DG_Cuencas.Rows(0).Selected = True
-        GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f.DG_Cuencas, {New KeyEventArgs(Keys.Delete)})
+        Suprime(f.DG_Cuencas, 0)
         Assert.Equal({Global.EvalHid.My.Resources.EliminarCuenc}, dialogos.Textos)
         Assert.Equal({"B"}, Nombres("SELECT NomElem FROM TAuxEscElem"))
         Assert.Equal({"2"}, Nombres("SELECT CODIGO_CUENCA FROM APO_CUENCAS"))
