@@ -37,8 +37,8 @@ Module Module1
     Private MatrizInfiltraEvalHid(,) As String
     Private MatrizAportaDALVOLOR(,) As String
     ''' <summary>
-    ''' Set only when a series file does not have exactly two date columns. Main stops when it is
-    ''' set.
+    ''' Set when a series file does not have exactly two date columns or a row cannot be read.
+    ''' Main stops when it is set.
     ''' </summary>
     Private errorLectEval As Boolean = False
     Private errorCambioColum As Boolean = False
@@ -212,8 +212,8 @@ Module Module1
         LecturaArchivos()
         MatricesEvalhid()
 
-        ' Only the date-column check sets errorLectEval. Other parse errors in MatricesEvalhid are
-        ' logged and the run goes on.
+        ' The date-column check and any other parse error in MatricesEvalhid set errorLectEval, so
+        ' no partial matrix is written.
         If errorLectEval = True Then
             Return
         End If
@@ -377,6 +377,7 @@ Module Module1
                     Using Sr1 As New IO.StreamWriter("E2S_incidencias.sal", True, System.Text.Encoding.Default)
                         Sr1.WriteLine("Error en la lectura del archivo de Aportaciones de EvalHid.")
                     End Using
+                    errorLectEval = True
                     Return
                 End Try
 
@@ -440,6 +441,7 @@ Module Module1
                     Using Sr1 As New IO.StreamWriter("E2S_incidencias.sal", True, System.Text.Encoding.Default)
                         Sr1.WriteLine("Error en la lectura del archivo de Infiltraciones de EvalHid.")
                     End Using
+                    errorLectEval = True
                     Return
                 End Try
 
@@ -714,6 +716,7 @@ Module Module1
                         Using sw1 As New IO.StreamWriter("E2S_incidencias.sal", True, System.Text.Encoding.Default)
                             sw1.WriteLine("La base de datos que has intentado abrir es incorrecta.")
                         End Using
+                        mcBDA.CerrarBDA()
                         Return no
 
 
@@ -739,6 +742,9 @@ Module Module1
                         Return no
                     End If
                 Catch ex As Exception
+                    Using sw1 As New IO.StreamWriter("E2S_incidencias.sal", True, System.Text.Encoding.Default)
+                        sw1.WriteLine("La base de datos que has intentado abrir es incorrecta.")
+                    End Using
                     Return no
                 End Try
 

@@ -22,4 +22,16 @@ Partial Public Class E2STests
         Assert.Equal(4, filas.Select("CodEscenario = 1 AND CodElemento = 22").Length)
     End Sub
 
+    <Fact>
+    Public Sub Sustitucion2SinTablaAportacionLoAnota()
+        Dim config As String = Path.Combine(carpeta, "E2S.config")
+        File.WriteAllText(config, File.ReadAllText(config).Replace("<SUSTITUCION>" & vbCrLf & "1", "<SUSTITUCION>" & vbCrLf & "2"))
+        CreaModeloAQT(Path.Combine(carpeta, "aqt.mdb"), "DROP TABLE Aportacion")
+
+        Dim log As String = EjecutaE2S()
+
+        Assert.Contains("La base de datos que has intentado abrir es incorrecta.", log)
+        Assert.DoesNotContain("Fin: ", log)
+    End Sub
+
 End Class

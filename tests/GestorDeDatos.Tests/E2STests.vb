@@ -21,6 +21,8 @@ Public Class E2STests
         Dim inicio As New Diagnostics.ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "E2S.exe") & """")
         inicio.WorkingDirectory = carpeta
         inicio.UseShellExecute = False
+        ' Without a display an EditorBDA message box fails at once instead of waiting for a click.
+        inicio.EnvironmentVariables.Remove("DISPLAY")
         Using proceso As Diagnostics.Process = Diagnostics.Process.Start(inicio)
             Assert.True(proceso.WaitForExit(60000))
             Assert.Equal(0, proceso.ExitCode)
@@ -50,6 +52,7 @@ Public Class E2STests
     <InlineData("E2S.config", "<SUSTITUCION>" & vbCrLf & "1" & vbCrLf & "</SUSTITUCION>", "", "No existe o hay un error en la etiqueta SUSTITUCION.")>
     <InlineData("evalhid_q.txt", "<CONFIGTABLA>" & vbCrLf & "5", "<CONFIGTABLA>" & vbCrLf & "4", "No tiene el formato de fecha correcto.")>
     <InlineData("E2S.config", "1" & vbTab & "2", "1 2", "Error en la lectura de la etiqueta SUSTITUCIONAPORTACIONES.")>
+    <InlineData("evalhid_inf.txt", "11" & vbTab & "1980" & vbTab & "9.2" & vbTab & "8.2", "11", "Error en la lectura del archivo de Infiltraciones de EvalHid.")>
     Public Sub UnErrorDejaElArchivoDeSimgesComoEstaba(archivo As String, antes As String, despues As String, aviso As String)
         Dim ruta As String = Path.Combine(carpeta, archivo)
         Dim texto As String = File.ReadAllText(ruta)
