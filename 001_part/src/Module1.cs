@@ -1326,14 +1326,15 @@ internal partial class Module1
     }
 
     /// <summary>
-    /// Leaves the one-byte putback slot by restoring the get area saved at offsets 60 and 64.
+    /// Leaves the one-byte putback slot by restoring the get area saved at offsets 60 and 64, with
+    /// the read position at its saved start.
     /// </summary>
     internal static unsafe void tc(std.bf* self)
     {
         if ((long)Module1.acf((std.bd*)self) == (long)self + 72L)
         {
-            sbyte* savedEnd = (sbyte*)(*(int*)((long)self + 64L));
-            Module1.acl((std.bd*)self, (sbyte*)(*(int*)((long)self + 60L)), savedEnd, savedEnd);
+            sbyte* savedStart = (sbyte*)(*(int*)((long)self + 60L));
+            Module1.acl((std.bd*)self, savedStart, savedStart, (sbyte*)(*(int*)((long)self + 64L)));
         }
     }
 
@@ -1581,9 +1582,11 @@ internal partial class Module1
         int status = Module1.ve(self, value, 1, aCod);
         if (status != 0)
         {
+            Module1.delete((void*)value);
             return status;
         }
         *D = (float)(*value);
+        Module1.delete((void*)value);
         return 0;
     }
 
@@ -1597,9 +1600,11 @@ internal partial class Module1
         int status = Module1.ve(self, value, 1, aCod);
         if (status != 0)
         {
+            Module1.delete((void*)value);
             return status;
         }
         *D = *value;
+        Module1.delete((void*)value);
         return 0;
     }
 
@@ -1613,9 +1618,11 @@ internal partial class Module1
         int status = Module1.ve(self, value, 1, aCod);
         if (status != 0)
         {
+            Module1.delete((void*)value);
             return status;
         }
         *D = (int)(*value);
+        Module1.delete((void*)value);
         return 0;
     }
 
@@ -2463,7 +2470,7 @@ internal partial class Module1
                             System.IntPtr block = System.Runtime.InteropServices.Marshal.ReAllocHGlobal(new System.IntPtr((void*)begin), new System.IntPtr((int)(*__pexit_list_size * 4U + 8U)));
                             end = (delegate*<void>*)((long)block.ToPointer() - (long)begin + (long)end);
                             begin = (delegate*<void>*)block.ToPointer();
-                            *__pexit_list_size = *__pexit_list_size + 4U;
+                            *__pexit_list_size = *__pexit_list_size + 2U;
                         }
                     }
                     *end = func;
