@@ -32,7 +32,7 @@ Partial Public Class Form1
             If System.IO.File.Exists(dbfra) Then
 
                 ' The Aquatool database object is created only once. Later calls reuse it and skip
-                ' the scenario selection.
+                ' the scenario selection, unless that selection was cancelled.
                 If mcBDA2 Is Nothing Then
                     Try
                         mcBDA2 = New EditorBDA(dbfra, Escenario)
@@ -58,8 +58,10 @@ Partial Public Class Form1
                                     ' Verifica si se cancelo la seleccion de escenario
                                     If FormEscenario.NoEscenario = True Then
                                         ' The flag lets the caller stop loading after the user
-                                        ' cancels.
+                                        ' cancels; the object is dropped so the next call asks
+                                        ' again.
                                         NoCargar = True
+                                        mcBDA2 = Nothing
                                         Return False
                                     End If
                                     'Asigna escenario seleccionado

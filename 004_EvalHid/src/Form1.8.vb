@@ -30,6 +30,8 @@ Partial Public Class Form1
 
                 Dim dtBD_ParametrosMN As New DataTable
                 With dtBD_ParametrosMN
+                    ' The values in the file have a decimal point, whatever the system's culture.
+                    .Locale = CultureInfo.InvariantCulture
                     .Columns.Add("CODIGO_CUENCA", Type.GetType("System.Int32"))
                     .Columns.Add("CODIGO_PARAMETRO", Type.GetType("System.Int32"))
                     .Columns.Add("VALOR_PARAMETRO", Type.GetType("System.Double"))
@@ -38,6 +40,7 @@ Partial Public Class Form1
 
                 Dim dtBD_CondInicialesMN As New DataTable
                 With dtBD_CondInicialesMN
+                    .Locale = CultureInfo.InvariantCulture
                     .Columns.Add("CODIGO_CUENCA", Type.GetType("System.Int32"))
                     .Columns.Add("CODIGO_VARIABLE_ESTADO", Type.GetType("System.Int32"))
                     .Columns.Add("VALOR_VARIABLE_ESTADO", Type.GetType("System.Double"))
@@ -54,7 +57,7 @@ Partial Public Class Form1
                     Dim tipo_modelo_Cuenca As String = lectorCuencaP.DameValor("TIPO_MODELO_CUENCA", 0)
 
                     'Parámetros de cuenca
-                    Dim arp_cuenca() As String = lectorCuencaP.DameValor("PARAMETROS_CUENCA", 0).Trim(" "c).Split(" "c)
+                    Dim arp_cuenca() As String = lectorCuencaP.DameValor("PARAMETROS_CUENCA", 0).Trim(" "c).Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
                     For arp_c As Integer = 0 To arp_cuenca.Length - 1
                         ' Parameter codes come from the model type and position: CODIGO_PARAMETRO
                         ' = TIPO_MODELO_CUENCA * 100 + 1 + index, so type 3 with the third value
@@ -62,7 +65,7 @@ Partial Public Class Form1
                         dtBD_ParametrosMN.Rows.Add(cod_cuenca_P, CDbl(tipo_modelo_Cuenca) * 100 + 1 + arp_c, arp_cuenca(arp_c), 0)
                     Next
                     'Condiciones iniciales de cuenca
-                    Dim arcp_cuenca() As String = lectorCuencaP.DameValor("COND_INI_VAR_ESTADO", 0).Trim(" "c).Split(" "c)
+                    Dim arcp_cuenca() As String = lectorCuencaP.DameValor("COND_INI_VAR_ESTADO", 0).Trim(" "c).Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
                     For arcp_c As Integer = 0 To arcp_cuenca.Length - 1
                         ' State variable codes use a factor of 10 instead: type 3 with the first
                         ' value gives 31.
@@ -76,7 +79,7 @@ Partial Public Class Form1
                     If tipo_modelo_nieve <> "False" And tipo_modelo_nieve <> "" Then
 
                         'Parámetros de nieve
-                        Dim arp_nieve() As String = lectorCuencaP.DameValor("PARAMETROS_NIEVE", 0).Trim(" "c).Split(" "c)
+                        Dim arp_nieve() As String = lectorCuencaP.DameValor("PARAMETROS_NIEVE", 0).Trim(" "c).Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
                         For arp_n As Integer = 0 To arp_nieve.Length - 1
                             ' Snow rows use the same scheme with the snow model type and are
                             ' stored with TIPO_MODELO 1, keeping them apart from basin rows that
@@ -84,7 +87,7 @@ Partial Public Class Form1
                             dtBD_ParametrosMN.Rows.Add(cod_cuenca_P, CDbl(tipo_modelo_nieve) * 100 + 1 + arp_n, arp_nieve(arp_n), 1)
                         Next
                         'Condiciones iniciales de nieve
-                        Dim arcp_nieve() As String = lectorCuencaP.DameValor("COND_INI_VAR_ESTADO_NIEVE", 0).Trim(" "c).Split(" "c)
+                        Dim arcp_nieve() As String = lectorCuencaP.DameValor("COND_INI_VAR_ESTADO_NIEVE", 0).Trim(" "c).Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
                         For arcp_n As Integer = 0 To arcp_nieve.Length - 1
                             dtBD_CondInicialesMN.Rows.Add(cod_cuenca_P, CDbl(tipo_modelo_nieve) * 10 + 1 + arcp_n, arcp_nieve(arcp_n), 1)
                         Next
@@ -101,7 +104,7 @@ Partial Public Class Form1
                         ' Only UPDATE statements are run, so values are written only for rows
                         ' already in APO_PARAMETROS. Codes read from the file with no matching row
                         ' change nothing.
-                        mcBDA.InserSQL2("UPDATE APO_PARAMETROS SET APO_PARAMETROS.VALOR_PARAMETRO = " & drow("VALOR_PARAMETRO") & " WHERE (((APO_PARAMETROS.CODIGO_CUENCA)=" & drow("CODIGO_CUENCA") & ") AND ((APO_PARAMETROS.CODIGO_PARAMETRO)=" & drow("CODIGO_PARAMETRO") & ") AND ((APO_PARAMETROS.TIPO_MODELO)=" & drow("TIPO_MODELO") & "));")
+                        mcBDA.InserSQL2("UPDATE APO_PARAMETROS SET APO_PARAMETROS.VALOR_PARAMETRO = " & CDbl(drow("VALOR_PARAMETRO")).ToString(CultureInfo.InvariantCulture) & " WHERE (((APO_PARAMETROS.CODIGO_CUENCA)=" & drow("CODIGO_CUENCA") & ") AND ((APO_PARAMETROS.CODIGO_PARAMETRO)=" & drow("CODIGO_PARAMETRO") & ") AND ((APO_PARAMETROS.TIPO_MODELO)=" & drow("TIPO_MODELO") & "));")
                     Next
                     mcBDA.CerrarBDA()
                 Catch ex As Exception
@@ -111,7 +114,7 @@ Partial Public Class Form1
                 Try 'Introducir en la BD las condiciones iniciales leídas del archivo
                     mcBDA.AbrirBDA()
                     For Each drow As DataRow In dtBD_CondInicialesMN.Rows
-                        mcBDA.InserSQL2("UPDATE APO_VAR_ESTADO SET APO_VAR_ESTADO.VALOR_VARIABLE_ESTADO = " & drow("VALOR_VARIABLE_ESTADO") & " WHERE (((APO_VAR_ESTADO.CODIGO_CUENCA)=" & drow("CODIGO_CUENCA") & ") AND ((APO_VAR_ESTADO.CODIGO_VARIABLE_ESTADO)=" & drow("CODIGO_VARIABLE_ESTADO") & ") AND ((APO_VAR_ESTADO.TIPO_MODELO)=" & drow("TIPO_MODELO") & "));")
+                        mcBDA.InserSQL2("UPDATE APO_VAR_ESTADO SET APO_VAR_ESTADO.VALOR_VARIABLE_ESTADO = " & CDbl(drow("VALOR_VARIABLE_ESTADO")).ToString(CultureInfo.InvariantCulture) & " WHERE (((APO_VAR_ESTADO.CODIGO_CUENCA)=" & drow("CODIGO_CUENCA") & ") AND ((APO_VAR_ESTADO.CODIGO_VARIABLE_ESTADO)=" & drow("CODIGO_VARIABLE_ESTADO") & ") AND ((APO_VAR_ESTADO.TIPO_MODELO)=" & drow("TIPO_MODELO") & "));")
                     Next
                     mcBDA.CerrarBDA()
                 Catch ex As Exception

@@ -133,6 +133,37 @@ Public Class CalculoTests
     End Sub
 
     <Fact>
+    Sub EscribirArchivosVuelveAPedirElEscenarioSiSeCancelo()
+        ' No scenario is stored and the basin-model database has two: the first write is cancelled
+        ' at the choice, the second one picks the second scenario.
+        Ejecuta(aqt, "INSERT INTO Escenario VALUES (2, 'Futuro', '.', 'aport.txt')")
+        Ejecuta(rutaBD, "UPDATE APO_ARCHIVOS_SIMULACION SET EXTRA = '0' WHERE CodArchivo = 10")
+        Dim config As String = Path.Combine(carpeta, "E2S.config")
+        Dim eleccion As Integer = -1
+        Using d As New Dialogos(), reloj As New Timer With {.Interval = 50}, f As Form1 = Proyecto.Abrir(rutaBD)
+            AddHandler reloj.Tick, Sub()
+                                       For Each fe As FormEscenario In Application.OpenForms.OfType(Of FormEscenario).ToList()
+                                           If fe.Modal Then
+                                               reloj.Stop()
+                                               fe.CB_Escenario.SelectedIndex = eleccion
+                                               If eleccion = -1 Then fe.BT_Cancelar.PerformClick() Else fe.BT_Aceptar.PerformClick()
+                                           End If
+                                       Next
+                                   End Sub
+            reloj.Start()
+            f.BT_EscrArch.PerformClick()
+            Assert.False(File.Exists(config))
+            eleccion = 1
+            reloj.Start()
+            f.BT_EscrArch.PerformClick()
+
+            Dim lineas As String() = File.ReadAllLines(config)
+            Assert.Equal("2", lineas(Array.IndexOf(lineas, "<ESCENARIO>") + 1))
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Sub CargarParametrosDevuelveLosValoresDeUnArchivoEscrito()
         Dim bda As GestorDeDatos.EditorBDA = Ejecuta(rutaBD)
         Dim consulta As String = "SELECT CODIGO_CUENCA, CODIGO_PARAMETRO, VALOR_PARAMETRO, TIPO_MODELO FROM APO_PARAMETROS UNION ALL SELECT CODIGO_CUENCA, CODIGO_VARIABLE_ESTADO, VALOR_VARIABLE_ESTADO, TIPO_MODELO + 10 FROM APO_VAR_ESTADO ORDER BY 1, 4, 2"
@@ -142,7 +173,16 @@ Public Class CalculoTests
             f.BT_EscrArch.PerformClick()
             Ejecuta(rutaBD, "UPDATE APO_PARAMETROS SET VALOR_PARAMETRO = 0", "UPDATE APO_VAR_ESTADO SET VALOR_VARIABLE_ESTADO = 0")
             d.Archivo = Path.Combine(carpeta, "Apo_Modelos.inp")
-            f.CargarParámetrosToolStripMenuItem.PerformClick()
+            ' Read with two spaces between the values, as an edited file may have them, under a
+            ' culture whose decimal separator is a comma.
+            File.WriteAllText(d.Archivo, File.ReadAllText(d.Archivo).Replace(" ", "  "))
+            Dim cultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+            Try
+                f.CargarParámetrosToolStripMenuItem.PerformClick()
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = cultura
+            End Try
 
             Assert.Equal({"Se han importado correctamente los parámetros y las condiciones iniciales a EvalHid."}, d.Textos)
             Assert.Equal(20, escritos.Count)
