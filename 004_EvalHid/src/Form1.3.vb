@@ -385,7 +385,12 @@ Partial Public Class Form1
     Private Sub BT_Cuencas_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Cuencas.Click
         Dim i As Integer
 
-        IndCuenca = Me.DG_Cuencas.SelectedCells(0).RowIndex
+        IndCuenca = 0
+        Try
+            IndCuenca = Me.DG_Cuencas.SelectedCells(0).RowIndex
+        Catch ex As Exception
+
+        End Try
 
         ' An index past the table's last row falls back to the first basin.
         If IndCuenca > Dt_NomCuencas.Rows.Count - 1 Then
@@ -715,6 +720,7 @@ Partial Public Class Form1
                 ' overwriting any earlier copy.
                 System.IO.File.Copy(System.Windows.Forms.Application.StartupPath & "\Apo_etiquetas.inp", rutadirectorio & "\Apo_etiquetas.inp", True)
             Catch ex As Exception
+                MsgBox(My.Resources.Resources.NoArchNeces, MsgBoxStyle.OkOnly, My.Resources.Resources.atencion)
             End Try
         End If
         BT_EscrArch.Text = textoOriginal

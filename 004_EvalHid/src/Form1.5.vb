@@ -47,7 +47,12 @@ Partial Public Class Form1
             InfoCuencas.GuardaTodo()
             InfoCuencas.Close()
         Catch ex As Exception
-
+            ' With InfoCuencas closed, GuardaTodo has no sub-basin and always fails. A failed save
+            ' of an open one is shown, and errorr stops the caller.
+            If InfoCuencas.Visible Then
+                MsgBox(ex.Message)
+                InfoCuencas.errorr = True
+            End If
         End Try
     End Sub
 
@@ -77,7 +82,7 @@ Partial Public Class Form1
             FechaFin = FechaFin - CB_FechIni.SelectedIndex
         End If
 
-        If FechaFin < 0 Then
+        If FechaFin < 1 Then
             MsgBox(My.Resources.ErrorFechas, , My.Resources.atencion)
             FaltanDatos = True
             Exit Sub
@@ -270,7 +275,7 @@ Partial Public Class Form1
 
         mcBDA.AbrirBDA()
         Dim Tabla As Data.DataTable = mcBDA.dtConsultaBD("SELECT TAuxEscElem.NomElem, APO_CUENCAS.* FROM APO_CUENCAS INNER JOIN TAuxEscElem ON APO_CUENCAS.CODIGO_CUENCA = TAuxEscElem.CodElemento " _
-                                                         & "WHERE (((APO_CUENCAS.TIPO_MODELO_CUENCA)>0) AND ((APO_CUENCAS.COL_PRECIP)=0) OR ((APO_CUENCAS.COL_EVAPO)=0));", False)
+                                                         & "WHERE (((APO_CUENCAS.TIPO_MODELO_CUENCA)>0) AND (((APO_CUENCAS.COL_PRECIP)=0) OR ((APO_CUENCAS.COL_EVAPO)=0)));", False)
         mcBDA.CerrarBDA()
 
         If Tabla.Rows.Count > 0 Then

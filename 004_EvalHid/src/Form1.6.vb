@@ -126,7 +126,7 @@ Partial Public Class Form1
 
                         'Parametros de cuencas
                         mcBDA.AbrirBDA()
-                        Dt_Aux2 = mcBDA.dtConsultaBD("SELECT APO_PARAMETROS.VALOR_PARAMETRO FROM(APO_PARAMETROS) WHERE (((APO_PARAMETROS.CODIGO_CUENCA)=" & r("CODIGO_CUENCA") & ") AND ((APO_PARAMETROS.TIPO_MODELO)=1)); ", False)
+                        Dt_Aux2 = mcBDA.dtConsultaBD("SELECT APO_PARAMETROS.VALOR_PARAMETRO FROM(APO_PARAMETROS) WHERE (((APO_PARAMETROS.CODIGO_CUENCA)=" & r("CODIGO_CUENCA") & ") AND ((APO_PARAMETROS.TIPO_MODELO)=1)) ORDER BY APO_PARAMETROS.CODIGO_PARAMETRO; ", False)
                         mcBDA.CerrarBDA()
                         Vline = "<PARAMETROS_NIEVE>"
                         For Each p As DataRow In Dt_Aux2.Rows
@@ -137,7 +137,7 @@ Partial Public Class Form1
 
                         'Condiciones iniciales de las cuencas
                         mcBDA.AbrirBDA()
-                        Dt_Aux2 = mcBDA.dtConsultaBD("SELECT APO_VAR_ESTADO.VALOR_VARIABLE_ESTADO FROM(APO_VAR_ESTADO) WHERE (((APO_VAR_ESTADO.CODIGO_CUENCA)=" & r("CODIGO_CUENCA") & ") AND ((APO_VAR_ESTADO.TIPO_MODELO)=1));", False)
+                        Dt_Aux2 = mcBDA.dtConsultaBD("SELECT APO_VAR_ESTADO.VALOR_VARIABLE_ESTADO FROM(APO_VAR_ESTADO) WHERE (((APO_VAR_ESTADO.CODIGO_CUENCA)=" & r("CODIGO_CUENCA") & ") AND ((APO_VAR_ESTADO.TIPO_MODELO)=1)) ORDER BY APO_VAR_ESTADO.CODIGO_VARIABLE_ESTADO;", False)
                         mcBDA.CerrarBDA()
                         Vline = "<COND_INI_VAR_ESTADO_NIEVE>"
                         For Each p As DataRow In Dt_Aux2.Rows

@@ -81,16 +81,18 @@ Public Class CalculoTests
     <Theory>
     <InlineData("UPDATE APO_PARAMETROS SET VALOR_PARAMETRO = 40 WHERE CODIGO_CUENCA = 1001 AND CODIGO_PARAMETRO = 101 AND TIPO_MODELO = 0", "<<Error 303 en la cuenca 1001 ""Alta"": Temez: humedad inicial mayor que Hmax>>")>
     <InlineData("UPDATE APO_UNIDADES SET Checked = 0", Nothing)>
+    <InlineData("UPDATE APO_FECHA SET FECHA_INI = 1, FECHA_FIN = 0", "La fecha final es anterior a la fecha inicial.")>
     Sub UnErrorNoDejaResultadosNiElBotonDesactivado(sql As String, aviso As String)
         Ejecuta(rutaBD, sql)
         Dim original As String = File.ReadAllText(simges)
         Using d As New Dialogos(), f As Form1 = Proyecto.Abrir(rutaBD)
             f.BT_Calcular.PerformClick()
 
-            ' The engine's error line is shown; a failed write (no unit checked) stops silently.
+            ' The engine's error line is shown; a failed write (no unit checked) stops silently;
+            ' an end date one before the start (no period) stops before the engine.
             Assert.Equal(If(aviso Is Nothing, 0, 1), d.Textos.Count)
             If aviso IsNot Nothing Then Assert.Contains(aviso, d.Textos(0))
-            Assert.Equal(aviso IsNot Nothing, File.Exists(Path.Combine(carpeta, "Apo_errores.sal")))
+            Assert.Equal(aviso IsNot Nothing AndAlso aviso.StartsWith("<<"), File.Exists(Path.Combine(carpeta, "Apo_errores.sal")))
             Assert.False(f.CB_Resultados.Visible)
             Assert.True(f.BT_Calcular.Enabled)
             Assert.Equal(original, File.ReadAllText(simges))
@@ -115,6 +117,23 @@ Public Class CalculoTests
     End Sub
 
     <Fact>
+    Sub EscribirArchivosAvisaSiFaltaElArchivoDeEtiquetas()
+        Dim etiquetas As String = Path.Combine(Application.StartupPath, "Apo_etiquetas.inp")
+        File.Move(etiquetas, etiquetas & ".aparte")
+        Try
+            Using d As New Dialogos(), f As Form1 = Proyecto.Abrir(rutaBD)
+                f.BT_EscrArch.PerformClick()
+
+                Assert.Equal({"Falta un archivo necesario en la carpeta del programa (Apo_etiquetas.inp)."}, d.Textos)
+                Assert.True(f.BT_EscrArch.Enabled)
+                f.Close()
+            End Using
+        Finally
+            File.Move(etiquetas & ".aparte", etiquetas)
+        End Try
+    End Sub
+
+    <Fact>
     Sub EscribirArchivosNoEmparejaConSimgesUnElementoSinSerie()
         ' Elements 22 and 23 have no TipoDato 202 column: the point on 22 (before the one on 20)
         ' and the aquifer on 23 (after the one on 21) get no pair.
@@ -134,6 +153,10 @@ Public Class CalculoTests
 
     <Fact>
     Sub CargarParametrosDevuelveLosValoresDeUnArchivoEscrito()
+        ' Alta's snow model becomes Nieve2, its parameters and states stored out of code order.
+        Ejecuta(rutaBD, "UPDATE APO_CUENCAS SET TIPO_MODELO_NIEVE = 2 WHERE CODIGO_CUENCA = 1001", "DELETE FROM APO_PARAMETROS WHERE TIPO_MODELO = 1", "DELETE FROM APO_VAR_ESTADO WHERE TIPO_MODELO = 1",
+                "INSERT INTO APO_PARAMETROS SELECT 1001, CODIGO_PARAMETRO, VALORES_DEFECTO, 1 FROM APO_DEF_PARAMETROS WHERE CODIGO_TIPO_MODELO = 2 AND TIPO_MODELO = 1 ORDER BY CODIGO_PARAMETRO DESC",
+                "INSERT INTO APO_VAR_ESTADO VALUES (1001, 22, 5, 1), (1001, 21, 10, 1)")
         Dim bda As GestorDeDatos.EditorBDA = Ejecuta(rutaBD)
         Dim consulta As String = "SELECT CODIGO_CUENCA, CODIGO_PARAMETRO, VALOR_PARAMETRO, TIPO_MODELO FROM APO_PARAMETROS UNION ALL SELECT CODIGO_CUENCA, CODIGO_VARIABLE_ESTADO, VALOR_VARIABLE_ESTADO, TIPO_MODELO + 10 FROM APO_VAR_ESTADO ORDER BY 1, 4, 2"
         Dim valores = Function() bda.dtConsultaBD(consulta, False).Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray)).ToList()
@@ -145,7 +168,7 @@ Public Class CalculoTests
             f.CargarParámetrosToolStripMenuItem.PerformClick()
 
             Assert.Equal({"Se han importado correctamente los parámetros y las condiciones iniciales a EvalHid."}, d.Textos)
-            Assert.Equal(20, escritos.Count)
+            Assert.Equal(25, escritos.Count)
             Assert.Equal(escritos, valores())
             f.Close()
         End Using

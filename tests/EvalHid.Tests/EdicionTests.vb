@@ -59,6 +59,13 @@ Public Class EdicionTests
     End Sub
 
     <Fact>
+    Sub SubcuencasSinNingunaAvisaDeQueNoHay()
+        f.DG_Cuencas.ClearSelection()
+        f.BT_Cuencas.PerformClick()
+        Assert.Equal({Global.EvalHid.My.Resources.NoCuencas}, dialogos.Textos)
+    End Sub
+
+    <Fact>
     Sub InfoCuencasGuardaLaSubcuencaConSuModelo()
         AnyadirSubcuencas(f, "A", "B")
         f.IndCuenca = 1
@@ -228,7 +235,8 @@ Public Class EdicionTests
 
     <Fact>
     Sub UnaSubcuencaConModeloSinColumnaDeETPPideDatos()
-        AnyadirSubcuencas(f, "A")
+        ' B has no model and no columns: it is not simulated, so it asks for nothing.
+        AnyadirSubcuencas(f, "A", "B")
         f.mcBDA.InserSQL("UPDATE APO_CUENCAS SET TIPO_MODELO_CUENCA = 1, COL_PRECIP = 1, COL_EVAPO = 1 WHERE CODIGO_CUENCA = 1")
         f.CompruebaPrecETP()
         Assert.False(f.FaltanDatos)
