@@ -138,7 +138,7 @@ Public Class Charter_Add
         'Columna codigo de orden
         Dim nColumOr As New DataColumn("CodOrden", Type.GetType("System.Int32"))
         ' CodOrden keeps each row's position from before the sort below, which reorders rows when
-        ' FromDALVOLOR is set. The non-monthly path passes it to the chart instead of the row index.
+        ' FromDALVOLOR is set. Series are charted by it instead of by the row index.
         DT_Contenido.Columns.Add(nColumOr)
         For i2 = 0 To DT_Codigos.Rows.Count - 1
             DT_Contenido.Rows(i2).Item("CodOrden") = i2
@@ -176,6 +176,7 @@ Public Class Charter_Add
         If LectorDatos.CodFecha = -14 Then
             CB_SR_Meses.Enabled = False
             Dim vtMeses() As String = LectorDatos.DameVetorMeses
+            CB_SR_Meses.Items.Clear()
             For i1 = 0 To vtMeses.Length - 1
                 CB_SR_Meses.Items.Add(vtMeses(i1))
             Next
@@ -460,9 +461,14 @@ Public Class Charter_Add
                     Case "SIMRISK" : iElem = 3
                 End Select
                 If iElem = 0 Then
-                    ' In code mode the result is picked through CodResult for the selected element
-                    ' type. Other models take the first result.
-                    CB_S6.SelectedValue = CodResult(iElem, CB_S8.SelectedValue)
+                    ' The result is picked through CodResult for the selected element type, or by
+                    ' its name in ElemResultDALVOLOR when elements are matched by name. Other
+                    ' models take the first result.
+                    If CodDALVOLOR <> -1 Then
+                        CB_S6.SelectedValue = CodResult(iElem, CB_S8.SelectedValue)
+                    Else
+                        CB_S6.Text = ElemResultDALVOLOR(iElem, CB_S8.SelectedValue)
+                    End If
                 Else
                     CB_S6.SelectedIndex = 0
                 End If
@@ -712,17 +718,17 @@ Public Class Charter_Add
                     ' One colour per series of the group, indices 0 to numeroSeries.
                     vectorColor(numeroSeries) 'crear vector de colores
                     For i1 = 0 To numeroSeries
-                        GrafPrincipal.AnyadirSerie(LectorDatos.DameVetorValoresX(claveIndex + i1), claveIndex + i1)
+                        GrafPrincipal.AnyadirSerie(LectorDatos.DameVetorValoresX(DT_Contenido.Rows(claveIndex + i1).Item("CodOrden")), DT_Contenido.Rows(claveIndex + i1).Item("CodOrden"))
                         GrafPrincipal.Chart1.Series(i1).Color = vtColores(i1)
                     Next
                     Dim codGraf As Integer = 0
-                    ' Takes the code in column 2 of the first row whose first and third names
+                    ' Takes the third-level code of the first row whose first and third names
                     ' equal the visible texts. When none matches, codGraf stays 0 and the axis
                     ' title is left unchanged.
                     For i1 = 0 To DT_Codigos.Rows.Count - 1
                         If DT_Contenido.Rows(i1).Item(0) = CB_S8.Text Then
                             If DT_Contenido.Rows(i1).Item(2) = CB_S6.Text Then
-                                codGraf = DT_Codigos.Rows(i1).Item(2)
+                                codGraf = DT_Contenido.Rows(i1).Item(2 + vtredim)
                                 Exit For
                             End If
                         End If
@@ -744,6 +750,10 @@ Public Class Charter_Add
                     GrafPrincipal.TítuloPrincipal = TituloSerie
                 Else
                     Dim numeroSerie As Integer
+                    If CB_SR_Meses.SelectedIndex = -1 Then
+                        GrafPrincipal.CambiarMensaje = "No hay ningún mes seleccionado."
+                        Exit Sub
+                    End If
                     Try
                         ' Series names must be unique, so Add throws for a month already added;
                         ' that exception is the duplicate check.
@@ -758,12 +768,12 @@ Public Class Charter_Add
                     GrafPrincipal.Chart1.ChartAreas(0).AxisX.LabelStyle.Format = ""
 
                     For i1 = 0 To numeroSeries
-                        Dim NuevaS As String() = LectorDatos.DameSerie(claveIndex + i1)
+                        Dim NuevaS As String() = LectorDatos.DameSerie(DT_Contenido.Rows(claveIndex + i1).Item("CodOrden"))
                         ' X is 100 minus the stored value, e.g. 10 becomes 90, giving
                         ' non-exceedance probability. Y is the entry of the chosen month, so the
                         ' month list order must match the order of each series array.
                         GrafPrincipal.Chart1.Series(numeroSerie).Points. _
-                            AddXY((100 - CDbl(LectorDatos.DameVetorValoresX(claveIndex + i1))), NuevaS(CB_SR_Meses.SelectedIndex))
+                            AddXY((100 - CDbl(LectorDatos.DameVetorValoresX(DT_Contenido.Rows(claveIndex + i1).Item("CodOrden")))), NuevaS(CB_SR_Meses.SelectedIndex))
                     Next
                     GrafPrincipal.CargarSeriesEdicion("")
                     GrafPrincipal.Chart1.ChartAreas(0).AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Number

@@ -93,11 +93,14 @@ Public Class Charter_Analisis
 
     Private Sub BT_GenerarGD_Click(sender As System.Object, e As System.EventArgs) Handles BT_GenerarGD.Click
         BT_GenerarGD.Enabled = False
-        Application.DoEvents()
         BT_GenerarGD.Text = "Generando..."
+        Application.DoEvents()
 
-        ' If this throws, the button stays disabled with the busy text.
-        LectorDatos.GenerarGD()
+        Try
+            LectorDatos.GenerarGD()
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
 
         BT_GenerarGD.Text = "Generar Gráfico Dinámico"
         BT_GenerarGD.Enabled = True

@@ -106,14 +106,14 @@ Public Class Charter_Grafico
             MsStreamCH.Seek(0, System.IO.SeekOrigin.Begin)
             value.Chart1.Serializer.Load(MsStreamCH)
             MsStreamCH.Close()
-            ' Arrays are reference types, so both controls now share the same Serie_Resultado
-            ' array.
-            value.Serie_Resultado = Serie_Resultado
+            ' The copy gets its own Serie_Resultado array, so deleting a series in one chart
+            ' leaves the other's result indices as they are.
+            If Serie_Resultado IsNot Nothing Then value.Serie_Resultado = Serie_Resultado.Clone()
             For i = 0 To value.Chart1.Series.Count - 1
                 value.Chart1.Series.Item(i).Enabled = True
             Next
             value.Chart1.Legends(0).CustomItems.Clear()
-            Chart1.ChartAreas.Item(0).AxisX.IntervalAutoMode = -1
+            Chart1.ChartAreas.Item(0).AxisX.IntervalAutoMode = IntervalAutoMode.VariableCount
         End Set
     End Property
 
@@ -1381,8 +1381,8 @@ Terminar:
             Chart1.ChartAreas(0).AxisY2.ScaleView.Size = Chart1.ChartAreas(0).AxisY2.Maximum
             inicio = False
         End If
-        Dim new_size As Integer
-        ' Assigning a Double to an Integer rounds it. Example: 100 / 1.5 = 66.67 is stored as 67.
+        Dim new_size As Double
+        ' Example: 100 / 1.5 = 66.67.
         new_size = Chart1.ChartAreas(0).AxisX.ScaleView.Size / (1.5)
         Chart1.ChartAreas(0).AxisX.ScaleView.Size = new_size
         If Chart1.ChartAreas(0).AxisX2.ScaleView.Size > 0 Then
@@ -1405,9 +1405,9 @@ Terminar:
             Exit Sub
         End If
         If inicio <> True Then
-            Dim new_size As Integer
-            ' Grows by 1.55, not 1.5. Example: 67 becomes 103.85, stored as 104; that is past a
-            ' Maximum of 100, so the reset below runs.
+            Dim new_size As Double
+            ' Grows by 1.55, not 1.5. Example: 66.67 becomes 103.33; that is past a Maximum of
+            ' 100, so the reset below runs.
             new_size = Chart1.ChartAreas(0).AxisX.ScaleView.Size * (1.55)
             Chart1.ChartAreas(0).AxisX.ScaleView.Size = new_size
             If Chart1.ChartAreas(0).AxisX2.ScaleView.Size > 0 Then
@@ -1434,7 +1434,7 @@ Terminar:
             If Chart1.ChartAreas(0).AxisY.ScaleView.Size >= Chart1.ChartAreas(0).AxisY.Maximum Then
                 Chart1.ChartAreas(0).AxisY.ScaleView.Size = Chart1.ChartAreas(0).AxisY.Maximum
             End If
-            If Chart1.ChartAreas(0).AxisY.ScaleView.Size > 0 And Chart1.ChartAreas(0).AxisY2.ScaleView.Size >= Chart1.ChartAreas(0).AxisY2.Maximum Then
+            If Chart1.ChartAreas(0).AxisY2.ScaleView.Size > 0 And Chart1.ChartAreas(0).AxisY2.ScaleView.Size >= Chart1.ChartAreas(0).AxisY2.Maximum Then
                 Chart1.ChartAreas(0).AxisY2.ScaleView.Size = Chart1.ChartAreas(0).AxisY2.Maximum
             End If
             ' After zooming out, the view starts at the X minimum and at 0 on both Y axes.

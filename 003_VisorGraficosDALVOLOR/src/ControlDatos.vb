@@ -426,7 +426,7 @@ Public Class ControlDatos
             Cod_fec_Refresh = CodFecha
             Cod_fecObs_Refresh = CodFecha_Obs
             If Not observed Then
-                If Not CodFecha < 0 Then
+                If CodFecha > 0 Then
                     'tengo que crear un número de columnas 
                     '(Desplegables mas Abcisas)
                     numColumFech = CodFecha - numResult
@@ -605,6 +605,7 @@ Public Class ControlDatos
                         Else
                             'si hay más que mostramos mensaje y continúa
                             MsgBox("No coinciden las líneas de códigos de <CODELEMENTOS> con el número de títulos (desplegables). No se utilizarán estos códigos.")
+                            Codigos = Nothing
                         End If
                     End If
                 Else
@@ -710,6 +711,7 @@ salir:
             If CodFecha = -14 Then
                 Dim Para_ANIINI As Integer = Aniini
                 Dim Para_MESINI As Integer = mesini
+                ReDim vectMeses(0)
                 vectMeses(0) = Para_MESINI & "/" & Para_ANIINI
                 Para_MESINI += 1
                 If Para_MESINI > 12 Then

@@ -17,15 +17,17 @@ Friend Class FuncionesEspeciales
                     Dim i As Integer, iRowCount As Integer, iColCurrent As Integer
 
                     strClip = My.Computer.Clipboard.GetText
-                    strArray = Split(strClip, vbLf)
+                    strArray = Split(Replace(strClip, vbCrLf, vbLf), vbLf)
                     'If the row in the clipboard is greather than the rows in "Origen" Grid
                     ' we create a new rows in table original
-                    If strArray.Count > (dtOrig.Rows.Count) Then
-                        iRowCount = strArray.Count - dtOrig.Rows.Count
-                        ' Adds one fewer row than the line surplus because text ending in a
-                        ' newline yields an empty last element; e.g. 5 lines against 2 rows adds
-                        ' 2, giving 4.
-                        For i = 0 To iRowCount - 2
+                    ' Only non-blank lines take a row, so they are the ones counted.
+                    iRowCount = 0
+                    For Each nextline In strArray
+                        If nextline <> "" Then iRowCount = iRowCount + 1
+                    Next
+                    If iRowCount > (dtOrig.Rows.Count) Then
+                        iRowCount = iRowCount - dtOrig.Rows.Count
+                        For i = 0 To iRowCount - 1
                             dtOrig.Rows.Add()
                         Next
                     End If
@@ -45,14 +47,14 @@ Friend Class FuncionesEspeciales
                             Next
                             row = Nothing
                             iFila = iFila + 1
-                            If iFila > .Rows.Count Then Exit For
+                            If iFila >= .Rows.Count Then Exit For
                         End If
 
                     Next
                 End If
             End With
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Function
 

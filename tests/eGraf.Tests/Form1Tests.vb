@@ -183,4 +183,68 @@ Public Class Form1Tests
         Assert.Equal({100.4, 68.4, 36.4}, curva.Points.Select(Function(p) p.YValues(0)))
         Assert.Equal("Probabilidad", ventana.Grafico.TituloEjeX)
     End Sub
+
+    <Fact>
+    Public Sub SimriskPideElSegundoEmbalseDelArchivoYActualizarNoRepiteLosMeses()
+        Dim carpeta As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(carpeta)
+        File.Copy(Path.Combine(Datos, "F_orden.txt"), Path.Combine(carpeta, "F_orden.txt"))
+        Dim ventana As Form1 = Abre(Path.Combine(carpeta, "F_orden.txt"), "", "<MODELO>SIMRISK</MODELO><TIPOELEMENTO>12</TIPOELEMENTO><CODELEMENTO>101</CODELEMENTO>")
+
+        ' The lists put Embalse Norte first; its series are the last three of the file.
+        Dim series = ventana.Grafico.Chart1.Series
+        Assert.Equal({"10", "50", "90"}, series.Select(Function(s) s.Name))
+        Assert.Equal(28.0, series(2).Points(0).YValues(0))
+
+        ' Actualizar loads the lists again, and the month list keeps its twelve months.
+        Using d As New Dialogos()
+            ventana.Grafico.BT_Refresh.PerformClick()
+        End Using
+        Directory.Delete(carpeta, True)
+        Assert.Equal(12, ventana.Add.CB_SR_Meses.Items.Count)
+    End Sub
+
+    <Fact>
+    Public Sub BorrarUnaSerieEnLaCopiaDejaElGraficoOriginal()
+        Dim ventana As Form1 = Abre(Path.Combine(DatosGestor, "A_mensual.txt"), Path.Combine(DatosGestor, "A_obs.txt"))
+        ventana.Add.BT_Anyadir.PerformClick()
+        ventana.TB_Menus.SelectedTab = ventana.TP_Observed
+        ventana.Observados.BT_Anyadir.PerformClick()
+        ventana.Grafico.Chart1_DoubleClick(ventana.Grafico.Chart1, EventArgs.Empty)
+
+        ' In the copy's window, the pointer rests on the first series and its menu deletes it.
+        Dim formulario As Form = Application.OpenForms.Cast(Of Form).Single(Function(f) f.Text = "Second_eGraf 1")
+        Dim copia As Charter_Grafico = formulario.Controls.OfType(Of Charter_Grafico).Single()
+        Dim grafico As Chart = copia.Chart1
+        grafico.Refresh()
+        Dim punto As Point = (From x In Enumerable.Range(0, grafico.Width), y In Enumerable.Range(0, grafico.Height) Where grafico.HitTest(x, y).Series Is grafico.Series(0) Select New Point(x, y)).First()
+        GetType(Control).GetMethod("OnMouseMove", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grafico, {New MouseEventArgs(MouseButtons.None, 0, punto.X, punto.Y, 0)})
+        copia.BorrarToolStripMenuItem.PerformClick()
+        formulario.Dispose()
+
+        Assert.Equal({3}, copia.Serie_Resultado)
+        Assert.Equal({0, 3}, ventana.Grafico.Serie_Resultado)
+    End Sub
+
+    <Fact>
+    Public Sub PegaLasFilasCopiadasDeUnaHojaDeCalculo()
+        Dim tabla As New DataTable
+        tabla.Columns.Add("Nombre")
+        tabla.Columns.Add("A")
+        tabla.Columns.Add("B")
+        tabla.Rows.Add("x")
+        Using formulario As New Form
+            Dim rejilla As New DataGridView
+            formulario.Controls.Add(rejilla)
+            rejilla.DataSource = tabla
+            formulario.Show()
+            Clipboard.SetText("1" & vbTab & "2" & vbCrLf & "3" & vbTab & "4" & vbCrLf)
+            Dim funciones As New FuncionesEspeciales
+            funciones.PegarTablaDePortapapeles(rejilla, tabla)
+
+            ' Spreadsheets end each line with CR LF; no cell keeps the CR.
+            Assert.Equal(2, tabla.Rows.Count)
+            Assert.Equal({"1", "2", "3", "4"}, {CStr(rejilla.Rows(0).Cells(1).Value), CStr(rejilla.Rows(0).Cells(2).Value), CStr(rejilla.Rows(1).Cells(1).Value), CStr(rejilla.Rows(1).Cells(2).Value)})
+        End Using
+    End Sub
 End Class
