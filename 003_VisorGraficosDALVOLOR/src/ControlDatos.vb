@@ -631,8 +631,9 @@ Public Class ControlDatos
                             ' columns fill rows that already exist.
                             If col = 1 Then DT_Datos_Codigos.Rows.Add() 'Añado una fila en la tabla de códigos
                             ' The columns are Int32, so each tab-separated code is converted on
-                            ' assignment, one per series row in TITULOS order.
-                            DT_Datos_Codigos.Rows.Item(i).Item(col - 1) = CodAux(i)
+                            ' assignment, one per series row in TITULOS order; a row past the
+                            ' line's last code keeps no code.
+                            If i < CodAux.Length Then DT_Datos_Codigos.Rows.Item(i).Item(col - 1) = CodAux(i)
                         Next
                     Else
                         'si no hay ningún valor de código
