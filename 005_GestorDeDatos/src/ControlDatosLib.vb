@@ -403,8 +403,8 @@ Public Class ControlDatosLib
                             ' Observed data read against a negative simulated code needs a code of
                             ' zero or below whose date-column count, per ConfigTabla, matches the
                             ' simulated one. ConfigTabla answers -11, -12 and -15 differently
-                            ' according to observados, so the flag is switched around these calls
-                            ' to choose which answer is taken.
+                            ' according to observados, which stays set here, so the observed file's
+                            ' date columns are counted.
                             If CodFecha < 0 Then
                                 If CodFecha_Obs > 0 Then
                                     If Not refrescar Then
@@ -424,7 +424,6 @@ Public Class ControlDatosLib
                                         LectCorrecta = False
                                         Exit Sub
                                     Else
-                                        observados = False
                                         numColumFech = ConfigTabla(CodFecha_Obs)
                                         observados = True
                                     End If

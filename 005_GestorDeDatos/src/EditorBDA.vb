@@ -60,9 +60,9 @@ Public Class EditorBDA
         Try
             myAdaptador.Fill(mdatatable)
         Catch vError As Exception
-            ' An error returns its message as if it were the value, so a failure and a result both
-            ' come back as a plain string.
-            Return vError.Message
+            ' An error shows its message and returns Nothing, so it is never taken for a value.
+            MsgBox(vError.Message.ToString)
+            Return Nothing
         End Try
         '
         If mdatatable.Rows.Count = 0 Then
@@ -310,13 +310,20 @@ Public Class EditorBDA
         'Actualiza el Fichero con los nuevo Datos
         With Me
             'SQL1 Borrar la Tabla
-            .AbrirBDA()
+            B_Correcto = .AbrirBDA()
             ' The delete runs on its own connection, while the inserts go through the shared
-            ' connection reopened below.
-            .InserSQL(S_sqlBorrar)
+            ' connection reopened below. A failed open or delete writes nothing and returns False.
+            If B_Correcto Then B_Correcto = .InserSQL(S_sqlBorrar)
             Call .CerrarBDA()
+            If Not B_Correcto Then
+                ActualizaTabla = False
+                Exit Function
+            End If
 
-            .AbrirBDA()
+            If Not .AbrirBDA() Then
+                ActualizaTabla = False
+                Exit Function
+            End If
             For Each dr As DataRow In DT_Datos.Rows
                 ' S_sqlEscribe1 must end right before the first value (for example up to "VALUES
                 ' ("), because values follow in S_Campos order and " )" is appended at the end.
@@ -330,7 +337,7 @@ Public Class EditorBDA
                     If dr.Item(S_Campos(0)).GetType Is System.Type.GetType("System.DBNull") Then
                         S_sqlEscribe = S_sqlEscribe + "Null"
                     Else
-                        S_sqlEscribe = S_sqlEscribe & (dr.Item(S_Campos(0)))
+                        S_sqlEscribe = S_sqlEscribe & Convert.ToString(dr.Item(S_Campos(0)), Globalization.CultureInfo.InvariantCulture)
                     End If
                 End If
                 For I_Pos = 1 To S_Campos.Length - 1
@@ -342,14 +349,15 @@ Public Class EditorBDA
                         If dr.Item(S_Campos(I_Pos)).GetType Is System.Type.GetType("System.DBNull") Then
                             S_sqlEscribe = S_sqlEscribe + ", " + "Null"
                         Else
-                            S_sqlEscribe = S_sqlEscribe & ", " & (dr.Item(S_Campos(I_Pos)))
+                            S_sqlEscribe = S_sqlEscribe & ", " & Convert.ToString(dr.Item(S_Campos(I_Pos)), Globalization.CultureInfo.InvariantCulture)
                         End If
                     End If
                 Next
                 S_sqlEscribe = S_sqlEscribe + " )"
-                ' Each row is inserted on its own; a failing row shows a message and the loop
-                ' continues with the next one.
+                ' Each row is inserted on its own; a failing row shows a message, the loop
+                ' continues with the next one and False is returned.
                 B_Correcto = .InserSQL2(S_sqlEscribe)
+                If Not B_Correcto Then ActualizaTabla = False
                 S_Error = S_Error + 1
             Next
 
@@ -370,6 +378,7 @@ Public Class EditorBDA
                 oDT_Sch = MiConexion2.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, Nothing)
             Catch ex As Exception
                 MsgBox(ex.Message, MsgBoxStyle.Critical)
+                CerrarBDA()
                 Return Nothing
             End Try
         End Using

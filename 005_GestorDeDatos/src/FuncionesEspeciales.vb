@@ -26,7 +26,7 @@ Public Class FuncionesEspeciales
             ' Recuperamos los datos del portapapele si los hay
 
             With xTabla
-                ' Any exception ends the paste silently and keeps the cells already written.
+                ' Any exception ends the paste with its message and keeps the cells already written.
                 iFila = 0                 ' Inicio en la 1ª fila
                 iColumna = 1              ' Inicio en la 1ª columna de datos (El 0 es del nº de fila)
 
@@ -34,15 +34,14 @@ Public Class FuncionesEspeciales
                 If My.Computer.Clipboard.ContainsText Then
                     sTexto = My.Computer.Clipboard.GetText()
                     ' Extraemos las filas en sFila
-                    sFilas = Split(sTexto, vbLf)
+                    ' CR LF line ends become LF, and a last line feed leaves no empty piece.
+                    sFilas = Split(Replace(sTexto, vbCrLf, vbLf).TrimEnd(vbLf), vbLf)
                     'Antes de jaurriarnos tenemos que mirar que hay filas dispones
                     If sFilas.Count > dtOrig.Rows.Count Then
                         'Ampliamos el original en tantas filas como tiene de más
                         Dim rows_to_add As Integer = sFilas.Count - dtOrig.Rows.Count
-                        ' One row fewer than the difference is added, allowing for the empty piece
-                        ' after a trailing line feed: 3 table rows and the text "a\nb\nc\nd\n"
-                        ' give 5 pieces and 1 added row.
-                        For i = 0 To rows_to_add - 2
+                        ' 3 table rows and the text "a\nb\nc\nd\n" give 4 pieces and 1 added row.
+                        For i = 0 To rows_to_add - 1
                             dtOrig.Rows.Add()
                         Next
                     End If
@@ -52,8 +51,6 @@ Public Class FuncionesEspeciales
                         If sDatos <> "" Then
                             iColumna = 1              ' Inicio en la 1ª columna de datos (El 0 es del nº de fila)
                             With .Rows(iFila)
-                                ' Only line feeds split rows, so with CR LF text a carriage return
-                                ' stays at the end of each row's last value.
                                 DatosAr = Split(sDatos, vbTab)
                                 For Each DatoAr In DatosAr
                                     .Cells(iColumna).Value = DatoAr
@@ -63,14 +60,14 @@ Public Class FuncionesEspeciales
                                 Next
                             End With
                             iFila += 1
-                            If iFila > .Rows.Count Then Exit For
+                            If iFila >= .Rows.Count Then Exit For
                         End If
                     Next
                 End If
 
             End With
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         End Try
     End Sub
 #End Region

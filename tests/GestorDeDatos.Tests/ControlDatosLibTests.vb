@@ -34,6 +34,26 @@ Public Class ControlDatosLibTests
     End Sub
 
     <Fact>
+    Public Sub LeeObservadoConFechasDeRangoFrenteAlSimulado()
+        ' Code -11: the observed file keeps its month and year columns, and ANIINI to MESFIN give
+        ' the axis.
+        Dim observado As String = Path.GetTempFileName()
+        File.WriteAllText(observado, File.ReadAllText(Path.Combine(Datos, "A_obs.txt")).Replace("-2", "-11") &
+                          "<ANIINI>" & vbCrLf & "2000" & vbCrLf & "</ANIINI>" & vbCrLf & "<MESINI>" & vbCrLf & "10" & vbCrLf & "</MESINI>" & vbCrLf &
+                          "<ANIFIN>" & vbCrLf & "2002" & vbCrLf & "</ANIFIN>" & vbCrLf & "<MESFIN>" & vbCrLf & "9" & vbCrLf & "</MESFIN>" & vbCrLf)
+        Dim lector As New ControlDatosLib
+        lector.RutaArchivResult(0) = Path.Combine(Datos, "A_mensual.txt")
+        Using dialogos As New Dialogos()
+            lector.RutaArchivResult(1) = observado
+        End Using
+        File.Delete(observado)
+
+        Assert.True(lector.LecturaCorrecta)
+        Assert.Equal("10.391", lector(3)(0))
+        Assert.Equal(New Date(2002, 9, 1), CType(lector.DameLeyendaX(3), Date())(23))
+    End Sub
+
+    <Fact>
     Public Sub LeeLaTablaDeValoresEnLaCarpetaDelResultado()
         ' SERIESTABLA names B_valores.txt, beside the result file and not in the working folder.
         Dim lector As New ControlDatosLib

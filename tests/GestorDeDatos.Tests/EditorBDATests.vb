@@ -59,6 +59,38 @@ Public Class EditorBDATests
     End Sub
 
     <Fact>
+    Public Sub ActualizaTablaDevuelveFalseSiFallaElBorradoOLaEscritura()
+        Dim cuencas As DataTable = bda.dtConsultaBD("SELECT * FROM TAuxEscElem ORDER BY CodElemento")
+        Dim campos As String() = {"CodEscenario", "CodElemento", "CodTipoElem", "NomElem", "NumUser"}
+        Using dialogos As New Dialogos()
+            ' A failed delete writes nothing, so no row is doubled.
+            Assert.False(bda.ActualizaTabla(cuencas, "Delete Otra.* FROM Otra;", "CodElemento",
+                                            "INSERT INTO TAuxEscElem(CodEscenario, CodElemento, CodTipoElem,  NomElem, NumUser) VALUES (", campos))
+            Assert.Equal("A,B", Columna("SELECT NomElem FROM TAuxEscElem ORDER BY CodElemento"))
+            ' Rows that can't be written after the delete.
+            Assert.False(bda.ActualizaTabla(cuencas, "Delete TAuxEscElem.* FROM TAuxEscElem;", "CodElemento",
+                                            "INSERT INTO TAuxEscElem(CodEscenario, CodElemento, CodTipoElem,  NomElem, Otra) VALUES (", campos))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ActualizaTablaEscribeDecimalesConComaRegional()
+        Dim cuencas As DataTable = bda.dtConsultaBD("SELECT CODIGO_CUENCA, SUPERFICIE_CUENCA FROM APO_CUENCAS ORDER BY CODIGO_CUENCA")
+        cuencas.Rows(0)("SUPERFICIE_CUENCA") = 12.5
+        Dim cultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
+        Try
+            Using dialogos As New Dialogos()
+                Assert.True(bda.ActualizaTabla(cuencas, "Delete APO_CUENCAS.* FROM APO_CUENCAS;", "CODIGO_CUENCA",
+                                               "INSERT INTO APO_CUENCAS(CODIGO_CUENCA, SUPERFICIE_CUENCA) VALUES (", {"CODIGO_CUENCA", "SUPERFICIE_CUENCA"}))
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = cultura
+        End Try
+        Assert.Equal(12.5, CDbl(bda.dtConsultaBD("SELECT SUPERFICIE_CUENCA FROM APO_CUENCAS WHERE CODIGO_CUENCA = 1").Rows(0)(0)))
+    End Sub
+
+    <Fact>
     Public Sub DtsetUpdateBDEscribeFilasCambiadasYNuevas()
         ' As EvalHid stores a chosen series file: the row of CodArchivo 3 changes.
         Dim datos As DataSet = bda.dtsetConsultaBD("SELECT APO_ARCHIVOS_SIMULACION.* FROM APO_ARCHIVOS_SIMULACION WHERE APO_ARCHIVOS_SIMULACION.CodModelo = 9 ORDER BY APO_ARCHIVOS_SIMULACION.CodArchivo;", "APO_ARCHIVOS_SIMULACION")
