@@ -111,8 +111,8 @@ Public Class AsigPDS
         Me.CLB_Subc.Items.Clear()
 
         Form1.mcBDA.AbrirBDA()
-        ' Unlike the load query, this one also requires COD_GIS and has no ORDER BY.
-        Dim subcuencas As DataTable = Form1.mcBDA.dtConsultaBD("SELECT TAuxEscElem.NomElem FROM APO_CUENCAS INNER JOIN TAuxEscElem ON APO_CUENCAS.CODIGO_CUENCA = TAuxEscElem.CodElemento WHERE (((APO_CUENCAS.COD_DESAGUE_SUP)=0) AND ((APO_CUENCAS.COD_GIS) Is Not Null));", False)
+        ' The same list as on load.
+        Dim subcuencas As DataTable = Form1.mcBDA.dtConsultaBD("SELECT TAuxEscElem.NomElem FROM APO_CUENCAS INNER JOIN TAuxEscElem ON APO_CUENCAS.CODIGO_CUENCA = TAuxEscElem.CodElemento WHERE (((APO_CUENCAS.COD_DESAGUE_SUP)=0)) ORDER BY TAuxEscElem.CodElemento;", False)
         Form1.mcBDA.CerrarBDA()
 
         For i As Integer = 0 To subcuencas.Rows.Count - 1

@@ -126,9 +126,18 @@ Public Class GIS
                         ' Reads the attribute row of the single selected feature. C_Code must name
                         ' a column of that layer.
                         DT = CType(SubCuencas.Selection, DotSpatial.Data.IAttributeSource).GetAttributes(0, numsel) 'se toman los datos del shape
+                        Dim DTAux As DataTable
                         Form1.mcBDA.AbrirBDA()
-                        Dim DTAux As DataTable = Form1.mcBDA.dtConsultaBD("SELECT APO_CUENCAS.CODIGO_CUENCA FROM(APO_CUENCAS) WHERE (((APO_CUENCAS.COD_GIS)=" & CodigoGisSQL(DT.Rows(0)(C_Code)) & "));", False)
-                        Form1.mcBDA.CerrarBDA()
+                        Try
+                            DTAux = Form1.mcBDA.dtConsultaBD("SELECT APO_CUENCAS.CODIGO_CUENCA FROM(APO_CUENCAS) WHERE (((APO_CUENCAS.COD_GIS)=" & CodigoGisSQL(DT.Rows(0)(C_Code)) & "));", False)
+                        Catch ex As Exception
+                            ' A code that is not a number (an empty attribute) is shown and ends
+                            ' the click.
+                            MsgBox(ex.Message, , My.Resources.atencion)
+                            Return
+                        Finally
+                            Form1.mcBDA.CerrarBDA()
+                        End Try
                         If DTAux.Rows.Count = 0 Then 'Tras Localizar la subcuenca en la BD
                             If MsgBox(My.Resources.SubCuencaNoAnyadida, vbYesNo, My.Resources.atencion) = MsgBoxResult.Yes Then
                                 Dim colum As String
@@ -229,9 +238,10 @@ Public Class GIS
             End If
         End If
 
-        ' This runs whether or not Opc_propiedad is set, once for each open form named AsigPDS.
+        ' This runs whether or not Opc_propiedad is set, once for each open form named AsigPDS,
+        ' while the map has layers.
         For i = 0 To Application.OpenForms.Count - 1 'Pide la información por doble click
-            If Application.OpenForms(i).Name = "AsigPDS" Then
+            If Application.OpenForms(i).Name = "AsigPDS" And Map1.Layers.Count > 0 Then
                 SubCuencas = TryCast(Map1.Layers.Item(LayerSubCuencas), MapPolygonLayer)
                 If SubCuencas Is Nothing Then
                     MsgBox(My.Resources.CapaNoPoligono, , My.Resources.atencion)
@@ -247,10 +257,17 @@ Public Class GIS
                         DT = CType(SubCuencas.Selection, DotSpatial.Data.IAttributeSource).GetAttributes(0, numsel) 'se toman los datos del shape
                         For j = 0 To numsel - 1
                             Form1.mcBDA.AbrirBDA()
-                            ' One query per selected feature. A feature with no matching element
-                            ' checks nothing, and only the first returned name is used.
-                            Dim DTAux As DataTable = Form1.mcBDA.dtConsultaBD("SELECT TAuxEscElem.NomElem FROM APO_CUENCAS INNER JOIN TAuxEscElem ON APO_CUENCAS.CODIGO_CUENCA = TAuxEscElem.CodElemento WHERE (((APO_CUENCAS.COD_GIS)=" & CodigoGisSQL(DT.Rows(j)(C_Code)) & ")) ORDER BY TAuxEscElem.CodElemento;", False)
-                            Form1.mcBDA.CerrarBDA()
+                            ' One query per selected feature. A feature with no matching element,
+                            ' or with a code that is not a number (shown), checks nothing, and only
+                            ' the first returned name is used.
+                            Dim DTAux As New DataTable
+                            Try
+                                DTAux = Form1.mcBDA.dtConsultaBD("SELECT TAuxEscElem.NomElem FROM APO_CUENCAS INNER JOIN TAuxEscElem ON APO_CUENCAS.CODIGO_CUENCA = TAuxEscElem.CodElemento WHERE (((APO_CUENCAS.COD_GIS)=" & CodigoGisSQL(DT.Rows(j)(C_Code)) & ")) ORDER BY TAuxEscElem.CodElemento;", False)
+                            Catch ex As Exception
+                                MsgBox(ex.Message, , My.Resources.atencion)
+                            Finally
+                                Form1.mcBDA.CerrarBDA()
+                            End Try
                             If DTAux.Rows.Count = 0 Then
 
                             Else
@@ -279,8 +296,15 @@ Public Class GIS
                             DT = CType(PDSuperficiales.Selection, DotSpatial.Data.IAttributeSource).GetAttributes(0, numsel) 'se toman los datos del shape
                             Form1.mcBDA.AbrirBDA()
                             ' Drainage points are matched through the C_Code3 column, not C_Code.
-                            Dim DTAux As DataTable = Form1.mcBDA.dtConsultaBD("SELECT APO_PUNTOS_DESAGUE.Nombre_puntos_desague FROM APO_PUNTOS_DESAGUE WHERE (((APO_PUNTOS_DESAGUE.COD_GIS)=" & CodigoGisSQL(DT.Rows(0)(C_Code3)) & "));", False)
-                            Form1.mcBDA.CerrarBDA()
+                            ' A code that is not a number is shown and selects nothing.
+                            Dim DTAux As New DataTable
+                            Try
+                                DTAux = Form1.mcBDA.dtConsultaBD("SELECT APO_PUNTOS_DESAGUE.Nombre_puntos_desague FROM APO_PUNTOS_DESAGUE WHERE (((APO_PUNTOS_DESAGUE.COD_GIS)=" & CodigoGisSQL(DT.Rows(0)(C_Code3)) & "));", False)
+                            Catch ex As Exception
+                                MsgBox(ex.Message, , My.Resources.atencion)
+                            Finally
+                                Form1.mcBDA.CerrarBDA()
+                            End Try
                             If DTAux.Rows.Count = 0 Then
 
                             Else

@@ -144,8 +144,8 @@ Public Class InfoAgregarAcuif
             For Each fila1 As DataRow In TabladeDatos.Rows
                 For Each fila2 As DataRow In TabladeDatos.Rows
                     ' Every pair of distinct rows is compared. The first repeated value rejects
-                    ' the column.
-                    If contador1 <> contador2 AndAlso fila1(column) = fila2(column) Then
+                    ' the column. Equals also compares empty (null) values, which = cannot.
+                    If contador1 <> contador2 AndAlso fila1(column).Equals(fila2(column)) Then
                         MsgBox(My.Resources.NovaloresRepetidos, MsgBoxStyle.OkOnly, My.Resources.atencion)
                         CB_Code.SelectedIndex = -1
                         Exit Sub

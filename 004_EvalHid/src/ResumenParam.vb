@@ -26,11 +26,11 @@ Public Class ResumenParam
             TipModelo = Dt_Model.Rows(CB_Modelos.SelectedIndex).Item(2)
             Form1.mcBDA.AbrirBDA()
             ' Type 0 is matched against the sub-basin's model column. Any other type is matched
-            ' against its snow model column.
+            ' against its snow model column. Sub-basins are listed by code, as the value queries are.
             If TipModelo = 0 Then
-                dt_subModelo = Form1.mcBDA.dtConsultaBD("SELECT APO_CUENCAS.CODIGO_CUENCA, TAuxEscElem.NomElem, APO_CUENCAS.TIPO_MODELO_CUENCA FROM APO_CUENCAS INNER JOIN TAuxEscElem ON APO_CUENCAS.CODIGO_CUENCA = TAuxEscElem.CodElemento WHERE (((APO_CUENCAS.TIPO_MODELO_CUENCA)=" & CodigoElegido & "));", False)
+                dt_subModelo = Form1.mcBDA.dtConsultaBD("SELECT APO_CUENCAS.CODIGO_CUENCA, TAuxEscElem.NomElem, APO_CUENCAS.TIPO_MODELO_CUENCA FROM APO_CUENCAS INNER JOIN TAuxEscElem ON APO_CUENCAS.CODIGO_CUENCA = TAuxEscElem.CodElemento WHERE (((APO_CUENCAS.TIPO_MODELO_CUENCA)=" & CodigoElegido & ")) ORDER BY APO_CUENCAS.CODIGO_CUENCA;", False)
             Else
-                dt_subModelo = Form1.mcBDA.dtConsultaBD("SELECT APO_CUENCAS.CODIGO_CUENCA, TAuxEscElem.NomElem, APO_CUENCAS.TIPO_MODELO_CUENCA FROM APO_CUENCAS INNER JOIN TAuxEscElem ON APO_CUENCAS.CODIGO_CUENCA = TAuxEscElem.CodElemento WHERE (((APO_CUENCAS.TIPO_MODELO_NIEVE)=" & CodigoElegido & "));", False)
+                dt_subModelo = Form1.mcBDA.dtConsultaBD("SELECT APO_CUENCAS.CODIGO_CUENCA, TAuxEscElem.NomElem, APO_CUENCAS.TIPO_MODELO_CUENCA FROM APO_CUENCAS INNER JOIN TAuxEscElem ON APO_CUENCAS.CODIGO_CUENCA = TAuxEscElem.CodElemento WHERE (((APO_CUENCAS.TIPO_MODELO_NIEVE)=" & CodigoElegido & ")) ORDER BY APO_CUENCAS.CODIGO_CUENCA;", False)
             End If
             Form1.mcBDA.CerrarBDA()
             ' No sub-basin uses this model. The form collapses here, before Rows(0) of the
@@ -49,10 +49,12 @@ Public Class ResumenParam
             Form1.mcBDA.CerrarBDA()
 
             ' Counts the rows that share the first sub-basin's code, which gives the parameters
-            ' per sub-basin. The ORDER BY keeps those rows together.
-            Dim CantPar As Integer = 1
-            Dim CtaAct As Integer = Dts_Param.Rows(0).Item("CODIGO_CUENCA")
-            For i = 1 To Dts_Param.Rows.Count - 1
+            ' per sub-basin. The ORDER BY keeps those rows together. With no rows stored, there
+            ' are no parameter columns.
+            Dim CantPar As Integer = 0
+            Dim CtaAct As Integer = -1
+            If Dts_Param.Rows.Count > 0 Then CtaAct = Dts_Param.Rows(0).Item("CODIGO_CUENCA")
+            For i = 0 To Dts_Param.Rows.Count - 1
                 If CtaAct = Dts_Param.Rows(i).Item("CODIGO_CUENCA") Then
                     CantPar += 1
                 End If
@@ -80,9 +82,9 @@ Public Class ResumenParam
                                                                   "WHERE (((APO_DEF_VAR_ESTADO.CODIGO_TIPO_MODELO)=" & CodigoElegido & ") AND ((APO_DEF_VAR_ESTADO.TIPO_MODELO)=" & TipModelo & ")) " & _
                                                                   "ORDER BY APO_VAR_ESTADO.CODIGO_CUENCA, APO_DEF_VAR_ESTADO.CODIGO_VARIABLE_ESTADO;", False)
             Form1.mcBDA.CerrarBDA()
-            Dim CantVars As Integer = 1
-            CtaAct = Dts_Vars.Rows(0).Item("CODIGO_CUENCA")
-            For i = 1 To Dts_Vars.Rows.Count - 1
+            Dim CantVars As Integer = 0
+            If Dts_Vars.Rows.Count > 0 Then CtaAct = Dts_Vars.Rows(0).Item("CODIGO_CUENCA")
+            For i = 0 To Dts_Vars.Rows.Count - 1
                 If CtaAct = Dts_Vars.Rows(i).Item("CODIGO_CUENCA") Then
                     CantVars += 1
                 End If
@@ -122,14 +124,15 @@ Public Class ResumenParam
         End If
     End Sub
     Private Sub DG_ResumParam_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DG_ResumParam.CellClick
+        ' A header click (row -1) names no sub-basin.
+        If e.RowIndex = -1 Then Exit Sub
         Try
             For Each forma As Form In Application.OpenForms
                 If UCase(forma.Name) = UCase("FormGIS") Then
                     Dim IdSubCuenca As Integer = -1
                     Form1.mcBDA.AbrirBDA()
-                    ' e.RowIndex indexes dt_subModelo directly. A header click gives -1, and the
-                    ' outer Try swallows the error.
-                    Dim dtCod As DataTable = Form1.mcBDA.dtConsultaBD("SELECT APO_CUENCAS.COD_GIS FROM APO_CUENCAS WHERE (((APO_CUENCAS.CODIGO_CUENCA)=" & dt_subModelo.Rows(e.RowIndex)("CODIGO_CUENCA") & "));", False)
+                    ' The code is read from the grid row, which a header click may have sorted.
+                    Dim dtCod As DataTable = Form1.mcBDA.dtConsultaBD("SELECT APO_CUENCAS.COD_GIS FROM APO_CUENCAS WHERE (((APO_CUENCAS.CODIGO_CUENCA)=" & DG_ResumParam.Rows(e.RowIndex).Cells("CODIGO_CUENCA").Value & "));", False)
                     Form1.mcBDA.CerrarBDA()
                     ' A sub-basin with no GIS code leaves the map untouched.
                     If dtCod.Rows.Count = 0 Then Continue For

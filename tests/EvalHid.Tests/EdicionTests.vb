@@ -251,4 +251,27 @@ Public Class EdicionTests
         Assert.Equal({7.0, 0.0}, Consulta("SELECT SUPERFICIE_CUENCA FROM APO_CUENCAS ORDER BY CODIGO_CUENCA").Rows.Cast(Of DataRow).Select(Function(r) CDbl(r(0))))
     End Sub
 
+    <Fact>
+    Sub ResumenParamMuestraLosValoresDeCadaSubcuencaYLasQueNoTienen()
+        ' Sub-basin 1 is stored after the others. A and B use TEMEZ, C uses HBV and D uses GR2M;
+        ' each value is its sub-basin's code, and C has no state variables, D no values at all.
+        AnyadirSubcuencas(f, "A", "B", "C", "D")
+        For Each sql As String In {"DELETE FROM APO_CUENCAS WHERE CODIGO_CUENCA = 1",
+                                   "INSERT INTO APO_CUENCAS(CODIGO_CUENCA, TIPO_MODELO_CUENCA) VALUES (1, 1)",
+                                   "UPDATE APO_CUENCAS SET TIPO_MODELO_CUENCA = CODIGO_CUENCA WHERE CODIGO_CUENCA > 2",
+                                   "UPDATE APO_CUENCAS SET TIPO_MODELO_CUENCA = 1 WHERE CODIGO_CUENCA = 2",
+                                   "INSERT INTO APO_PARAMETROS SELECT CODIGO_CUENCA, CODIGO_PARAMETRO, CODIGO_CUENCA, 0 FROM APO_CUENCAS, APO_DEF_PARAMETROS WHERE TIPO_MODELO = 0 AND CODIGO_TIPO_MODELO = TIPO_MODELO_CUENCA AND CODIGO_CUENCA < 4",
+                                   "INSERT INTO APO_VAR_ESTADO SELECT CODIGO_CUENCA, CODIGO_VARIABLE_ESTADO, CODIGO_CUENCA, 0 FROM APO_CUENCAS, APO_DEF_VAR_ESTADO WHERE TIPO_MODELO = 0 AND CODIGO_TIPO_MODELO = TIPO_MODELO_CUENCA AND CODIGO_CUENCA < 3"}
+            f.mcBDA.InserSQL(sql)
+        Next
+        Using r As New ResumenParam
+            r.Show()
+            For Each caso As String() In {New String() {"0", "A:1", "B:2"}, New String() {"2", "C:3"}, New String() {"3", "D:"}}
+                r.CB_Modelos.SelectedIndex = CInt(caso(0))
+                Dim t As DataTable = r.DG_ResumParam.DataSource
+                Assert.Equal(caso.Skip(1), t.Rows.Cast(Of DataRow).Select(Function(x) CStr(x("NomElem")) & ":" & String.Join(" ", x.ItemArray.Skip(3).Distinct())))
+            Next
+        End Using
+    End Sub
+
 End Class

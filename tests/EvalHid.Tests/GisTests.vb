@@ -20,6 +20,20 @@ Public Class GisTests
         Return ruta
     End Function
 
+    ''' <summary>A point layer: NOMBRE and CODIGO, one point per code (Nothing leaves it empty).</summary>
+    Private Shared Function EscribePuntos(ByVal carpeta As String, ByVal ParamArray codigos() As Object) As String
+        Dim puntos As New List(Of NetTopologySuite.Features.IFeature)
+        For i = 0 To codigos.Length - 1
+            Dim atributos As New NetTopologySuite.Features.AttributesTable()
+            atributos.Add("NOMBRE", "Punto " & i)
+            atributos.Add("CODIGO", codigos(i))
+            puntos.Add(New NetTopologySuite.Features.Feature(New NetTopologySuite.Geometries.Point(i * 10, 5), atributos))
+        Next
+        Dim ruta As String = Path.Combine(carpeta, "puntos.shp")
+        NetTopologySuite.IO.Esri.Shapefile.WriteAllFeatures(puntos, ruta)
+        Return ruta
+    End Function
+
     Private Shared Function CarpetaNueva() As String
         Dim carpeta As String = Path.Combine(Path.GetTempPath(), "gis_" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(carpeta)
@@ -180,6 +194,48 @@ Public Class GisTests
         mapa.Dispose()
         Directory.Delete(carpeta, True)
         Directory.Delete(Path.GetDirectoryName(ruta), True)
+    End Sub
+
+    <Fact>
+    Sub SoltarElRatonEnElMapaSinCapaDeSubcuencasAvisaONoHaceNada()
+        Dim carpeta As String = CarpetaNueva()
+        Dim principal As Form1 = EvalHid.My.MyProject.Forms.Form1
+        File.Copy(Path.Combine(Application.StartupPath, "EvalHid.mdb"), Path.Combine(carpeta, "Proy.mdb"))
+        Dim soltar As MethodInfo = GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance)
+        Using mapa As New FormGIS, d As New Dialogos()
+            principal.Show()
+            principal.rutaBD = Path.Combine(carpeta, "Proy.mdb")
+            principal.AbrirProyecto()
+            ' Info mode with a point layer where the sub-basin layer goes.
+            mapa.Gis1.Map1.AddLayer(EscribePuntos(carpeta, 30))
+            mapa.Gis1.Option_Prop = True
+            soltar.Invoke(mapa.Gis1.Map1, {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+            Assert.Equal({EvalHid.My.Resources.CapaNoPoligono}, d.Textos)
+            ' Drainage-point assignment open and the last layer removed.
+            mapa.Gis1.Option_Prop = False
+            mapa.Gis1.Map1.Layers.RemoveAt(0)
+            EvalHid.My.MyProject.Forms.AsigPDS.Show()
+            soltar.Invoke(mapa.Gis1.Map1, {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+            Assert.Equal(1, d.Mostrados)
+            EvalHid.My.MyProject.Forms.AsigPDS.Close()
+            principal.Close()
+        End Using
+        Directory.Delete(carpeta, True)
+    End Sub
+
+    <Fact>
+    Sub UnCodigoDeAcuiferoVacioNoImpideElegirLaColumna()
+        Dim carpeta As String = CarpetaNueva()
+        Using mapa As New FormGIS, info As New InfoAgregarAcuif, d As New Dialogos()
+            mapa.Gis1.Map1.AddLayer(EscribePuntos(carpeta, 30, Nothing))
+            info.DameGIS = mapa.Gis1.Map1
+            info.Show()
+            info.CB_Layers.SelectedIndex = 0
+            info.CB_Code.SelectedItem = "CODIGO"
+            Assert.Equal(0, d.Mostrados)
+            Assert.Equal("CODIGO", CStr(info.CB_Code.SelectedItem))
+        End Using
+        Directory.Delete(carpeta, True)
     End Sub
 
 End Class
