@@ -386,10 +386,8 @@ Public Class ControlDatos
                                         LectCorrecta = False
                                         Exit Sub
                                     Else
-                                        ' observados is cleared only for this call, so codes -11,
-                                        ' -12 and -15 return 0 label columns. It is set back to
-                                        ' True right after.
-                                        observados = False
+                                        ' observados stays set for this call, so codes -11, -12
+                                        ' and -15 count the observed file's 2 date columns.
                                         numColumFech = ConfigTabla(CodFecha_Obs)
                                         observados = True
                                     End If

@@ -133,7 +133,7 @@ Public Class InfoAgregarDesag
                         If contar_fila = contar_fila2 Then
 
                         Else
-                            If dr(ColumSelec) = dr2(ColumSelec) Then
+                            If dr(ColumSelec).Equals(dr2(ColumSelec)) Then
                                 MsgBox((My.Resources.NovaloresRepetidos), , My.Resources.atencion)
                                 Me.CB_Code.SelectedIndex = -1
                                 Exit Sub

@@ -171,7 +171,7 @@ Public Class InfoAgregarSubCuenc
             Dim suma2 As Integer = 0
             For Each objDataRow As DataRow In mi_table.Rows
                 For Each objDataRow2 As DataRow In mi_table.Rows
-                    If suma <> suma2 AndAlso objDataRow(StrColumna) = objDataRow2(StrColumna) Then
+                    If suma <> suma2 AndAlso objDataRow(StrColumna).Equals(objDataRow2(StrColumna)) Then
                         MsgBox(My.Resources.NovaloresRepetidos, vbOKOnly, My.Resources.atencion)
                         CB_Codigo.SelectedIndex = -1
                         Exit Sub

@@ -1822,6 +1822,7 @@ fecha_entrada:
         Catch ex As Exception
             FormAvisos.Visible = False
             MsgBox(My.Resources.errorCreacionGD & vbNewLine & ex.Message.ToString())
+            exc.Quit()
             Exit Function
         End Try
 

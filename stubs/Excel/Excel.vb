@@ -1,7 +1,7 @@
 ' Stand-in for the Excel automation library: Excel is a host program that can't run here.
 ' It holds only the members that GestorDeDatos calls (ControlDatosLib.CrearExcel). Workbooks.Open
 ' opens a workbook only if its file exists, and Run records each macro it is asked to run in the
-' trace log, without running it.
+' trace log, without running it. Quit closes the open workbook.
 
 Public Class Application
     Public Visible As Boolean
@@ -14,6 +14,10 @@ Public Class Application
         System.Diagnostics.Trace.WriteLine("Excel: " & Workbooks.Abierto.FullName & " macro " & Macro & "(" & String.Join(", ", Args) & ")")
         Return Nothing
     End Function
+
+    Public Sub Quit()
+        Workbooks.Abierto = Nothing
+    End Sub
 End Class
 
 Public Class Workbooks
