@@ -96,7 +96,6 @@ Public Class Acuiferos
         ' A cancelled dialog leaves openModelo unchanged and loads nothing.
         If opfd.ShowDialog() = Windows.Forms.DialogResult.OK Then
             ruta = opfd.FileName
-            Form1.openModelo = True
         Else
             NoCargar = True
             Exit Sub
@@ -105,6 +104,9 @@ Public Class Acuiferos
         opfd = Nothing
 
         CargaBD_Aquatool(ruta)
+        ' The model counts as open only once it is loaded, which disables the button; after a
+        ' cancelled scenario or a failed load it can be chosen again.
+        If Not BT_SelecModel.Enabled Then Form1.openModelo = True
 
     End Sub
 

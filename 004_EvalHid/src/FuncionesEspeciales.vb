@@ -6,13 +6,16 @@ Friend Class FuncionesEspeciales
             ' Column 0 of the grid is skipped, so pasted values start in the second column.
             Dim lngcolumnindex As Integer = 1
             If My.Computer.Clipboard.ContainsText Then
-                Dim rows() As String = Split(My.Computer.Clipboard.GetText(), vbLf)
+                ' Spreadsheets end their lines with CR LF: the CR goes, so no last cell keeps it.
+                Dim rows() As String = Split(Replace(My.Computer.Clipboard.GetText(), vbCrLf, vbLf), vbLf)
                 Dim i As Integer
-                If rows.Count > dtOrig.Rows.Count Then
-                    ' This adds one row fewer than the missing count, because text ending in a
-                    ' line feed splits into a final empty entry. For example, 5 entries and 2
-                    ' existing rows add 2 rows.
-                    For i = 0 To (rows.Count - dtOrig.Rows.Count - 2)
+                ' Every non-empty line needs a row, whether or not the text ends in a line feed.
+                Dim lineas As Integer = 0
+                For Each row As String In rows
+                    If Not row = "" Then lineas += 1
+                Next
+                If lineas > dtOrig.Rows.Count Then
+                    For i = 0 To (lineas - dtOrig.Rows.Count - 1)
                         dtOrig.Rows.Add()
 
                     Next
@@ -30,12 +33,22 @@ Friend Class FuncionesEspeciales
                             Next
                         End With
                         lngrowindex += 1
-                        If lngrowindex > myDGW.Rows.Count Then Exit For
+                        If lngrowindex >= myDGW.Rows.Count Then Exit For
                     End If
                 Next
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         End Try
+    End Function
+
+    ''' <summary>
+    ''' A number as it goes into SQL text: with a point whatever the culture (0.3, never 0,3), and
+    ''' an empty value as Null.
+    ''' </summary>
+    Public Shared Function NumeroSQL(ByVal valor As Object) As String
+        If TypeOf valor Is DBNull Then Return "Null"
+        Return Convert.ToString(valor, System.Globalization.CultureInfo.InvariantCulture)
     End Function
 
     ''' <summary>

@@ -512,7 +512,7 @@ Public Class InfoCuencas
         Dim ConsultaSQL As String = ""
         Form1.mcBDA.AbrirBDA()
 
-        ConsultaSQL = "UPDATE APO_CUENCAS SET APO_CUENCAS.SUPERFICIE_CUENCA = " & Supf & ", APO_CUENCAS.COL_PRECIP = " & Precp & ", APO_CUENCAS.COL_EVAPO = " & ET & ", APO_CUENCAS.COL_TEMP = " & Term & ", APO_CUENCAS.RES_PARCIALES = " & ResPar & ", APO_CUENCAS.AJ_PRECIP = " & AjPrec & ", APO_CUENCAS.AJ_ETP = " & AjEva & ", APO_CUENCAS.AJ_TEMP = " & AjTemp & ", APO_CUENCAS.TIPO_MODELO_CUENCA = " & Modelo & ", APO_CUENCAS.TIPO_MODELO_NIEVE = " & Nieve & ", APO_CUENCAS.COD_DESAGUE_SUP = " & ID_Desague & ", APO_CUENCAS.COD_ACUIF_DESAGUE = " & ID_AcuDesague & " WHERE (((APO_CUENCAS.CODIGO_CUENCA)=" & cuenc & "));"
+        ConsultaSQL = "UPDATE APO_CUENCAS SET APO_CUENCAS.SUPERFICIE_CUENCA = " & FuncionesEspeciales.NumeroSQL(Supf) & ", APO_CUENCAS.COL_PRECIP = " & Precp & ", APO_CUENCAS.COL_EVAPO = " & ET & ", APO_CUENCAS.COL_TEMP = " & Term & ", APO_CUENCAS.RES_PARCIALES = " & ResPar & ", APO_CUENCAS.AJ_PRECIP = " & FuncionesEspeciales.NumeroSQL(AjPrec) & ", APO_CUENCAS.AJ_ETP = " & FuncionesEspeciales.NumeroSQL(AjEva) & ", APO_CUENCAS.AJ_TEMP = " & FuncionesEspeciales.NumeroSQL(AjTemp) & ", APO_CUENCAS.TIPO_MODELO_CUENCA = " & Modelo & ", APO_CUENCAS.TIPO_MODELO_NIEVE = " & Nieve & ", APO_CUENCAS.COD_DESAGUE_SUP = " & ID_Desague & ", APO_CUENCAS.COD_ACUIF_DESAGUE = " & ID_AcuDesague & " WHERE (((APO_CUENCAS.CODIGO_CUENCA)=" & cuenc & "));"
 
         Form1.mcBDA.dtConsultaBD(ConsultaSQL, False)
 
@@ -527,7 +527,7 @@ Public Class InfoCuencas
             Dim Dt_ModelParam As DataTable = Form1.mcBDA.dtConsultaBD("SELECT APO_DEF_PARAMETROS.* FROM APO_DEF_PARAMETROS WHERE (((APO_DEF_PARAMETROS.CODIGO_TIPO_MODELO)=" & Model & ") AND ((APO_DEF_PARAMETROS.TIPO_MODELO)=0));", False)
             For Each fila As DataRow In Dt_ModelParam.Rows
                 ConsultaSQL = "INSERT INTO APO_PARAMETROS(CODIGO_CUENCA, CODIGO_PARAMETRO, VALOR_PARAMETRO, TIPO_MODELO) VALUES "
-                ConsultaSQL = ConsultaSQL & "(" & cuenc & ", " & fila("CODIGO_PARAMETRO") & " ," & fila("VALORES_DEFECTO") & " ," & 0 & ")"
+                ConsultaSQL = ConsultaSQL & "(" & cuenc & ", " & fila("CODIGO_PARAMETRO") & " ," & FuncionesEspeciales.NumeroSQL(fila("VALORES_DEFECTO")) & " ," & 0 & ")"
                 Form1.mcBDA.InserSQL2(ConsultaSQL)
             Next
 
@@ -535,7 +535,7 @@ Public Class InfoCuencas
             Dim Dt_ModelVE As DataTable = Form1.mcBDA.dtConsultaBD("SELECT APO_DEF_VAR_ESTADO.* FROM APO_DEF_VAR_ESTADO WHERE (((APO_DEF_VAR_ESTADO.CODIGO_TIPO_MODELO)=" & Model & ") AND ((APO_DEF_VAR_ESTADO.TIPO_MODELO)=0));", False)
             For Each fila As DataRow In Dt_ModelVE.Rows
                 ConsultaSQL = "INSERT INTO APO_VAR_ESTADO(CODIGO_CUENCA, CODIGO_VARIABLE_ESTADO, VALOR_VARIABLE_ESTADO, TIPO_MODELO) VALUES "
-                ConsultaSQL = ConsultaSQL & "(" & cuenc & ", " & fila("CODIGO_VARIABLE_ESTADO") & " ," & fila("VALORES_DEFECTO") & " ," & 0 & ")"
+                ConsultaSQL = ConsultaSQL & "(" & cuenc & ", " & fila("CODIGO_VARIABLE_ESTADO") & " ," & FuncionesEspeciales.NumeroSQL(fila("VALORES_DEFECTO")) & " ," & 0 & ")"
                 Form1.mcBDA.InserSQL2(ConsultaSQL)
             Next
 
@@ -551,7 +551,7 @@ Public Class InfoCuencas
             Dim Dt_ModelParamN As DataTable = Form1.mcBDA.dtConsultaBD("SELECT APO_DEF_PARAMETROS.* FROM APO_DEF_PARAMETROS WHERE (((APO_DEF_PARAMETROS.CODIGO_TIPO_MODELO)=" & Nieve & ") AND ((APO_DEF_PARAMETROS.TIPO_MODELO)=1));", False)
             For Each fila As DataRow In Dt_ModelParamN.Rows
                 ConsultaSQL = "INSERT INTO APO_PARAMETROS(CODIGO_CUENCA, CODIGO_PARAMETRO, VALOR_PARAMETRO, TIPO_MODELO) VALUES "
-                ConsultaSQL = ConsultaSQL & "(" & cuenc & ", " & fila("CODIGO_PARAMETRO") & " ," & fila("VALORES_DEFECTO") & " ," & 1 & ")"
+                ConsultaSQL = ConsultaSQL & "(" & cuenc & ", " & fila("CODIGO_PARAMETRO") & " ," & FuncionesEspeciales.NumeroSQL(fila("VALORES_DEFECTO")) & " ," & 1 & ")"
                 Form1.mcBDA.InserSQL2(ConsultaSQL)
             Next
 
@@ -559,7 +559,7 @@ Public Class InfoCuencas
             Dim Dt_ModelVE As DataTable = Form1.mcBDA.dtConsultaBD("SELECT APO_DEF_VAR_ESTADO.* FROM APO_DEF_VAR_ESTADO WHERE (((APO_DEF_VAR_ESTADO.CODIGO_TIPO_MODELO)=" & Nieve & ") AND ((APO_DEF_VAR_ESTADO.TIPO_MODELO)=1));", False)
             For Each fila As DataRow In Dt_ModelVE.Rows
                 ConsultaSQL = "INSERT INTO APO_VAR_ESTADO(CODIGO_CUENCA, CODIGO_VARIABLE_ESTADO, VALOR_VARIABLE_ESTADO, TIPO_MODELO) VALUES "
-                ConsultaSQL = ConsultaSQL & "(" & cuenc & ", " & fila("CODIGO_VARIABLE_ESTADO") & " ," & fila("VALORES_DEFECTO") & " ," & 1 & ")"
+                ConsultaSQL = ConsultaSQL & "(" & cuenc & ", " & fila("CODIGO_VARIABLE_ESTADO") & " ," & FuncionesEspeciales.NumeroSQL(fila("VALORES_DEFECTO")) & " ," & 1 & ")"
                 Form1.mcBDA.InserSQL2(ConsultaSQL)
             Next
 
@@ -730,12 +730,12 @@ Public Class InfoCuencas
         For Each fila As DataRow In Dt_param.Rows
             ' The basin is taken from CodigoElegido, not from the row, so this must run while
             ' CodigoElegido still names the basin whose tables are loaded.
-            StrSQL = "UPDATE APO_PARAMETROS SET APO_PARAMETROS.VALOR_PARAMETRO =" & fila("VALOR_PARAMETRO") & " WHERE (((APO_PARAMETROS.CODIGO_CUENCA)=" & CodigoElegido & ") AND ((APO_PARAMETROS.CODIGO_PARAMETRO)=" & fila("CODIGO_PARAMETRO") & ") AND ((APO_PARAMETROS.TIPO_MODELO)=" & fila("TIPO_MODELO") & "));"
+            StrSQL = "UPDATE APO_PARAMETROS SET APO_PARAMETROS.VALOR_PARAMETRO =" & FuncionesEspeciales.NumeroSQL(fila("VALOR_PARAMETRO")) & " WHERE (((APO_PARAMETROS.CODIGO_CUENCA)=" & CodigoElegido & ") AND ((APO_PARAMETROS.CODIGO_PARAMETRO)=" & fila("CODIGO_PARAMETRO") & ") AND ((APO_PARAMETROS.TIPO_MODELO)=" & fila("TIPO_MODELO") & "));"
             Form1.mcBDA.InserSQL2(StrSQL)
         Next
 
         For Each fila As DataRow In Dt_ve.Rows
-            StrSQL = "UPDATE APO_VAR_ESTADO SET APO_VAR_ESTADO.VALOR_VARIABLE_ESTADO =" & fila("VALOR_VARIABLE_ESTADO") & " WHERE (((APO_VAR_ESTADO.CODIGO_CUENCA)=" & CodigoElegido & ") AND ((APO_VAR_ESTADO.CODIGO_VARIABLE_ESTADO)=" & fila("CODIGO_VARIABLE_ESTADO") & ") AND ((APO_VAR_ESTADO.TIPO_MODELO)=" & fila("TIPO_MODELO") & "));"
+            StrSQL = "UPDATE APO_VAR_ESTADO SET APO_VAR_ESTADO.VALOR_VARIABLE_ESTADO =" & FuncionesEspeciales.NumeroSQL(fila("VALOR_VARIABLE_ESTADO")) & " WHERE (((APO_VAR_ESTADO.CODIGO_CUENCA)=" & CodigoElegido & ") AND ((APO_VAR_ESTADO.CODIGO_VARIABLE_ESTADO)=" & fila("CODIGO_VARIABLE_ESTADO") & ") AND ((APO_VAR_ESTADO.TIPO_MODELO)=" & fila("TIPO_MODELO") & "));"
             Form1.mcBDA.InserSQL2(StrSQL)
         Next
 

@@ -134,7 +134,7 @@ Public Class Modelos
         DtDefectoParam = Form1.mcBDA.dtConsultaBD("SELECT APO_DEF_PARAMETROS.* FROM APO_DEF_PARAMETROS WHERE (((APO_DEF_PARAMETROS.CODIGO_TIPO_MODELO)=" & ModeloElegido & ") AND ((APO_DEF_PARAMETROS.TIPO_MODELO)=" & tipoModelo & "));", False)
         For Each Fila As DataRow In DtDefectoParam.Rows
             Sql_insert = "INSERT INTO APO_PARAMETROS(CODIGO_CUENCA, CODIGO_PARAMETRO, VALOR_PARAMETRO, TIPO_MODELO) VALUES "
-            Sql_insert = Sql_insert & "(" & Cod_Cuenca & ", " & Fila.Item("CODIGO_PARAMETRO") & " ," & Fila.Item("VALORES_DEFECTO") & " ," & tipoModelo & ")"
+            Sql_insert = Sql_insert & "(" & Cod_Cuenca & ", " & Fila.Item("CODIGO_PARAMETRO") & " ," & FuncionesEspeciales.NumeroSQL(Fila.Item("VALORES_DEFECTO")) & " ," & tipoModelo & ")"
             Form1.mcBDA.InserSQL2(Sql_insert)
         Next
         ''
@@ -143,7 +143,7 @@ Public Class Modelos
         DtDefectoVE = Form1.mcBDA.dtConsultaBD("SELECT APO_DEF_VAR_ESTADO.* FROM APO_DEF_VAR_ESTADO WHERE (((APO_DEF_VAR_ESTADO.CODIGO_TIPO_MODELO)=" & ModeloElegido & ") AND ((APO_DEF_VAR_ESTADO.TIPO_MODELO)=" & tipoModelo & "));", False)
         For Each Fila As DataRow In DtDefectoVE.Rows
             Sql_insert = "INSERT INTO APO_VAR_ESTADO(CODIGO_CUENCA, CODIGO_VARIABLE_ESTADO, VALOR_VARIABLE_ESTADO, TIPO_MODELO) VALUES "
-            Sql_insert = Sql_insert & "(" & Cod_Cuenca & ", " & Fila.Item("CODIGO_VARIABLE_ESTADO") & " ," & Fila.Item("VALORES_DEFECTO") & " ," & tipoModelo & ")"
+            Sql_insert = Sql_insert & "(" & Cod_Cuenca & ", " & Fila.Item("CODIGO_VARIABLE_ESTADO") & " ," & FuncionesEspeciales.NumeroSQL(Fila.Item("VALORES_DEFECTO")) & " ," & tipoModelo & ")"
             Form1.mcBDA.InserSQL2(Sql_insert)
         Next
 

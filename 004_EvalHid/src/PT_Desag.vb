@@ -96,8 +96,6 @@ Public Class PT_Desag
 
         If OFD.ShowDialog = DialogResult.OK Then
             ruta2 = OFD.FileName
-            ' openModelo is set before loading, so it stays True even if loading then fails.
-            Form1.openModelo = True
         Else
             NoCargar = True
             Exit Sub
@@ -105,6 +103,9 @@ Public Class PT_Desag
         OFD = Nothing
 
         Call Me.CargaBD_Aquatool(ruta2)
+        ' The model counts as open only once it is loaded, which disables the button; after a
+        ' cancelled scenario or a failed load it can be chosen again.
+        If Not Me.BT_SelecModel.Enabled Then Form1.openModelo = True
 
     End Sub
 

@@ -70,6 +70,9 @@ Public Class Parametros
             Dim modelo As Integer = Dt_NomModelos.Rows(id_sel).Item(0)
             Dim tipo As Integer = Dt_NomModelos.Rows(id_sel).Item(2)
 
+            ' The edits of the model still shown are saved before CargaDG replaces dt_param and
+            ' dt_ve, however the model was changed (a key raises no Click).
+            If Not dt_param Is Nothing Then GuardaValoresPorDefecto()
             CargaDG(modelo, tipo)
 
             TP_Param.Text = My.Resources.Parametros & CB_NomModelo.SelectedItem
@@ -97,7 +100,7 @@ Public Class Parametros
 
     Private Sub CB_NomModelo_Click(sender As Object, e As EventArgs) Handles CB_NomModelo.Click
         ' Click happens before a new item is chosen, so the edits of the model still shown are
-        ' saved before CargaDG replaces dt_param and dt_ve.
+        ' saved before CargaDG replaces dt_param and dt_ve (SelectedIndexChanged saves them too).
         GuardaValoresPorDefecto()
     End Sub
 
@@ -128,7 +131,7 @@ Public Class Parametros
                     ' These are updates only. A basin with no row for a given code and TIPO_MODELO
                     ' is left without that value.
                     For Each linea As DataRow In dt_param.Rows
-                        sql = "UPDATE APO_PARAMETROS SET APO_PARAMETROS.VALOR_PARAMETRO =" & linea("VALORES_DEFECTO") &
+                        sql = "UPDATE APO_PARAMETROS SET APO_PARAMETROS.VALOR_PARAMETRO =" & FuncionesEspeciales.NumeroSQL(linea("VALORES_DEFECTO")) &
                             " WHERE (((APO_PARAMETROS.CODIGO_CUENCA)=" & idC & ")" &
                             " AND ((APO_PARAMETROS.CODIGO_PARAMETRO)=" & linea("CODIGO_PARAMETRO") & ")" &
                             " AND ((APO_PARAMETROS.TIPO_MODELO)=" & linea("TIPO_MODELO") & "));"
@@ -136,7 +139,7 @@ Public Class Parametros
                     Next
 
                     For Each linea As DataRow In dt_ve.Rows
-                        sql = "UPDATE APO_VAR_ESTADO SET APO_VAR_ESTADO.VALOR_VARIABLE_ESTADO =" & linea("VALORES_DEFECTO") &
+                        sql = "UPDATE APO_VAR_ESTADO SET APO_VAR_ESTADO.VALOR_VARIABLE_ESTADO =" & FuncionesEspeciales.NumeroSQL(linea("VALORES_DEFECTO")) &
                             " WHERE (((APO_VAR_ESTADO.CODIGO_CUENCA)=" & idC & ")" &
                             " AND ((APO_VAR_ESTADO.CODIGO_VARIABLE_ESTADO)=" & linea("CODIGO_VARIABLE_ESTADO") & ")" &
                             " AND ((APO_VAR_ESTADO.TIPO_MODELO)=" & linea("TIPO_MODELO") & "));"
@@ -164,14 +167,14 @@ Public Class Parametros
         Form1.mcBDA.AbrirBDA()
 
         For Each linea As DataRow In dt_param.Rows
-            sql = "UPDATE APO_DEF_PARAMETROS SET APO_DEF_PARAMETROS.VALORES_DEFECTO =" & linea("VALORES_DEFECTO") &
+            sql = "UPDATE APO_DEF_PARAMETROS SET APO_DEF_PARAMETROS.VALORES_DEFECTO =" & FuncionesEspeciales.NumeroSQL(linea("VALORES_DEFECTO")) &
                             " WHERE (((APO_DEF_PARAMETROS.CODIGO_PARAMETRO)=" & linea("CODIGO_PARAMETRO") & ")" &
                             " AND ((APO_DEF_PARAMETROS.TIPO_MODELO)=" & linea("TIPO_MODELO") & "));"
             Form1.mcBDA.InserSQL2(sql)
         Next
 
         For Each linea As DataRow In dt_ve.Rows
-            sql = "UPDATE APO_DEF_VAR_ESTADO SET APO_DEF_VAR_ESTADO.VALORES_DEFECTO =" & linea("VALORES_DEFECTO") &
+            sql = "UPDATE APO_DEF_VAR_ESTADO SET APO_DEF_VAR_ESTADO.VALORES_DEFECTO =" & FuncionesEspeciales.NumeroSQL(linea("VALORES_DEFECTO")) &
                             " WHERE (((APO_DEF_VAR_ESTADO.CODIGO_VARIABLE_ESTADO)=" & linea("CODIGO_VARIABLE_ESTADO") & ")" &
                             " AND ((APO_DEF_VAR_ESTADO.TIPO_MODELO)=" & linea("TIPO_MODELO") & "));"
             Form1.mcBDA.InserSQL2(sql)

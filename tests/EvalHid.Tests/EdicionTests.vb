@@ -130,10 +130,44 @@ Public Class EdicionTests
             p.DG_Param.Rows(0).Cells("VALORES_DEFECTO").Value = 222
             p.LB_CuenModel.SetSelected(0, True)
             p.BT_Asignar.PerformClick()
+            ' An edit kept when the model is changed with the keyboard, which raises no Click.
+            p.DG_Param.Rows(0).Cells("VALORES_DEFECTO").Value = 333
+            p.CB_NomModelo.SelectedIndex = 1
             p.Close()
         End Using
-        Assert.Equal(222, CDbl(Consulta("SELECT VALORES_DEFECTO FROM APO_DEF_PARAMETROS WHERE CODIGO_PARAMETRO = 101 AND TIPO_MODELO = 0").Rows(0)(0)))
+        Assert.Equal(333, CDbl(Consulta("SELECT VALORES_DEFECTO FROM APO_DEF_PARAMETROS WHERE CODIGO_PARAMETRO = 101 AND TIPO_MODELO = 0").Rows(0)(0)))
         Assert.Equal(222, CDbl(Consulta("SELECT VALOR_PARAMETRO FROM APO_PARAMETROS WHERE CODIGO_PARAMETRO = 101").Rows(0)(0)))
+    End Sub
+
+    <Fact>
+    Sub LosDecimalesYUnValorVacioSeGuardanConComaDecimal()
+        AnyadirSubcuencas(f, "A")
+        Dim cultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
+        Try
+            Using m As New Modelos
+                m.AsignarModParamVD("A", 1, 0)
+            End Using
+            Using p As New Parametros
+                p.Show()
+                p.DG_Param.Rows(1).Cells("VALORES_DEFECTO").Value = 0.5
+                p.DG_Param.Rows(2).Cells("VALORES_DEFECTO").Value = DBNull.Value
+                p.LB_CuenModel.SetSelected(0, True)
+                p.BT_Asignar.PerformClick()
+                p.Close()
+            End Using
+            f.IndCuenca = 0
+            Using ic As New InfoCuencas
+                ic.Show()
+                ic.TB_Superficie.Text = "12,5"
+                ic.Close()
+            End Using
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = cultura
+        End Try
+        Assert.Empty(dialogos.Textos)
+        Assert.Equal({"150", "0.5", "", "0.05"}, Consulta("SELECT VALOR_PARAMETRO FROM APO_PARAMETROS ORDER BY CODIGO_PARAMETRO").Rows.Cast(Of DataRow).Select(Function(r) Convert.ToString(r(0), Globalization.CultureInfo.InvariantCulture)))
+        Assert.Equal(12.5, CDbl(Consulta("SELECT SUPERFICIE_CUENCA FROM APO_CUENCAS").Rows(0)(0)))
     End Sub
 
     <Fact>
@@ -170,6 +204,42 @@ Public Class EdicionTests
         End Using
         Assert.Equal(0, Consulta("SELECT * FROM APO_PUNTOS_DESAGUE").Rows.Count)
         Assert.Equal(0, CInt(Consulta("SELECT COD_DESAGUE_SUP FROM APO_CUENCAS").Rows(0)(0)))
+    End Sub
+
+    <Fact>
+    Sub UnModeloCuyoEscenarioSeCancelaPuedeElegirseOtraVez()
+        dialogos.Archivo = Path.Combine(carpeta, "Modelo.mdb")
+        CreaModeloAQT(dialogos.Archivo, "INSERT INTO Escenario VALUES (1, 'Base', '', ''), (2, 'Futuro', '', '')")
+        Using d As New PT_Desag, reloj As Timer = EligeEscenario(-1)
+            d.Show()
+            d.BT_SelecModel.PerformClick()
+        End Using
+        Using a As New Acuiferos, reloj As Timer = EligeEscenario(-1)
+            a.Show()
+            Assert.True(a.BT_SelecModel.Enabled)
+            a.BT_SelecModel.PerformClick()
+        End Using
+        Using d As New PT_Desag
+            d.Show()
+            Assert.True(d.BT_SelecModel.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Sub PegarUnaTablaDeHojaDeCalculoNoDejaRetornosEnLasCeldas()
+        Dim tabla As New DataTable
+        tabla.Columns.Add("Codigo")
+        tabla.Columns.Add("Nombre")
+        tabla.Columns.Add("Valor")
+        Dim rejilla As New DataGridView
+        Using ventana As New Form
+            ventana.Controls.Add(rejilla)
+            rejilla.DataSource = tabla
+            ventana.Show()
+            Clipboard.SetText("A" & vbTab & "1" & vbCrLf & "B" & vbTab & "2" & vbCrLf)
+            Call New FuncionesEspeciales().PegarTablaDePortapapeles(rejilla, tabla)
+        End Using
+        Assert.Equal({"A", "1", "B", "2"}, tabla.Rows.Cast(Of DataRow).SelectMany(Function(r) {r(1).ToString, r(2).ToString}))
     End Sub
 
     <Fact>
