@@ -307,6 +307,7 @@ Partial Public Class Form1
         EsNuevo = False
         Me.Text = "EvalHid"
         mcBDA2 = Nothing
+        openModelo = False
     End Sub
 
     Private Sub Form1_UnLoad(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.FormClosing

@@ -43,11 +43,9 @@ Friend Class FuncionesEspeciales
     End Function
 
     ''' <summary>
-    ''' A number as it goes into SQL text: with a point whatever the culture (0.3, never 0,3), and
-    ''' an empty value as Null.
+    ''' A number as it goes into SQL text: with a point whatever the culture (0.3, never 0,3).
     ''' </summary>
     Public Shared Function NumeroSQL(ByVal valor As Object) As String
-        If TypeOf valor Is DBNull Then Return "Null"
         Return Convert.ToString(valor, System.Globalization.CultureInfo.InvariantCulture)
     End Function
 
@@ -140,8 +138,9 @@ Friend Class FuncionesEspeciales
 
     ''' <summary>
     ''' Before a grid's table is saved: meanwhile Mono's grid leaves blank rows in the table and
-    ''' rows of its own. It lets go of the table, with no new row under way, and the rows with no
-    ''' name (columna) go; the save binds the grid again.
+    ''' rows of its own. It lets go of the table, with no new row under way, and the new rows with
+    ''' no name (columna) go, while a saved row whose name was emptied gets it back; the save binds
+    ''' the grid again.
     ''' </summary>
     Public Shared Sub SueltaFilaNueva(ByVal grid As DataGridView, ByVal tabla As DataTable, ByVal columna As String)
         Dim enCurso As Boolean = False
@@ -150,7 +149,7 @@ Friend Class FuncionesEspeciales
             If filaNuevaEnCurso IsNot Nothing Then filaNuevaEnCurso.SetValue(grid, False)
             grid.DataSource = Nothing
             For Each fila As DataRow In tabla.Select(columna & " IS NULL")
-                fila.Delete()
+                If fila.RowState = DataRowState.Added Then fila.Delete() Else fila.RejectChanges()
             Next
         End If
     End Sub

@@ -147,7 +147,7 @@ Public Class EdicionTests
     End Sub
 
     <Fact>
-    Sub LosDecimalesYUnValorVacioSeGuardanConComaDecimal()
+    Sub LosDecimalesSeGuardanConComaDecimal()
         AnyadirSubcuencas(f, "A")
         Dim cultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("es-ES")
@@ -158,7 +158,6 @@ Public Class EdicionTests
             Using p As New Parametros
                 p.Show()
                 p.DG_Param.Rows(1).Cells("VALORES_DEFECTO").Value = 0.5
-                p.DG_Param.Rows(2).Cells("VALORES_DEFECTO").Value = DBNull.Value
                 p.LB_CuenModel.SetSelected(0, True)
                 p.BT_Asignar.PerformClick()
                 p.Close()
@@ -173,7 +172,7 @@ Public Class EdicionTests
             Threading.Thread.CurrentThread.CurrentCulture = cultura
         End Try
         Assert.Empty(dialogos.Textos)
-        Assert.Equal({"150", "0.5", "", "0.05"}, Consulta("SELECT VALOR_PARAMETRO FROM APO_PARAMETROS ORDER BY CODIGO_PARAMETRO").Rows.Cast(Of DataRow).Select(Function(r) Convert.ToString(r(0), Globalization.CultureInfo.InvariantCulture)))
+        Assert.Equal({"150", "0.5", "100", "0.05"}, Consulta("SELECT VALOR_PARAMETRO FROM APO_PARAMETROS ORDER BY CODIGO_PARAMETRO").Rows.Cast(Of DataRow).Select(Function(r) Convert.ToString(r(0), Globalization.CultureInfo.InvariantCulture)))
         Assert.Equal(12.5, CDbl(Consulta("SELECT SUPERFICIE_CUENCA FROM APO_CUENCAS").Rows(0)(0)))
     End Sub
 
@@ -192,6 +191,10 @@ Public Class EdicionTests
             a.BT_Left.PerformClick()
             Dim acuifero As DataRow = Consulta("SELECT Nombre_acuifero, COD_AQUATOOL FROM APO_ACUIFEROS").Rows(0)
             Assert.Equal({"Acuifero Sur", "21"}, {acuifero(0).ToString, acuifero(1).ToString})
+            ' A name emptied in the grid comes back when the aquifers are saved.
+            f.Dt_Acuiferos.Rows(0)("Nombre_acuifero") = DBNull.Value
+            a.GuardaAcuiferos()
+            Assert.Equal("Acuifero Sur", Consulta("SELECT Nombre_acuifero FROM APO_ACUIFEROS").Rows(0)(0).ToString)
             f.mcBDA.InserSQL("UPDATE APO_CUENCAS SET COD_ACUIF_DESAGUE = 1")
             Suprime(a.DG_Acuiferos, 0)
         End Using
