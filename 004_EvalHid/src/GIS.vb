@@ -113,6 +113,12 @@ Public Class GIS
                         InfoCuencas.GuardaTodo()
                     End If
                 Catch ex As Exception
+                    ' With InfoCuencas closed, GuardaTodo has no sub-basin and always fails. A failed
+                    ' save of an open one is shown, and the click stops there.
+                    If InfoCuencas.Visible Then
+                        MsgBox(ex.Message)
+                        Return
+                    End If
                 End Try
 
                 ' LayerSubCuencas is an index into Map1.Layers and defaults to the first layer.
