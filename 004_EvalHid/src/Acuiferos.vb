@@ -234,6 +234,7 @@ Public Class Acuiferos
 
                         If FormEscenario.NoEscenario Then
                             NoCargar = True
+                            Form1.mcBDA2 = Nothing
                             Exit Sub
                         End If
 

@@ -263,9 +263,11 @@ Public Class PT_Desag
 
                         FormEscenario.ShowDialog()
                         ' Cancelling the scenario choice sets NoCargar and leaves without listing
-                        ' outfalls or storing the path.
+                        ' outfalls or storing the path; the model's object is dropped, so writing
+                        ' the files asks for the scenario again.
                         If FormEscenario.NoEscenario = True Then
                             Me.NoCargar = True
+                            Form1.mcBDA2 = Nothing
                             Exit Sub
                         Else
                             Form1.Escenario = Dt_d.Rows(FormEscenario.IndEscenario).Item(1)

@@ -224,11 +224,13 @@ Public Class EdicionTests
             d.Show()
             d.BT_SelecModel.PerformClick()
         End Using
+        Assert.Null(f.mcBDA2)
         Using a As New Acuiferos, reloj As Timer = EligeEscenario(-1)
             a.Show()
             Assert.True(a.BT_SelecModel.Enabled)
             a.BT_SelecModel.PerformClick()
         End Using
+        Assert.Null(f.mcBDA2)
         Using d As New PT_Desag
             d.Show()
             Assert.True(d.BT_SelecModel.Enabled)
