@@ -138,9 +138,9 @@ Friend Class FuncionesEspeciales
 
     ''' <summary>
     ''' Before a grid's table is saved: meanwhile Mono's grid leaves blank rows in the table and
-    ''' rows of its own. It lets go of the table, with no new row under way, and the new rows with
-    ''' no name (columna) go, while a saved row whose name was emptied gets it back; the save binds
-    ''' the grid again.
+    ''' rows of its own. It lets go of the table, with no new row under way; a saved row whose name
+    ''' (columna) was emptied gets it back, and the rows with no name go; the save binds the grid
+    ''' again.
     ''' </summary>
     Public Shared Sub SueltaFilaNueva(ByVal grid As DataGridView, ByVal tabla As DataTable, ByVal columna As String)
         Dim enCurso As Boolean = False
@@ -149,7 +149,8 @@ Friend Class FuncionesEspeciales
             If filaNuevaEnCurso IsNot Nothing Then filaNuevaEnCurso.SetValue(grid, False)
             grid.DataSource = Nothing
             For Each fila As DataRow In tabla.Select(columna & " IS NULL")
-                If fila.RowState = DataRowState.Added Then fila.Delete() Else fila.RejectChanges()
+                If fila.RowState = DataRowState.Modified Then fila.RejectChanges()
+                If fila(columna) Is DBNull.Value Then fila.Delete()
             Next
         End If
     End Sub
