@@ -104,7 +104,7 @@ Partial Public Class Form1
                         ' Only UPDATE statements are run, so values are written only for rows
                         ' already in APO_PARAMETROS. Codes read from the file with no matching row
                         ' change nothing.
-                        mcBDA.InserSQL2("UPDATE APO_PARAMETROS SET APO_PARAMETROS.VALOR_PARAMETRO = " & CDbl(drow("VALOR_PARAMETRO")).ToString(CultureInfo.InvariantCulture) & " WHERE (((APO_PARAMETROS.CODIGO_CUENCA)=" & drow("CODIGO_CUENCA") & ") AND ((APO_PARAMETROS.CODIGO_PARAMETRO)=" & drow("CODIGO_PARAMETRO") & ") AND ((APO_PARAMETROS.TIPO_MODELO)=" & drow("TIPO_MODELO") & "));")
+                        mcBDA.InserSQL2("UPDATE APO_PARAMETROS SET APO_PARAMETROS.VALOR_PARAMETRO = " & FuncionesEspeciales.NumeroSQL(drow("VALOR_PARAMETRO")) & " WHERE (((APO_PARAMETROS.CODIGO_CUENCA)=" & drow("CODIGO_CUENCA") & ") AND ((APO_PARAMETROS.CODIGO_PARAMETRO)=" & drow("CODIGO_PARAMETRO") & ") AND ((APO_PARAMETROS.TIPO_MODELO)=" & drow("TIPO_MODELO") & "));")
                     Next
                     mcBDA.CerrarBDA()
                 Catch ex As Exception
@@ -114,7 +114,7 @@ Partial Public Class Form1
                 Try 'Introducir en la BD las condiciones iniciales leídas del archivo
                     mcBDA.AbrirBDA()
                     For Each drow As DataRow In dtBD_CondInicialesMN.Rows
-                        mcBDA.InserSQL2("UPDATE APO_VAR_ESTADO SET APO_VAR_ESTADO.VALOR_VARIABLE_ESTADO = " & CDbl(drow("VALOR_VARIABLE_ESTADO")).ToString(CultureInfo.InvariantCulture) & " WHERE (((APO_VAR_ESTADO.CODIGO_CUENCA)=" & drow("CODIGO_CUENCA") & ") AND ((APO_VAR_ESTADO.CODIGO_VARIABLE_ESTADO)=" & drow("CODIGO_VARIABLE_ESTADO") & ") AND ((APO_VAR_ESTADO.TIPO_MODELO)=" & drow("TIPO_MODELO") & "));")
+                        mcBDA.InserSQL2("UPDATE APO_VAR_ESTADO SET APO_VAR_ESTADO.VALOR_VARIABLE_ESTADO = " & FuncionesEspeciales.NumeroSQL(drow("VALOR_VARIABLE_ESTADO")) & " WHERE (((APO_VAR_ESTADO.CODIGO_CUENCA)=" & drow("CODIGO_CUENCA") & ") AND ((APO_VAR_ESTADO.CODIGO_VARIABLE_ESTADO)=" & drow("CODIGO_VARIABLE_ESTADO") & ") AND ((APO_VAR_ESTADO.TIPO_MODELO)=" & drow("TIPO_MODELO") & "));")
                     Next
                     mcBDA.CerrarBDA()
                 Catch ex As Exception
