@@ -639,7 +639,7 @@ Public Class ControlDatosLib
                     Case Else
                         ' Without CODELEMENTOS, codigos stays Nothing and codes are generated
                         ' below from the labels. Only -14 requires the tag.
-                        GoTo again
+                        GoTo creaTablasCodigos
                 End Select
             End If
             If codigos.Length - 2 <> numColumnasRes Then
@@ -655,8 +655,7 @@ Public Class ControlDatosLib
                 End Select
 
             End If
-again:
-111:
+creaTablasCodigos:
             'Creacion de las tablas que almacenan los codigos
             For j As Integer = 1 To numColumnasRes
                 Dim colum As New DataColumn("Cod_" & j, Type.GetType("System.Int32"))
@@ -772,11 +771,10 @@ again:
                 GoTo fecha_entrada
 
 errorLectura:
-214:            MsgBox(My.Resources.FaltaInfoFecha, MsgBoxStyle.Critical, My.Resources.msgAtencion)
+                MsgBox(My.Resources.FaltaInfoFecha, MsgBoxStyle.Critical, My.Resources.msgAtencion)
                 LectCorrecta = False
                 Exit Sub
 fecha_entrada:
-215:
             End If
             ' vectMeses lists every month from MESINI/ANIINI to MESFIN/ANIFIN inclusive as
             ' "m/yyyy". Month 11 of year 1 to month 2 of year 2 gives "11/1", "12/1", "1/2",
@@ -828,7 +826,7 @@ fecha_entrada:
                 Next
             End If
 
-423:        Call LecturaValores(observed)
+            Call LecturaValores(observed)
         Else
             MsgBox(My.Resources.ErrorEnArchivo, MsgBoxStyle.Critical, My.Resources.msgAtencion)
             LectCorrecta = False
@@ -1123,7 +1121,7 @@ fecha_entrada:
                         ind = ind + 1
                     End While
 
-21:                 If ind <> lineas.Length Then
+                    If ind <> lineas.Length Then
                         MsgBox(My.Resources.NoCoincidenciaFechasSeries, MsgBoxStyle.Critical, My.Resources.msgAtencion)
                         LectCorrecta = False
                         Exit Sub
