@@ -242,7 +242,7 @@ Public Class ControlDatosLib
         archivo = "<eGraf>" & vbNewLine & archivo & vbNewLine & "</eGraf>"
         If LectorComand.Lee(archivo) Then
             Dim MatrizResultado As String(,)
-            Dim numSeries As String = ""
+            Dim valorEtiqueta As String = ""
             Dim logs(2) As Boolean
             Dim numColumnasRes As Integer = 1
             LectCorrecta = True
@@ -276,14 +276,14 @@ Public Class ControlDatosLib
                 TituloVentana = TituloVentana.Trim(" ")
             End If
 
-            numSeries = LectorComand.DameValor("NUMEROSERIES", 0)
-            If numSeries <> "False" Then
-                If numSeries <> "" Then
+            valorEtiqueta = LectorComand.DameValor("NUMEROSERIES", 0)
+            If valorEtiqueta <> "False" Then
+                If valorEtiqueta <> "" Then
                     Try
                         ' NUMEROSERIES must be an integer. 0 is refused as nothing to plot, and a
                         ' blank or non-numeric value is a reading error. numResult is the series
                         ' count that every later column check relies on.
-                        numResult = Convert.ToInt32(numSeries)
+                        numResult = Convert.ToInt32(valorEtiqueta)
                         If numResult = 0 Then
                             MsgBox(My.Resources.NoSerieRepresentar, MsgBoxStyle.Information, My.Resources.msgAtencion)
                             LectCorrecta = False
@@ -309,10 +309,10 @@ Public Class ControlDatosLib
             End If
 
             'LECTURA DE LA ETIQUETA CONFIGTITULOS
-            numSeries = LectorComand.DameValor("CONFIGTITULOS", 0)
-            If numSeries <> "False" Then
-                numSeries = numSeries.Replace(Chr(34), "")
-                Dim lineas As String() = Split(numSeries, vbNewLine)
+            valorEtiqueta = LectorComand.DameValor("CONFIGTITULOS", 0)
+            If valorEtiqueta <> "False" Then
+                valorEtiqueta = valorEtiqueta.Replace(Chr(34), "")
+                Dim lineas As String() = Split(valorEtiqueta, vbNewLine)
                 Try
                     numColumnasRes = Convert.ToInt32(lineas(1))
                 Catch ex As Exception
@@ -480,21 +480,21 @@ Public Class ControlDatosLib
 
             'LECTURA DE TITULOS
 
-            numSeries = LectorComand.DameValor("TITULOS", 0)
+            valorEtiqueta = LectorComand.DameValor("TITULOS", 0)
             Try
-                If numSeries <> "False" Then
-                    Dim titulos As String() = Split(numSeries, vbNewLine)
+                If valorEtiqueta <> "False" Then
+                    Dim titulos As String() = Split(valorEtiqueta, vbNewLine)
                     ReDim MatrizResultado(numColumnasRes - 1, numResult - 1)
 
-                    numSeries = titulos(1)
-                    numSeries = numSeries.Trim(" ")
-                    numSeries = numSeries.Trim(vbTab)
+                    valorEtiqueta = titulos(1)
+                    valorEtiqueta = valorEtiqueta.Trim(" ")
+                    valorEtiqueta = valorEtiqueta.Trim(vbTab)
 
                     ' Splitting on quotes gives 2n+1 parts for n quoted titles, with the titles at
                     ' odd indexes. The check requires n minus the date columns to equal numResult.
                     ' For 2 date columns and 3 series: 5 titles, 11 parts, 11 / 2 - 0.5 = 5, and 5
                     ' - 2 = 3.
-                    Dim vectorAuxiliar As String() = Split(numSeries, Chr(34))
+                    Dim vectorAuxiliar As String() = Split(valorEtiqueta, Chr(34))
                     'Comprueba que el numero de columnas sea correcto
                     If numResult = (vectorAuxiliar.Length / 2 - 0.5) - numColumFech Then
                     Else
@@ -506,10 +506,10 @@ Public Class ControlDatosLib
                     ' quoted items are date-column titles and are skipped. The upper bound Length
                     ' / 2 - 1.5 is the last title index, n - 1.
                     For i = 1 To numColumnasRes
-                        numSeries = titulos(i)
-                        numSeries = numSeries.Trim(" ")
-                        numSeries = numSeries.Trim(vbTab)
-                        vectorAuxiliar = Split(numSeries, Chr(34))
+                        valorEtiqueta = titulos(i)
+                        valorEtiqueta = valorEtiqueta.Trim(" ")
+                        valorEtiqueta = valorEtiqueta.Trim(vbTab)
+                        vectorAuxiliar = Split(valorEtiqueta, Chr(34))
 
                         For j = numColumFech To vectorAuxiliar.Length / 2 - 1.5
                             MatrizResultado(i - 1, j - numColumFech) = vectorAuxiliar((2 * j) + 1)
@@ -566,19 +566,19 @@ Public Class ControlDatosLib
 
 
             'Lectura de la etiqueta VALORESX
-            numSeries = LectorComand.DameValor("VALORESX", 0)
-            If numSeries <> "False" And numSeries <> "" Then
+            valorEtiqueta = LectorComand.DameValor("VALORESX", 0)
+            If valorEtiqueta <> "False" And valorEtiqueta <> "" Then
                 ' Line breaks and spaces are removed, and ".000" is cut, so "3.000" becomes "3"
                 ' while "2.500" stays. The &lt; and &gt; entities are turned back into < and >.
                 ' Only the -14 format requires VALORESX.
-                numSeries = numSeries.TrimEnd(vbLf)
-                numSeries = numSeries.Trim(vbNewLine)
-                numSeries = numSeries.Trim(vbLf)
-                numSeries = numSeries.Replace(" ", "")
-                numSeries = numSeries.Replace(".000", "")
-                numSeries = numSeries.Replace("&lt;", "<")
-                numSeries = numSeries.Replace("&gt;", ">")
-                vectorvaloresX = Split(numSeries, vbTab)
+                valorEtiqueta = valorEtiqueta.TrimEnd(vbLf)
+                valorEtiqueta = valorEtiqueta.Trim(vbNewLine)
+                valorEtiqueta = valorEtiqueta.Trim(vbLf)
+                valorEtiqueta = valorEtiqueta.Replace(" ", "")
+                valorEtiqueta = valorEtiqueta.Replace(".000", "")
+                valorEtiqueta = valorEtiqueta.Replace("&lt;", "<")
+                valorEtiqueta = valorEtiqueta.Replace("&gt;", ">")
+                vectorvaloresX = Split(valorEtiqueta, vbTab)
             Else
                 If CodFecha = -14 Then
                     MsgBox(String.Format(My.Resources.etiqObligatoria, "VALORESX"), MsgBoxStyle.Critical, My.Resources.msgAtencion)
@@ -587,9 +587,9 @@ Public Class ControlDatosLib
                 End If
             End If
             'Lectua de la etiqueta SERIESTABLA
-            numSeries = LectorComand.DameValor("SERIESTABLA", 0)
+            valorEtiqueta = LectorComand.DameValor("SERIESTABLA", 0)
             Dim subcadena As String()
-            If numSeries = "False" Then
+            If valorEtiqueta = "False" Then
                 rutaArchivoValores = RutaArchiv
                 SerieTabla = False
             Else
@@ -598,7 +598,7 @@ Public Class ControlDatosLib
                 ' taken relative to the result file's folder. Without the tag, LecturaValores
                 ' reads the SERIES tag of this file. SerieTabla is set by both simulated and
                 ' observed reads.
-                subcadena = numSeries.Split("""")
+                subcadena = valorEtiqueta.Split("""")
                 Dim campo As Integer = 0
                 If subcadena.Length > 1 Then
                     campo = 1
@@ -621,15 +621,15 @@ Public Class ControlDatosLib
                 SerieTabla = True
             End If
             'Lectura de la etiqueta CODELEMENTOS
-            numSeries = LectorComand.DameValor("CODELEMENTOS", 0)
+            valorEtiqueta = LectorComand.DameValor("CODELEMENTOS", 0)
             Dim codigos As String()
-            If numSeries <> "False" And numSeries <> "" Then
+            If valorEtiqueta <> "False" And valorEtiqueta <> "" Then
                 ' CODELEMENTOS content starts and ends with a line break. Splitting on CR gives
                 ' the code lines plus an empty first part and a last part, hence the Length - 2
                 ' test. For -14 a mismatch is tolerated only with exactly 3 code lines; other
                 ' mismatches only warn and reading goes on.
-                numSeries = numSeries.Replace(" ", "")
-                codigos = numSeries.Split(vbCr)
+                valorEtiqueta = valorEtiqueta.Replace(" ", "")
+                codigos = valorEtiqueta.Split(vbCr)
             Else
                 Select Case CodFecha
                     Case -14
@@ -729,41 +729,41 @@ creaTablasCodigos:
                     End If
                 Next
             End If
-            Dim codfecha0 As Integer = 0
+            Dim codFechaArchivo As Integer = 0
             If Not observed Then
-                codfecha0 = CodFecha
+                codFechaArchivo = CodFecha
             Else
-                codfecha0 = CodFecha_Obs
+                codFechaArchivo = CodFecha_Obs
             End If
 
             ' Codes -16 to -11 need ANIINI, MESINI, ANIFIN and MESFIN; a missing or empty one
             ' stops the read.
-            If -17 < codfecha0 And codfecha0 < -10 Then
-                numSeries = LectorComand.DameValor("ANIINI", 0)
+            If -17 < codFechaArchivo And codFechaArchivo < -10 Then
+                valorEtiqueta = LectorComand.DameValor("ANIINI", 0)
 
-                If numSeries <> "False" And numSeries <> "" Then
-                    Aniini = Convert.ToInt32(numSeries)
+                If valorEtiqueta <> "False" And valorEtiqueta <> "" Then
+                    Aniini = Convert.ToInt32(valorEtiqueta)
                 Else
                     GoTo errorLectura
                 End If
-                numSeries = LectorComand.DameValor("MESINI", 0)
+                valorEtiqueta = LectorComand.DameValor("MESINI", 0)
 
-                If numSeries <> "False" And numSeries <> "" Then
-                    mesini = Convert.ToInt32(numSeries)
+                If valorEtiqueta <> "False" And valorEtiqueta <> "" Then
+                    mesini = Convert.ToInt32(valorEtiqueta)
                 Else
                     GoTo errorLectura
                 End If
 
-                numSeries = LectorComand.DameValor("ANIFIN", 0)
-                If numSeries <> "False" And numSeries <> "" Then
-                    anifin = Convert.ToInt32(numSeries)
+                valorEtiqueta = LectorComand.DameValor("ANIFIN", 0)
+                If valorEtiqueta <> "False" And valorEtiqueta <> "" Then
+                    anifin = Convert.ToInt32(valorEtiqueta)
                 Else
                     GoTo errorLectura
                 End If
-                numSeries = LectorComand.DameValor("MESFIN", 0)
+                valorEtiqueta = LectorComand.DameValor("MESFIN", 0)
 
-                If numSeries <> "False" And numSeries <> "" Then
-                    mesfin = Convert.ToInt32(numSeries)
+                If valorEtiqueta <> "False" And valorEtiqueta <> "" Then
+                    mesfin = Convert.ToInt32(valorEtiqueta)
                 Else
                     GoTo errorLectura
                 End If
@@ -806,11 +806,11 @@ fecha_entrada:
             End If
 
             'Lectura de la etiqueta GARANTIAS
-            numSeries = LectorComand.DameValor("GARANTIAS", 0)
+            valorEtiqueta = LectorComand.DameValor("GARANTIAS", 0)
 
-            If numSeries <> "False" And numSeries <> "" Then
-                numSeries = numSeries.Replace(" ", "")
-                Dim vectorAux() As String = numSeries.Split(vbCr)
+            If valorEtiqueta <> "False" And valorEtiqueta <> "" Then
+                valorEtiqueta = valorEtiqueta.Replace(" ", "")
+                Dim vectorAux() As String = valorEtiqueta.Split(vbCr)
                 Dim vectorColum() As String = vectorAux(1).Split(Chr(9))
                 For i As Integer = 0 To vectorColum.Length - 2
                     Dim col As New DataColumn(vectorColum(i).Trim(vbLf), Type.GetType("System.String"))
@@ -842,8 +842,7 @@ fecha_entrada:
                 ' The SERIES content begins and ends with a line break, so two characters are cut
                 ' from each end. A missing or shorter tag lands in the handler.
                 valorres = valorres.Remove(0, 2)
-                Dim tent As Integer = valorres.Length
-                valorres = valorres.Remove(tent - 2, 2)
+                valorres = valorres.Remove(valorres.Length - 2, 2)
             Catch ex As Exception
                 MsgBox(String.Format(My.Resources.ErrorEnLecturaEtiqueta, "SERIES"), MsgBoxStyle.Critical, My.Resources.msgAtencion)
                 LectCorrecta = False
@@ -930,16 +929,16 @@ fecha_entrada:
         Dim vectorfechas() As Double
 
         Try
-            Dim logtipos As Integer = 0
+            Dim codFechaArchivo As Integer = 0
             If Not observad Then
-                logtipos = CodFecha
+                codFechaArchivo = CodFecha
             Else
-                logtipos = CodFecha_Obs
+                codFechaArchivo = CodFecha_Obs
             End If
             ' Abcisas holds the display values (numbers, dates or strings). Abcisas_Separadas
             ' holds the date columns as strings, one row per column. The export takes the month
             ' from row 0 and the year from row 1.
-            Select Case logtipos
+            Select Case codFechaArchivo
                 Case 0
                     ' Code 0 has no date columns, so the axis is the step number 1..n.
                     ReDim vectorfechas(lineas.Length - 1)
@@ -1094,10 +1093,10 @@ fecha_entrada:
                     ReDim vectorfechas2(lineas.Length - 1)
                     If Not observad Then ReDim Abcisas_Separadas(0 To 1, 0 To vectorfechas2.Length - 1) Else ReDim Abcisas_Separadas_Obs(0 To 1, 0 To vectorfechas2.Length - 1)
                     Dim ind As Integer = 0
-                    Dim messemana As Integer = mesini
-                    Dim aniosemana As Integer = Aniini
-                    While aniosemana < anifin + 1
-                        If messemana = mesfin + 1 And aniosemana = anifin Then
+                    Dim mes As Integer = mesini
+                    Dim anio As Integer = Aniini
+                    While anio < anifin + 1
+                        If mes = mesfin + 1 And anio = anifin Then
                             Exit While
                         End If
                         If ind = lineas.Length Then
@@ -1105,18 +1104,18 @@ fecha_entrada:
                             LectCorrecta = False
                             Exit Sub
                         End If
-                        vectorfechas2(ind) = Convert.ToDateTime("1-" & messemana & "-" & aniosemana)
+                        vectorfechas2(ind) = Convert.ToDateTime("1-" & mes & "-" & anio)
                         If Not observad Then
-                            Abcisas_Separadas(0, ind) = CStr(messemana)
-                            Abcisas_Separadas(1, ind) = CStr(aniosemana)
+                            Abcisas_Separadas(0, ind) = CStr(mes)
+                            Abcisas_Separadas(1, ind) = CStr(anio)
                         Else
-                            Abcisas_Separadas_Obs(0, ind) = CStr(messemana)
-                            Abcisas_Separadas_Obs(1, ind) = CStr(aniosemana)
+                            Abcisas_Separadas_Obs(0, ind) = CStr(mes)
+                            Abcisas_Separadas_Obs(1, ind) = CStr(anio)
                         End If
-                        messemana = messemana + 1
-                        If messemana > 12 Then
-                            messemana = 1
-                            aniosemana = aniosemana + 1
+                        mes = mes + 1
+                        If mes > 12 Then
+                            mes = 1
+                            anio = anio + 1
                         End If
                         ind = ind + 1
                     End While
