@@ -1252,8 +1252,8 @@ fecha_entrada:
     ''' Writes the selected simulated results to ResulMensualHistor, and guarantees to
     ''' ResulGarantias when result 30 is selected, via CSV files in rutaEscenario. With
     ''' VisibleWindows False no dialog is shown and listResult is used as given.
-    ''' frminpcod.BDfromProyecto, preset from inBDaqt, chooses between the project database at
-    ''' rutaBDAQT and a fresh RESULTADOS.mdb.
+    ''' selectorResultados.BDfromProyecto, preset from inBDaqt, chooses between the project
+    ''' database at rutaBDAQT and a fresh RESULTADOS.mdb.
     ''' </summary>
     Public Sub ExportarResultsToBD(Optional ByVal VisibleWindows As Boolean = True, Optional ByVal listResult As List(Of Integer) = Nothing, Optional ByVal inBDaqt As Boolean = True, Optional ByVal fromEvalHid As Boolean = False)
 #Region "preparacion selector resultados"
@@ -1262,16 +1262,16 @@ fecha_entrada:
         FormConfig.Height = 480
         FormConfig.ShowInTaskbar = False
 
-        Dim frminpcod As New ExportarToBD
-        frminpcod.Parent = FormConfig
+        Dim selectorResultados As New ExportarToBD
+        selectorResultados.Parent = FormConfig
         If listResult IsNot Nothing Then
-            frminpcod.CodigosResultados = listResult
+            selectorResultados.CodigosResultados = listResult
 
         End If
-        frminpcod.BDfromProyecto = inBDaqt
+        selectorResultados.BDfromProyecto = inBDaqt
         If VisibleWindows Then
             FormConfig.ShowDialog()
-            If frminpcod.DialogResultOk = False Then
+            If selectorResultados.DialogResultOk = False Then
                 Exit Sub
             End If
         End If
@@ -1279,7 +1279,7 @@ fecha_entrada:
         Call CreateFormAvisos()
         Dim resultados As List(Of Integer)
         If VisibleWindows Then
-            resultados = frminpcod.CodigosResultados
+            resultados = selectorResultados.CodigosResultados
         Else
             resultados = listResult
         End If
@@ -1295,7 +1295,7 @@ fecha_entrada:
         mAvisos.MensajeLabel = My.Resources.preparandoBDexportar
         FormAvisos.Show()
 
-        If frminpcod.BDfromProyecto Then
+        If selectorResultados.BDfromProyecto Then
             If Not PrepararBD() Then
                 FormAvisos.Close()
                 Exit Sub
@@ -1326,16 +1326,16 @@ fecha_entrada:
                             ' Axis row 1 is written as Annio and row 0 as Mes, so the series need
                             ' a two-row axis. A one-row axis fails the index, and the export stops
                             ' with errorProcesamientoResultados.
-                            Dim vector2 As Object(,) = DameLeySeparX(i)
+                            Dim fechasSeparadas As Object(,) = DameLeySeparX(i)
                             If Codigos.Rows(i)(0) = 40 Then
                                 'preparacion datos para resulmensualhistor
                                 For j As Integer = 0 To valores.Length - 1
                                     'tipo dato 302 para garantias
-                                    sw.WriteLine(Codigos.Rows(i)(2) & originalListSeparator & CodEscenario & originalListSeparator & vector2(1, j) & originalListSeparator & vector2(0, j) & originalListSeparator & valores(j) & originalListSeparator & "302" & originalListSeparator & "0")
+                                    sw.WriteLine(Codigos.Rows(i)(2) & originalListSeparator & CodEscenario & originalListSeparator & fechasSeparadas(1, j) & originalListSeparator & fechasSeparadas(0, j) & originalListSeparator & valores(j) & originalListSeparator & "302" & originalListSeparator & "0")
                                 Next
                             Else
                                 For j As Integer = 0 To valores.Length - 1
-                                    sw.WriteLine(Codigos.Rows(i)(1) & originalListSeparator & CodEscenario & originalListSeparator & vector2(1, j) & originalListSeparator & vector2(0, j) & originalListSeparator & valores(j) & originalListSeparator & Codigos.Rows(i)(2) & originalListSeparator & "0")
+                                    sw.WriteLine(Codigos.Rows(i)(1) & originalListSeparator & CodEscenario & originalListSeparator & fechasSeparadas(1, j) & originalListSeparator & fechasSeparadas(0, j) & originalListSeparator & valores(j) & originalListSeparator & Codigos.Rows(i)(2) & originalListSeparator & "0")
                                 Next
 
                             End If
@@ -1349,9 +1349,9 @@ fecha_entrada:
                     sw.WriteLine("CodElemento" & originalListSeparator & "CodEscenario" & originalListSeparator & "Annio" & originalListSeparator & "Mes" & originalListSeparator & "Valor" & originalListSeparator & "TipoDato" & originalListSeparator & "CodDato")
                     For i As Integer = 0 To Codigos.Rows.Count - 1
                         Dim valores As String() = Me(i)
-                        Dim vector2 As Object(,) = DameLeySeparX(i)
+                        Dim fechasSeparadas As Object(,) = DameLeySeparX(i)
                         For j As Integer = 0 To valores.Length - 1
-                            sw.WriteLine(Codigos.Rows(i)(0) & originalListSeparator & CodEscenario & originalListSeparator & vector2(1, j) & originalListSeparator & vector2(0, j) & originalListSeparator & valores(j) & originalListSeparator & Codigos.Rows(i)(1) & originalListSeparator & "0")
+                            sw.WriteLine(Codigos.Rows(i)(0) & originalListSeparator & CodEscenario & originalListSeparator & fechasSeparadas(1, j) & originalListSeparator & fechasSeparadas(0, j) & originalListSeparator & valores(j) & originalListSeparator & Codigos.Rows(i)(1) & originalListSeparator & "0")
                         Next
                     Next
                 End Using
@@ -1621,7 +1621,6 @@ fecha_entrada:
     ''' supplies only the columns; its rows are cleared and refilled from the file.
     ''' </summary>
     Public Function EscribeBD(ByVal fileCal As String, ByVal eti As String) As Boolean
-        Dim exito As Boolean = False
         mAvisos.MensajeLabel = String.Format(My.Resources.escribiendoEtiqueta, eti)
         FormAvisos.Visible = True
 
@@ -1658,13 +1657,13 @@ fecha_entrada:
                 infoOrigin = infoOrigin.Replace(originalListSeparator, ";")
             End If
         End If
-        Dim bakeTabla As String() = Split(infoOrigin, vbNewLine)
+        Dim lineasCalidad As String() = Split(infoOrigin, vbNewLine)
 
-        For i As Integer = 1 To bakeTabla.Length - 1
-            Dim bakeCampos As String() = Split(bakeTabla(i), ";")
-            If bakeCampos.Length = 1 Then
-                If i = bakeTabla.Length - 1 Then
-                    If bakeTabla.Length - 1 = 1 Then
+        For i As Integer = 1 To lineasCalidad.Length - 1
+            Dim campos As String() = Split(lineasCalidad(i), ";")
+            If campos.Length = 1 Then
+                If i = lineasCalidad.Length - 1 Then
+                    If lineasCalidad.Length - 1 = 1 Then
                         FormAvisos.Visible = False
                         MsgBox(String.Format(My.Resources.ComprubeFormatoAdecuado, fileCal))
                         Exit Function
@@ -1681,9 +1680,9 @@ fecha_entrada:
             Try
                 ' If the first field starts with a quote, the first three fields are taken as
                 ' quoted and one character is cut from each end.
-                If bakeCampos(0)(0) = Chr(34) Then
+                If campos(0)(0) = Chr(34) Then
                     For j As Integer = 0 To 2
-                        bakeCampos(j) = Mid(bakeCampos(j), 2, Len(bakeCampos(j)) - 2)
+                        campos(j) = Mid(campos(j), 2, Len(campos(j)) - 2)
                     Next
                 End If
             Catch ex As Exception
@@ -1692,21 +1691,21 @@ fecha_entrada:
                 Exit Function
             End Try
             Dim drow As DataRow = tablacal.Tables("Calidad").NewRow()
-            drow("Contaminante") = bakeCampos(0)
+            drow("Contaminante") = campos(0)
             Try
-                drow("Fecha") = bakeCampos(1)
+                drow("Fecha") = campos(1)
             Catch ex As Exception
                 MsgBox(String.Format(My.Resources.errorFormatoFechaGD, fileCal))
                 Exit Function
             End Try
-            drow("Elemento") = bakeCampos(2)
+            drow("Elemento") = campos(2)
             Try
                 ' "", "-" and "N,D," mark a missing value; Valor is then left unassigned in the
                 ' row.
-                If bakeCampos(3) = "" Or bakeCampos(3) = "-" Or bakeCampos(3) = "N,D," Then
-                    bakeCampos(3) = "-999"
+                If campos(3) = "" Or campos(3) = "-" Or campos(3) = "N,D," Then
+                    campos(3) = "-999"
                 Else
-                    drow("Valor") = bakeCampos(3)
+                    drow("Valor") = campos(3)
                 End If
             Catch ex As Exception
                 FormAvisos.Visible = False
@@ -1763,34 +1762,30 @@ fecha_entrada:
 
 
         mcBDA = Nothing
-        exito = True
-        Return exito
+        Return True
     End Function
 
     Public Function BDObservados() As Boolean
-        Dim exito As Boolean = False
         FormAvisos.Visible = False
         ' The file name is relative to rutaEscenario. An empty answer skips observed data and
         ' still returns True.
-        Dim causecal As String = InputBox(My.Resources.FormatoObservadosGD, My.Resources.msgDatosObservados, "observado.csv")
+        Dim archivoObservados As String = InputBox(My.Resources.FormatoObservadosGD, My.Resources.msgDatosObservados, "observado.csv")
 
-        If causecal <> "" Then
-            If Not IO.File.Exists(rutaEscenario & "\" & causecal) Then
-                MsgBox(My.Resources.noFoundObservados & rutaEscenario & "\" & causecal)
+        If archivoObservados <> "" Then
+            If Not IO.File.Exists(rutaEscenario & "\" & archivoObservados) Then
+                MsgBox(My.Resources.noFoundObservados & rutaEscenario & "\" & archivoObservados)
                 Return False
             Else
-                If EscribeBD(rutaEscenario & "\" & causecal, "Observado") = False Then
+                If EscribeBD(rutaEscenario & "\" & archivoObservados, "Observado") = False Then
                     Return False
                 End If
             End If
 
         End If
-        exito = True
-        Return exito
+        Return True
     End Function
 
     Public Function CrearExcel() As Boolean
-        Dim exito As Boolean = False
         mAvisos.MensajeLabel = My.Resources.creandoExcel
         FormAvisos.Visible = True
         Try
@@ -1801,31 +1796,30 @@ fecha_entrada:
             MsgBox(My.Resources.errorExcelGD, MsgBoxStyle.Critical)
         End Try
 
-        Dim exc As Microsoft.Office.Interop.Excel.Application, conjlibros As Microsoft.Office.Interop.Excel.Workbook
-        exc = New Microsoft.Office.Interop.Excel.Application
+        Dim appExcel As Microsoft.Office.Interop.Excel.Application, libro As Microsoft.Office.Interop.Excel.Workbook
+        appExcel = New Microsoft.Office.Interop.Excel.Application
         Try
-            conjlibros = exc.Workbooks.Open(rutaEscenario & "\gdgescal.xls")
-            exc.Visible = False
+            libro = appExcel.Workbooks.Open(rutaEscenario & "\gdgescal.xls")
+            appExcel.Visible = False
 
             ' The workbook macros run in this order with Excel hidden; Excel is then shown and
             ' left open.
-            exc.Run("conexion", rutaEscenario)
-            exc.Run("creagraficodinamico")
-            exc.Run("formatografico")
-            exc.Run("ActualizaResultados")
-            exc.Visible = True
-            conjlibros = Nothing
-            exc = Nothing
+            appExcel.Run("conexion", rutaEscenario)
+            appExcel.Run("creagraficodinamico")
+            appExcel.Run("formatografico")
+            appExcel.Run("ActualizaResultados")
+            appExcel.Visible = True
+            libro = Nothing
+            appExcel = Nothing
         Catch ex As Exception
             FormAvisos.Visible = False
             MsgBox(My.Resources.errorCreacionGD & vbNewLine & ex.Message.ToString())
-            exc.Quit()
+            appExcel.Quit()
             Exit Function
         End Try
 
 
-        exito = True
-        Return exito
+        Return True
     End Function
 
     ''' <summary>
