@@ -811,7 +811,7 @@ fecha_entrada:
             If valorEtiqueta <> "False" And valorEtiqueta <> "" Then
                 valorEtiqueta = valorEtiqueta.Replace(" ", "")
                 Dim vectorAux() As String = valorEtiqueta.Split(vbCr)
-                Dim vectorColum() As String = vectorAux(1).Split(Chr(9))
+                Dim vectorColum() As String = vectorAux(1).Split(vbTab)
                 For i As Integer = 0 To vectorColum.Length - 2
                     Dim col As New DataColumn(vectorColum(i).Trim(vbLf), Type.GetType("System.String"))
                     If Not observed Then DT_Garantias.Columns.Add(col)
@@ -819,7 +819,7 @@ fecha_entrada:
                 Next
                 For i As Integer = 2 To vectorAux.Length - 2
                     vectorColum = Nothing
-                    vectorColum = vectorAux(i).Split(Chr(9))
+                    vectorColum = vectorAux(i).Split(vbTab)
                     ReDim Preserve vectorColum(vectorColum.Length - 2)
                     If Not observed Then DT_Garantias.Rows.Add(vectorColum)
                     If observed Then DT_GarantiasObserv.Rows.Add(vectorColum)
@@ -1404,8 +1404,8 @@ fecha_entrada:
                                         Dim cadena As String = CodEscenario & originalListSeparator & Codigos.Rows(i)(1) & originalListSeparator & dtgarantias.Rows(4)(j) & originalListSeparator & dtgarantias.Rows(5)(j) & originalListSeparator & dtgarantias.Rows(6)(j) & originalListSeparator & "0" & originalListSeparator & dtgarantias.Rows(0)(j) & originalListSeparator & "0" & originalListSeparator & "0" & originalListSeparator & dtgarantias.Rows(1)(j) & originalListSeparator & dtgarantias.Rows(2)(j) & originalListSeparator & dtgarantias.Rows(3)(j) & originalListSeparator & "0" & originalListSeparator & dtgarantias.Rows(7)(j) & originalListSeparator & dtgarantias.Rows(8)(j)
                                         ' Guarantee cells can keep the LF left by splitting on CR
                                         ' alone, so line breaks are stripped before writing.
-                                        cadena = cadena.Replace(Chr(13), "")
-                                        cadena = cadena.Replace(Chr(10), "")
+                                        cadena = cadena.Replace(vbCr, "")
+                                        cadena = cadena.Replace(vbLf, "")
                                         sw.WriteLine(cadena)
                                         Exit For
                                     End If
@@ -1522,15 +1522,15 @@ fecha_entrada:
 
     ''' <summary>
     ''' Builds or updates gdgescal.mdb and gdgescal.xls in rutaEscenario. If the workbook exists,
-    ''' the user chooses. Yes (6) rebuilds both from the templates and reloads the observed data. No
+    ''' the user chooses. Yes rebuilds both from the templates and reloads the observed data. No
     ''' only adds a simulated label to the existing gdgescal.mdb.
     ''' </summary>
     Public Sub GenerarGD()
         Dim escribirTodo As Boolean = False
         rutaEscenario = rutaEscenario.TrimEnd("\")
         If IO.File.Exists(rutaEscenario & "\gdgescal.xls") Then
-            Dim infobox As Integer = MsgBox(My.Resources.crearActualizarGD, MsgBoxStyle.YesNo)
-            If infobox = 6 Then
+            Dim respuesta As MsgBoxResult = MsgBox(My.Resources.crearActualizarGD, MsgBoxStyle.YesNo)
+            If respuesta = MsgBoxResult.Yes Then
                 escribirTodo = True
             Else
                 escribirTodo = False
@@ -1813,7 +1813,7 @@ fecha_entrada:
             appExcel = Nothing
         Catch ex As Exception
             FormAvisos.Visible = False
-            MsgBox(My.Resources.errorCreacionGD & vbNewLine & ex.Message.ToString())
+            MsgBox(My.Resources.errorCreacionGD & vbNewLine & ex.Message)
             appExcel.Quit()
             Exit Function
         End Try
