@@ -32,7 +32,7 @@ Public Class EditorBDA
             ' Only a successful open binds miCommand to the new connection, and InserSQL2 depends
             ' on that binding.
             miCommand.Connection = MiConexion
-        Catch microsoftJetOleDbException As Exception
+        Catch ex As Exception
             ' Failure returns False instead of throwing, and the connection is left closed.
             Return False
         End Try
@@ -61,7 +61,7 @@ Public Class EditorBDA
             myAdaptador.Fill(mdatatable)
         Catch vError As Exception
             ' An error shows its message and returns Nothing, so it is never taken for a value.
-            MsgBox(vError.Message.ToString)
+            MsgBox(vError.Message)
             Return Nothing
         End Try
         '
@@ -136,7 +136,7 @@ Public Class EditorBDA
             myAdaptador.Fill(mdatatable)
             Return mdatatable
         Catch vError As Exception
-            MsgBox(vError.Message.ToString)
+            MsgBox(vError.Message)
             Return Nothing
         End Try
     End Function
