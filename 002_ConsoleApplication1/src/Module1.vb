@@ -240,19 +240,19 @@ Module Module1
             ' and a failure in either skips the end marker.
             Case 3
 
-                Dim no As Boolean = False
+                Dim falloBD As Boolean = False
 
                 If Not Sustitucion2() Then
-                    no = True
+                    falloBD = True
                 End If
 
-                Dim no1 As Boolean = False
+                Dim falloArchivo As Boolean = False
 
                 If Not Sustitucion1() Then
-                    no1 = True
+                    falloArchivo = True
                 End If
 
-                If no1 = True Or no = True Then
+                If falloArchivo = True Or falloBD = True Then
 
                     Return
                 End If
@@ -640,12 +640,11 @@ Module Module1
     End Sub
 
     ''' <summary>
-    ''' Returns True only when the Simges file was rebuilt and written. The local no holds True on
-    ''' success.
+    ''' Returns True only when the Simges file was rebuilt and written.
     ''' </summary>
     Function Sustitucion1() As Boolean
 
-        Dim no As Boolean = False
+        Dim correcto As Boolean = False
 
         If Not ExisteAportDALVOLOR Then
             Using sw1 As New IO.StreamWriter("E2S_incidencias.sal", True, System.Text.Encoding.Default)
@@ -658,24 +657,24 @@ Module Module1
             CambiaColumnas(vectcambioAporta, vectcambioInfiltra)
 
             If errorCambioColum = True Then
-                Return no
+                Return correcto
             End If
 
             EscribeAportDALVOLOR()
 
             If errorEscritura = True Then
-                Return no
+                Return correcto
             End If
 
             Using sw1 As New IO.StreamWriter("E2S_incidencias.sal", True, System.Text.Encoding.Default)
                 sw1.WriteLine("La sustitución del archivo de aportaciones de Simges se ha realizado correctamente.")
             End Using
 
-            no = True
+            correcto = True
 
         End If
 
-        Return no
+        Return correcto
 
     End Function
 
@@ -685,7 +684,7 @@ Module Module1
     ''' </summary>
     Function Sustitucion2() As Boolean
 
-        Dim no As Boolean = False
+        Dim correcto As Boolean = False
 
         If Not IO.File.Exists(rutaBDAQT) Then
             Using sw1 As New IO.StreamWriter("E2S_incidencias.sal", True, System.Text.Encoding.Default)
@@ -717,7 +716,7 @@ Module Module1
                             sw1.WriteLine("La base de datos que has intentado abrir es incorrecta.")
                         End Using
                         mcBDA.CerrarBDA()
-                        Return no
+                        Return correcto
 
 
                     End Try
@@ -727,7 +726,7 @@ Module Module1
                         sw1.WriteLine("La base de datos que has intentado abrir es incorrecta.")
                     End Using
 
-                    Return no
+                    Return correcto
                 End Try
 
 
@@ -739,13 +738,13 @@ Module Module1
                         Using sw1 As New IO.StreamWriter("E2S_incidencias.sal", True, System.Text.Encoding.Default)
                             sw1.WriteLine("No hay aportaciones en BD.")
                         End Using
-                        Return no
+                        Return correcto
                     End If
                 Catch ex As Exception
                     Using sw1 As New IO.StreamWriter("E2S_incidencias.sal", True, System.Text.Encoding.Default)
                         sw1.WriteLine("La base de datos que has intentado abrir es incorrecta.")
                     End Using
-                    Return no
+                    Return correcto
                 End Try
 
                 'Conseguir el número de elemento de la aportación en la BD
@@ -754,25 +753,25 @@ Module Module1
                 ' pairs refers to the n-th row returned, so targets must not exceed the row count.
                 dts = mcBDA.dtConsultaBD("SELECT TAuxEscElem.CodEscenario, TAuxEscElem.CodElemento, TAuxEscElem.NomElem, TauxArchivos.TipoDato, TauxArchivos.Columna FROM TauxArchivos INNER JOIN TAuxEscElem ON (TauxArchivos.CodEscenario = TAuxEscElem.CodEscenario) AND (TauxArchivos.CodDato = TAuxEscElem.CodElemento) WHERE (((TAuxEscElem.CodEscenario)=" & Escenario & ") AND ((TauxArchivos.TipoDato)=202));", False)
                 mcBDA.CerrarBDA()
-                Dim NombreDemanda() As Integer
-                ReDim NombreDemanda(dts.Rows.Count - 1)
+                Dim CodElementos() As Integer
+                ReDim CodElementos(dts.Rows.Count - 1)
                 Dim contador As Integer = 0
 
                 For Each drow As DataRow In dts.Rows
 
-                    NombreDemanda(contador) = drow("CodElemento")
+                    CodElementos(contador) = drow("CodElemento")
                     contador = contador + 1
 
                 Next
 
-                Dim Numform() As Integer
-                Dim NumformInfiltra() As Integer
+                Dim CodElemAporta() As Integer
+                Dim CodElemInfiltra() As Integer
 
                 If ExisteAportEvalHid And numAport > 0 Then
-                    ReDim Numform(vectcambioAporta.GetLength(1) - 1)
+                    ReDim CodElemAporta(vectcambioAporta.GetLength(1) - 1)
 
-                    For contador = 0 To Numform.Length - 1
-                        Numform(contador) = NombreDemanda(vectcambioAporta(1, contador) - 1)
+                    For contador = 0 To CodElemAporta.Length - 1
+                        CodElemAporta(contador) = CodElementos(vectcambioAporta(1, contador) - 1)
                     Next
 
                     For i As Integer = 0 To vectcambioAporta.GetLength(1) - 1
@@ -781,9 +780,9 @@ Module Module1
                         ' the inserts below do not duplicate rows. For example, October 1980 to
                         ' September 2010 removes 1980 months 10–12, 2010 months 1–9, and all of
                         ' 1981–2009.
-                        mcBDA.InserSQL2("DELETE TAuxMensualHistor.CodEscenario, TAuxMensualHistor.CodElemento, TAuxMensualHistor.Annio, TAuxMensualHistor.Mes FROM TAuxMensualHistor WHERE (((TAuxMensualHistor.CodEscenario)=" & Escenario & ") AND ((TAuxMensualHistor.CodElemento)=" & Numform(i) & ") AND ((TAuxMensualHistor.Annio)=" & CInt(Val(MatrizAportaEvalHid(1, 0))) & ") AND ((TAuxMensualHistor.Mes)>=" & CInt(Val(MatrizAportaEvalHid(0, 0))) & "));")
-                        mcBDA.InserSQL2("DELETE TAuxMensualHistor.CodEscenario, TAuxMensualHistor.CodElemento, TAuxMensualHistor.Annio, TAuxMensualHistor.Mes FROM TAuxMensualHistor WHERE (((TAuxMensualHistor.CodEscenario)=" & Escenario & ") AND ((TAuxMensualHistor.CodElemento)=" & Numform(i) & ") AND ((TAuxMensualHistor.Annio)=" & CInt(Val(MatrizAportaEvalHid(1, MatrizAportaEvalHid.GetLength(1) - 1))) & ") AND ((TAuxMensualHistor.Mes)<=" & CInt(Val(MatrizAportaEvalHid(0, MatrizAportaEvalHid.GetLength(1) - 1))) & "));")
-                        mcBDA.InserSQL2("DELETE TAuxMensualHistor.CodEscenario, TAuxMensualHistor.CodElemento, TAuxMensualHistor.Annio, TAuxMensualHistor.Mes FROM TAuxMensualHistor WHERE (((TAuxMensualHistor.CodEscenario)=" & Escenario & ") AND ((TAuxMensualHistor.CodElemento)=" & Numform(i) & ") AND ((TAuxMensualHistor.Annio)>=" & MatrizAportaEvalHid(1, 0) + 1 & " And (TAuxMensualHistor.Annio)<=" & MatrizAportaEvalHid(1, MatrizAportaEvalHid.GetLength(1) - 1) - 1 & "));")
+                        mcBDA.InserSQL2("DELETE TAuxMensualHistor.CodEscenario, TAuxMensualHistor.CodElemento, TAuxMensualHistor.Annio, TAuxMensualHistor.Mes FROM TAuxMensualHistor WHERE (((TAuxMensualHistor.CodEscenario)=" & Escenario & ") AND ((TAuxMensualHistor.CodElemento)=" & CodElemAporta(i) & ") AND ((TAuxMensualHistor.Annio)=" & CInt(Val(MatrizAportaEvalHid(1, 0))) & ") AND ((TAuxMensualHistor.Mes)>=" & CInt(Val(MatrizAportaEvalHid(0, 0))) & "));")
+                        mcBDA.InserSQL2("DELETE TAuxMensualHistor.CodEscenario, TAuxMensualHistor.CodElemento, TAuxMensualHistor.Annio, TAuxMensualHistor.Mes FROM TAuxMensualHistor WHERE (((TAuxMensualHistor.CodEscenario)=" & Escenario & ") AND ((TAuxMensualHistor.CodElemento)=" & CodElemAporta(i) & ") AND ((TAuxMensualHistor.Annio)=" & CInt(Val(MatrizAportaEvalHid(1, MatrizAportaEvalHid.GetLength(1) - 1))) & ") AND ((TAuxMensualHistor.Mes)<=" & CInt(Val(MatrizAportaEvalHid(0, MatrizAportaEvalHid.GetLength(1) - 1))) & "));")
+                        mcBDA.InserSQL2("DELETE TAuxMensualHistor.CodEscenario, TAuxMensualHistor.CodElemento, TAuxMensualHistor.Annio, TAuxMensualHistor.Mes FROM TAuxMensualHistor WHERE (((TAuxMensualHistor.CodEscenario)=" & Escenario & ") AND ((TAuxMensualHistor.CodElemento)=" & CodElemAporta(i) & ") AND ((TAuxMensualHistor.Annio)>=" & MatrizAportaEvalHid(1, 0) + 1 & " And (TAuxMensualHistor.Annio)<=" & MatrizAportaEvalHid(1, MatrizAportaEvalHid.GetLength(1) - 1) - 1 & "));")
                         mcBDA.CerrarBDA()
                     Next
                 End If
@@ -791,17 +790,17 @@ Module Module1
 
                 '--- infiltraciones
                 If ExisteInfiltraEvalHid And numColumnaInfiltra > 0 Then
-                    ReDim NumformInfiltra(vectcambioInfiltra.GetLength(1) - 1)
+                    ReDim CodElemInfiltra(vectcambioInfiltra.GetLength(1) - 1)
 
-                    For contador = 0 To NumformInfiltra.Length - 1
-                        NumformInfiltra(contador) = NombreDemanda(vectcambioInfiltra(1, contador) - 1)
+                    For contador = 0 To CodElemInfiltra.Length - 1
+                        CodElemInfiltra(contador) = CodElementos(vectcambioInfiltra(1, contador) - 1)
                     Next
 
                     For i As Integer = 0 To vectcambioInfiltra.GetLength(1) - 1
                         mcBDA.AbrirBDA()
-                        mcBDA.InserSQL("DELETE TAuxMensualHistor.CodEscenario, TAuxMensualHistor.CodElemento, TAuxMensualHistor.Annio, TAuxMensualHistor.Mes FROM TAuxMensualHistor WHERE (((TAuxMensualHistor.CodEscenario)=" & Escenario & ") AND ((TAuxMensualHistor.CodElemento)=" & NumformInfiltra(i) & ") AND ((TAuxMensualHistor.Annio)=" & CInt(Val(MatrizInfiltraEvalHid(1, 0))) & ") AND ((TAuxMensualHistor.Mes)>=" & CInt(Val(MatrizInfiltraEvalHid(0, 0))) & "));")
-                        mcBDA.InserSQL("DELETE TAuxMensualHistor.CodEscenario, TAuxMensualHistor.CodElemento, TAuxMensualHistor.Annio, TAuxMensualHistor.Mes FROM TAuxMensualHistor WHERE (((TAuxMensualHistor.CodEscenario)=" & Escenario & ") AND ((TAuxMensualHistor.CodElemento)=" & NumformInfiltra(i) & ") AND ((TAuxMensualHistor.Annio)=" & CInt(Val(MatrizInfiltraEvalHid(1, MatrizInfiltraEvalHid.GetLength(1) - 1))) & ") AND ((TAuxMensualHistor.Mes)<=" & CInt(Val(MatrizInfiltraEvalHid(0, MatrizInfiltraEvalHid.GetLength(1) - 1))) & "));")
-                        mcBDA.InserSQL("DELETE TAuxMensualHistor.CodEscenario, TAuxMensualHistor.CodElemento, TAuxMensualHistor.Annio, TAuxMensualHistor.Mes FROM TAuxMensualHistor WHERE (((TAuxMensualHistor.CodEscenario)=" & Escenario & ") AND ((TAuxMensualHistor.CodElemento)=" & NumformInfiltra(i) & ") AND ((TAuxMensualHistor.Annio)>=" & MatrizInfiltraEvalHid(1, 0) + 1 & " And (TAuxMensualHistor.Annio)<=" & MatrizInfiltraEvalHid(1, MatrizInfiltraEvalHid.GetLength(1) - 1) - 1 & "));")
+                        mcBDA.InserSQL("DELETE TAuxMensualHistor.CodEscenario, TAuxMensualHistor.CodElemento, TAuxMensualHistor.Annio, TAuxMensualHistor.Mes FROM TAuxMensualHistor WHERE (((TAuxMensualHistor.CodEscenario)=" & Escenario & ") AND ((TAuxMensualHistor.CodElemento)=" & CodElemInfiltra(i) & ") AND ((TAuxMensualHistor.Annio)=" & CInt(Val(MatrizInfiltraEvalHid(1, 0))) & ") AND ((TAuxMensualHistor.Mes)>=" & CInt(Val(MatrizInfiltraEvalHid(0, 0))) & "));")
+                        mcBDA.InserSQL("DELETE TAuxMensualHistor.CodEscenario, TAuxMensualHistor.CodElemento, TAuxMensualHistor.Annio, TAuxMensualHistor.Mes FROM TAuxMensualHistor WHERE (((TAuxMensualHistor.CodEscenario)=" & Escenario & ") AND ((TAuxMensualHistor.CodElemento)=" & CodElemInfiltra(i) & ") AND ((TAuxMensualHistor.Annio)=" & CInt(Val(MatrizInfiltraEvalHid(1, MatrizInfiltraEvalHid.GetLength(1) - 1))) & ") AND ((TAuxMensualHistor.Mes)<=" & CInt(Val(MatrizInfiltraEvalHid(0, MatrizInfiltraEvalHid.GetLength(1) - 1))) & "));")
+                        mcBDA.InserSQL("DELETE TAuxMensualHistor.CodEscenario, TAuxMensualHistor.CodElemento, TAuxMensualHistor.Annio, TAuxMensualHistor.Mes FROM TAuxMensualHistor WHERE (((TAuxMensualHistor.CodEscenario)=" & Escenario & ") AND ((TAuxMensualHistor.CodElemento)=" & CodElemInfiltra(i) & ") AND ((TAuxMensualHistor.Annio)>=" & MatrizInfiltraEvalHid(1, 0) + 1 & " And (TAuxMensualHistor.Annio)<=" & MatrizInfiltraEvalHid(1, MatrizInfiltraEvalHid.GetLength(1) - 1) - 1 & "));")
                         mcBDA.CerrarBDA()
                     Next
                 End If
@@ -823,7 +822,7 @@ Module Module1
                         For j As Integer = 0 To MatrizAportaEvalHid.GetLength(1) - 1
                             mdrDataRow = dtstAportaciones.Tables("TAuxMensualHistor").NewRow
                             mdrDataRow("CodEscenario") = Escenario
-                            mdrDataRow("CodElemento") = Numform(i)
+                            mdrDataRow("CodElemento") = CodElemAporta(i)
                             mdrDataRow("Annio") = MatrizAportaEvalHid(1, j)
                             mdrDataRow("Mes") = MatrizAportaEvalHid(0, j)
                             ' Uses the same 1-based source mapping as CambiaColumnas: source n
@@ -844,7 +843,7 @@ Module Module1
                         For j As Integer = 0 To MatrizInfiltraEvalHid.GetLength(1) - 1
                             mdrDataRow = dtstAportaciones.Tables("TAuxMensualHistor").NewRow
                             mdrDataRow("CodEscenario") = Escenario
-                            mdrDataRow("CodElemento") = NumformInfiltra(i)
+                            mdrDataRow("CodElemento") = CodElemInfiltra(i)
                             mdrDataRow("Annio") = MatrizInfiltraEvalHid(1, j)
                             mdrDataRow("Mes") = MatrizInfiltraEvalHid(0, j)
                             mdrDataRow("Valor") = MatrizInfiltraEvalHid(vectcambioInfiltra(0, i) + 1, j)
@@ -867,7 +866,7 @@ Module Module1
                     sw1.WriteLine("La sustitución de las aportaciones en la Base de Datos se ha realizado correctamente.")
                 End Using
 
-                no = True
+                correcto = True
 
 
             End If
@@ -875,7 +874,7 @@ Module Module1
 
         End If
 
-        Return no
+        Return correcto
 
     End Function
 
