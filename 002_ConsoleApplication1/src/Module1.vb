@@ -320,31 +320,29 @@ Module Module1
                 Try
 
                     Dim nSeries As Integer
-                    Dim FechasAqua As Integer
+                    Dim numColumnas As Integer
                     nSeries = LectCommand.DameValor("NUMEROSERIES")
 
-                    FechasAqua = LectCommand.DameValor("CONFIGTABLA")
+                    numColumnas = LectCommand.DameValor("CONFIGTABLA")
 
-                    Dim Aux As String
-                    Aux = LectCommand.DameValor("SERIES")
+                    Dim textoSeries As String
+                    textoSeries = LectCommand.DameValor("SERIES")
 
                     ' Drops the two-character line break after the opening tag and the one before
                     ' the closing tag, so the first and last rows are not empty.
-                    Aux = Aux.Remove(0, 2)
-                    Dim ns As Integer = Aux.Length
+                    textoSeries = textoSeries.Remove(0, 2)
+                    textoSeries = textoSeries.Remove(textoSeries.Length - 2, 2)
 
-                    Aux = Aux.Remove(ns - 2, 2)
+                    Dim lineas() As String
 
-                    Dim vectAux() As String
+                    lineas = Split(textoSeries, vbNewLine)
 
-                    vectAux = Split(Aux, vbNewLine)
-
-                    Dim primerarray() As String = Split(vectAux(0), vbTab)
+                    Dim campos() As String = Split(lineas(0), vbTab)
 
                     ' CONFIGTABLA must exceed NUMEROSERIES by exactly 2, the two date columns. For
                     ' example, NUMEROSERIES 5 with CONFIGTABLA 7 means each row is month, year and
                     ' five values. Because of this check, the offset used below is always 2.
-                    If Not FechasAqua - nSeries = 2 Then
+                    If Not numColumnas - nSeries = 2 Then
 
                         Using Sr1 As New IO.StreamWriter("E2S_incidencias.sal", True, System.Text.Encoding.Default)
                             Sr1.WriteLine("Error en la lectura del archivo de Aportaciones de EvalHid. No tiene el formato de fecha correcto.")
@@ -356,19 +354,19 @@ Module Module1
 
                     ' Sized from the first row's field count plus one spare slot. A later row with
                     ' more fields throws and is logged.
-                    ReDim MatrizAportaEvalHid(primerarray.Length, vectAux.Length - 1)
+                    ReDim MatrizAportaEvalHid(campos.Length, lineas.Length - 1)
 
-                    For i As Integer = 0 To vectAux.Length - 1
+                    For i As Integer = 0 To lineas.Length - 1
                         ' Trailing tabs are removed so empty trailing fields are not counted as
                         ' series.
-                        vectAux(i) = vectAux(i).TrimEnd(vbTab)
-                        primerarray = Nothing
-                        primerarray = Split(vectAux(i), vbTab)
-                        MatrizAportaEvalHid(0, i) = primerarray(0)
-                        MatrizAportaEvalHid(1, i) = primerarray(1)
+                        lineas(i) = lineas(i).TrimEnd(vbTab)
+                        campos = Nothing
+                        campos = Split(lineas(i), vbTab)
+                        MatrizAportaEvalHid(0, i) = campos(0)
+                        MatrizAportaEvalHid(1, i) = campos(1)
                         ' With the offset fixed at 2, this copies field k to matrix column k.
-                        For j As Integer = 0 To primerarray.Length - 1 - (FechasAqua - nSeries)
-                            MatrizAportaEvalHid(j + 2, i) = primerarray(j + (FechasAqua - nSeries))
+                        For j As Integer = 0 To campos.Length - 1 - (numColumnas - nSeries)
+                            MatrizAportaEvalHid(j + 2, i) = campos(j + (numColumnas - nSeries))
                         Next
 
                     Next
@@ -394,24 +392,22 @@ Module Module1
 
                 Try
                     Dim nSeries As Integer
-                    Dim FechasAqua As Integer
+                    Dim numColumnas As Integer
                     nSeries = LectCommand.DameValor("NUMEROSERIES")
 
-                    FechasAqua = LectCommand.DameValor("CONFIGTABLA")
+                    numColumnas = LectCommand.DameValor("CONFIGTABLA")
 
-                    Dim Aux As String
-                    Aux = LectCommand.DameValor("SERIES")
+                    Dim textoSeries As String
+                    textoSeries = LectCommand.DameValor("SERIES")
 
-                    Aux = Aux.Remove(0, 2)
-                    Dim ns As Integer = Aux.Length
+                    textoSeries = textoSeries.Remove(0, 2)
+                    textoSeries = textoSeries.Remove(textoSeries.Length - 2, 2)
 
-                    Aux = Aux.Remove(ns - 2, 2)
+                    Dim lineas() As String = Split(textoSeries, vbNewLine)
 
-                    Dim Veccolumnas() As String = Split(Aux, vbNewLine)
+                    Dim campos() As String = Split(lineas(0), vbTab)
 
-                    Dim auxdato2() As String = Split(Veccolumnas(0), vbTab)
-
-                    If Not FechasAqua - nSeries = 2 Then
+                    If Not numColumnas - nSeries = 2 Then
 
                         Using Sr1 As New IO.StreamWriter("E2S_incidencias.sal", True, System.Text.Encoding.Default)
                             Sr1.WriteLine("Error en la lectura del archivo de Infiltraciones de EvalHid. No tiene el formato de fechas correcto.")
@@ -422,18 +418,18 @@ Module Module1
                     End If
 
 
-                    ReDim MatrizInfiltraEvalHid(auxdato2.Length, Veccolumnas.Length - 1)
+                    ReDim MatrizInfiltraEvalHid(campos.Length, lineas.Length - 1)
 
-                    For i As Integer = 0 To Veccolumnas.Length - 1
-                        Veccolumnas(i) = Veccolumnas(i).TrimEnd(vbTab)
-                        auxdato2 = Nothing
-                        auxdato2 = Split(Veccolumnas(i), vbTab)
+                    For i As Integer = 0 To lineas.Length - 1
+                        lineas(i) = lineas(i).TrimEnd(vbTab)
+                        campos = Nothing
+                        campos = Split(lineas(i), vbTab)
 
-                        MatrizInfiltraEvalHid(0, i) = auxdato2(0)
-                        MatrizInfiltraEvalHid(1, i) = auxdato2(1)
-                        For j As Integer = 0 To auxdato2.Length - 1 - (FechasAqua - nSeries)
+                        MatrizInfiltraEvalHid(0, i) = campos(0)
+                        MatrizInfiltraEvalHid(1, i) = campos(1)
+                        For j As Integer = 0 To campos.Length - 1 - (numColumnas - nSeries)
 
-                            MatrizInfiltraEvalHid(j + 2, i) = auxdato2(j + (FechasAqua - nSeries))
+                            MatrizInfiltraEvalHid(j + 2, i) = campos(j + (numColumnas - nSeries))
                         Next
                     Next
 
@@ -462,31 +458,31 @@ Module Module1
         ContentAportaDALVOLOR = ContentAportaDALVOLOR.TrimEnd(vbCrLf)
         ' Passing vbCrLf to String.Split splits on the carriage return only. The line feed stays
         ' at the start of every following line.
-        Dim vecAnios() As String = ContentAportaDALVOLOR.Split(vbCrLf)
+        Dim lineas() As String = ContentAportaDALVOLOR.Split(vbCrLf)
         Dim BucDato As Integer
 
         For BucDato = 0 To 4
             ' Header lines are joined as they are. The line feeds they keep are the separators
             ' EscribeAportDALVOLOR splits on.
-            EncabezadoDALVOLOR = EncabezadoDALVOLOR & vecAnios(BucDato)
+            EncabezadoDALVOLOR = EncabezadoDALVOLOR & lineas(BucDato)
         Next
 
-        Dim MarcoAportacion() As String = Split(vecAnios(5), vbTab)
+        Dim campos() As String = Split(lineas(5), vbTab)
 
         ' Rows are the lines minus the five header lines; for example, 17 lines give 12 rows,
         ' indices 0 to 11. Columns are counted from the first data row.
-        ReDim MatrizAportaDALVOLOR(MarcoAportacion.Length - 1, vecAnios.Length - 6)
+        ReDim MatrizAportaDALVOLOR(campos.Length - 1, lineas.Length - 6)
 
-        For i As Integer = 0 To vecAnios.Length - 6
+        For i As Integer = 0 To lineas.Length - 6
 
-            MarcoAportacion = Nothing
+            campos = Nothing
 
-            MarcoAportacion = Split(vecAnios(i + 5), vbTab)
+            campos = Split(lineas(i + 5), vbTab)
             ' Removes the line feed left by the split from the first field, the year.
-            MarcoAportacion(0) = MarcoAportacion(0).Trim(vbLf)
+            campos(0) = campos(0).Trim(vbLf)
 
-            For j As Integer = 0 To MarcoAportacion.Length - 1
-                MatrizAportaDALVOLOR(j, i) = MarcoAportacion(j)
+            For j As Integer = 0 To campos.Length - 1
+                MatrizAportaDALVOLOR(j, i) = campos(j)
             Next
 
         Next
