@@ -1,8 +1,8 @@
 using System.Runtime.InteropServices;
 
-// The records that the setters, validators and xv point at, with the sizes and field offsets that
-// their code implies. Modelo holds the basin data that xv reads (+52, +56) and the rest that the
-// model file gives; the other fields of its 304 bytes are not used.
+// The records that the setters, validators and ValidaColumnas point at, with the sizes and field
+// offsets that their code implies. Modelo holds the basin data that ValidaColumnas reads (+52, +56)
+// and the rest that the model file gives; the other fields of its 304 bytes are not used.
 [StructLayout(LayoutKind.Explicit, Size = 304)]
 internal struct Modelo
 {

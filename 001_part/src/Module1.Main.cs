@@ -176,8 +176,8 @@ internal partial class Module1
 
     /// <summary>
     /// Stores the basin's parameters and initial states in its model blocks through the setters,
-    /// and returns the first code that the validators and the column check xv give, or 0. A model
-    /// code that does not exist, or fewer values than the model takes, give 1.
+    /// and returns the first code that the validators and the column check ValidaColumnas give, or 0.
+    /// A model code that does not exist, or fewer values than the model takes, give 1.
     /// </summary>
     internal static unsafe int Valida(Cuenca c, int columnasPrecip, int columnasEtp)
     {
@@ -190,41 +190,41 @@ internal partial class Module1
                 case 1:
                     fixed (Modelo_temez* m = &c.Temez)
                     {
-                        xw(m, p[0], p[1], p[2], p[3]);
-                        xx(m, s[0], s[1]);
-                        codigo = xy(m, p[0], p[1], p[2], p[3], s[0], s[1]);
+                        Temez_Parametros(m, p[0], p[1], p[2], p[3]);
+                        Temez_Estados(m, s[0], s[1]);
+                        codigo = Temez_Valida(m, p[0], p[1], p[2], p[3], s[0], s[1]);
                     }
                     break;
                 case 2:
                     fixed (Modelo_sac* m = &c.Sac)
                     {
-                        yc(m, p[0], p[1], p[2], p[3], p[4], p[5], p[6], p[7], p[8], p[9], p[10], p[11], p[12], p[13], p[14], p[15], p[16]);
-                        yd(m, s[0], s[1], s[2], s[3], s[4], s[5]);
-                        codigo = ye(m, p[0], p[1], p[2], p[3], p[4], p[5], p[6], p[7], p[8], p[9], p[10], p[11], p[12], p[13], p[14], p[15], p[16], s[0], s[1], s[2], s[3], s[4], s[5]);
+                        Sac_Parametros(m, p[0], p[1], p[2], p[3], p[4], p[5], p[6], p[7], p[8], p[9], p[10], p[11], p[12], p[13], p[14], p[15], p[16]);
+                        Sac_Estados(m, s[0], s[1], s[2], s[3], s[4], s[5]);
+                        codigo = Sac_Valida(m, p[0], p[1], p[2], p[3], p[4], p[5], p[6], p[7], p[8], p[9], p[10], p[11], p[12], p[13], p[14], p[15], p[16], s[0], s[1], s[2], s[3], s[4], s[5]);
                     }
                     break;
                 case 3:
                     fixed (Modelo_hbv* m = &c.Hbv)
                     {
-                        xz(m, p[0], p[1], p[2], p[3], p[4], p[5], p[6], p[7]);
-                        ya(m, s[0], s[1], s[2]);
-                        codigo = yb(m, p[0], p[1], p[2], p[3], p[4], p[5], p[6], p[7], s[0], s[1], s[2]);
+                        HBV_Parametros(m, p[0], p[1], p[2], p[3], p[4], p[5], p[6], p[7]);
+                        HBV_Estados(m, s[0], s[1], s[2]);
+                        codigo = HBV_Valida(m, p[0], p[1], p[2], p[3], p[4], p[5], p[6], p[7], s[0], s[1], s[2]);
                     }
                     break;
                 case 4:
                     fixed (Modelo_gr2m* m = &c.Gr2m)
                     {
-                        yl(m, p[0], p[1]);
-                        ym(m, s[0], s[1]);
-                        codigo = yn(m, p[0], p[1], s[0], s[1]);
+                        Gr2m_Parametros(m, p[0], p[1]);
+                        Gr2m_Estados(m, s[0], s[1]);
+                        codigo = Gr2m_Valida(m, p[0], p[1], s[0], s[1]);
                     }
                     break;
                 case 5:
                     fixed (Modelo_gr4j* m = &c.Gr4j)
                     {
-                        yq(m, p[0], p[1], p[2], p[3]);
-                        yr(m, s[0], s[1]);
-                        codigo = ys(m, p[0], p[1], p[2], p[3], s[0], s[1]);
+                        Gr4j_Parametros(m, p[0], p[1], p[2], p[3]);
+                        Gr4j_Estados(m, s[0], s[1]);
+                        codigo = Gr4j_Valida(m, p[0], p[1], p[2], p[3], s[0], s[1]);
                     }
                     c.Hu1 = new double[Math.Max(1, (int)Math.Ceiling(p[3]))];
                     c.Hu2 = new double[Math.Max(1, (int)Math.Ceiling(2.0 * p[3]))];
@@ -232,9 +232,9 @@ internal partial class Module1
                 case 6:
                     fixed (Modelo_awbm* m = &c.Awbm)
                     {
-                        yu(m, p[0], p[1], p[2], p[3], p[4], p[5]);
-                        yv(m, s[0], s[1], s[2], s[3]);
-                        codigo = yw(m, p[0], p[1], p[2], p[3], p[4], p[5], s[0], s[1], s[2], s[3]);
+                        Awbm_Parametros(m, p[0], p[1], p[2], p[3], p[4], p[5]);
+                        Awbm_Estados(m, s[0], s[1], s[2], s[3]);
+                        codigo = Awbm_Valida(m, p[0], p[1], p[2], p[3], p[4], p[5], s[0], s[1], s[2], s[3]);
                     }
                     break;
                 default:
@@ -246,18 +246,18 @@ internal partial class Module1
             {
                 fixed (Modelo_Nieve_1* m = &c.Nieve1)
                 {
-                    yg(m, p[0], p[1]);
-                    yf(m, s[0]);
-                    codigo = yh(m, p[0], p[1], s[0]);
+                    Nieve1_Parametros(m, p[0], p[1]);
+                    Nieve1_Estados(m, s[0]);
+                    codigo = Nieve1_Valida(m, p[0], p[1], s[0]);
                 }
             }
             else if (codigo == 0 && c.Datos.TIPO_MODELO_NIEVE == 2)
             {
                 fixed (Modelo_Nieve_2* m = &c.Nieve2)
                 {
-                    yi(m, p[0], p[1], p[2], p[3], p[4], p[5]);
-                    yj(m, s[0], s[1]);
-                    codigo = yk(m, s[0], s[1], p[0], p[1], p[2], p[3], p[4], p[5]);
+                    Nieve2_Parametros(m, p[0], p[1], p[2], p[3], p[4], p[5]);
+                    Nieve2_Estados(m, s[0], s[1]);
+                    codigo = Nieve2_Valida(m, s[0], s[1], p[0], p[1], p[2], p[3], p[4], p[5]);
                 }
             }
             else if (codigo == 0 && c.Datos.TIPO_MODELO_NIEVE != 0)
@@ -275,7 +275,7 @@ internal partial class Module1
         }
         fixed (Modelo* m = &c.Datos)
         {
-            return xv(m, 1, columnasPrecip, 1, columnasEtp);
+            return ValidaColumnas(m, 1, columnasPrecip, 1, columnasEtp);
         }
     }
 

@@ -653,7 +653,7 @@ internal partial class Module1
     /// from the given first column. For example, 3 columns starting at column 5 of 6 fail, because
     /// only 2 remain. Returns 410 for rain, 411 for evaporation, and 0 when both fit.
     /// </summary>
-    internal static unsafe int xv(Modelo* self, int col_ini_p, int col_total_p, int col_ini_etp, int col_total_etp)
+    internal static unsafe int ValidaColumnas(Modelo* self, int col_ini_p, int col_total_p, int col_ini_etp, int col_total_etp)
     {
         int rainColumns = *(int*)((long)self + 52L);
         if (rainColumns <= col_total_p && rainColumns <= col_total_p - col_ini_p + 1)
@@ -668,7 +668,7 @@ internal partial class Module1
         return 410;
     }
 
-    internal static unsafe void xw(Modelo_temez* self, double hmax, double par_c, double imax, double alfa)
+    internal static unsafe void Temez_Parametros(Modelo_temez* self, double hmax, double par_c, double imax, double alfa)
     {
         *(double*)((long)self + 16L) = hmax;
         *(double*)((long)self + 24L) = par_c;
@@ -676,7 +676,7 @@ internal partial class Module1
         *(double*)((long)self + 40L) = alfa;
     }
 
-    internal static unsafe void xx(Modelo_temez* self, double Hum, double volum)
+    internal static unsafe void Temez_Estados(Modelo_temez* self, double Hum, double volum)
     {
         *(double*)self = Hum;
         *(double*)((long)self + 8L) = volum;
@@ -687,7 +687,7 @@ internal partial class Module1
     /// 302, a humidity above hmax returns 303, and par_c or alfa above 1 returns 304 or 305. The
     /// checks run in that order, so only the first failure is reported.
     /// </summary>
-    internal static unsafe int xy(Modelo_temez* self, double hmax, double par_c, double imax, double alfa, double Hum, double volum)
+    internal static unsafe int Temez_Valida(Modelo_temez* self, double hmax, double par_c, double imax, double alfa, double Hum, double volum)
     {
         if (hmax < 0.0 || par_c < 0.0 || imax < 0.0 || alfa < 0.0)
         {
@@ -712,7 +712,7 @@ internal partial class Module1
         return 0;
     }
 
-    internal static unsafe void xz(Modelo_hbv* self, double beta, double fc, double pwp, double lmax, double k0, double k1, double k2, double kperc)
+    internal static unsafe void HBV_Parametros(Modelo_hbv* self, double beta, double fc, double pwp, double lmax, double k0, double k1, double k2, double kperc)
     {
         *(double*)((long)self + 40L) = beta;
         *(double*)((long)self + 48L) = fc;
@@ -727,7 +727,7 @@ internal partial class Module1
     /// <summary>
     /// Also clears the two doubles at offsets 24 and 32 whenever states are set.
     /// </summary>
-    internal static unsafe void ya(Modelo_hbv* self, double Hum, double SUum, double SLum)
+    internal static unsafe void HBV_Estados(Modelo_hbv* self, double Hum, double SUum, double SLum)
     {
         *(double*)self = Hum;
         *(double*)((long)self + 8L) = SUum;
@@ -740,7 +740,7 @@ internal partial class Module1
     /// Parameters and states must be non-negative, returning 321 and 322. The rate constants must
     /// not exceed 1, returning 323.
     /// </summary>
-    internal static unsafe int yb(Modelo_hbv* self, double beta, double fc, double pwp, double lmax, double k0, double k1, double k2, double kperc, double Hum, double SUum, double SLum)
+    internal static unsafe int HBV_Valida(Modelo_hbv* self, double beta, double fc, double pwp, double lmax, double k0, double k1, double k2, double kperc, double Hum, double SUum, double SLum)
     {
         if (beta < 0.0 || fc < 0.0 || pwp < 0.0 || lmax < 0.0 || k0 < 0.0 || k1 < 0.0 || k2 < 0.0 || kperc < 0.0)
         {
@@ -757,10 +757,10 @@ internal partial class Module1
         return 0;
     }
 
-    internal static unsafe void yc(Modelo_sac* self, double uztwm, double uzfwm, double uzk, double pctim, double adimp, double riva, double zperc, double rexp, double lztwm, double lzfsm, double lfzpm, double lzsk, double lzpk, double pfree, double side, double saved, double dt)
+    internal static unsafe void Sac_Parametros(Modelo_sac* self, double uztwm, double uzfwm, double uzk, double pctim, double adimp, double riva, double zperc, double rexp, double lztwm, double lzfsm, double lzfpm, double lzsk, double lzpk, double pfree, double side, double saved, double dt)
     {
         *(double*)((long)self + 184L) = adimp;
-        *(double*)((long)self + 216L) = lfzpm;
+        *(double*)((long)self + 216L) = lzfpm;
         *(double*)((long)self + 224L) = lzfsm;
         *(double*)((long)self + 232L) = lztwm;
         *(double*)((long)self + 240L) = lzpk;
@@ -778,7 +778,7 @@ internal partial class Module1
         *(double*)((long)self + 144L) = dt;
     }
 
-    internal static unsafe void yd(Modelo_sac* self, double uztwc_u, double uzfwc_u, double lztwc_u, double lzfsc_u, double lzfpc_u, double adim_u)
+    internal static unsafe void Sac_Estados(Modelo_sac* self, double uztwc_u, double uzfwc_u, double lztwc_u, double lzfsc_u, double lzfpc_u, double adim_u)
     {
         *(double*)self = uztwc_u;
         *(double*)((long)self + 8L) = uzfwc_u;
@@ -792,9 +792,9 @@ internal partial class Module1
     /// All parameters must be non-negative (331) and all states non-negative (332). Each state must
     /// not exceed its matching capacity (333), and the last state is compared with adimp.
     /// </summary>
-    internal static unsafe int ye(Modelo_sac* self, double uztwm, double uzfwm, double uzk, double pctim, double adimp, double riva, double zperc, double rexp, double lztwm, double lzfsm, double lfzpm, double lzsk, double lzpk, double pfree, double side, double saved, double dt, double uztwc_u, double uzfwc_u, double lztwc_u, double lzfsc_u, double lzfpc_u, double adim_u)
+    internal static unsafe int Sac_Valida(Modelo_sac* self, double uztwm, double uzfwm, double uzk, double pctim, double adimp, double riva, double zperc, double rexp, double lztwm, double lzfsm, double lzfpm, double lzsk, double lzpk, double pfree, double side, double saved, double dt, double uztwc_u, double uzfwc_u, double lztwc_u, double lzfsc_u, double lzfpc_u, double adim_u)
     {
-        if (uztwm < 0.0 || uzfwm < 0.0 || uzk < 0.0 || pctim < 0.0 || adimp < 0.0 || riva < 0.0 || zperc < 0.0 || rexp < 0.0 || lztwm < 0.0 || lzfsm < 0.0 || lfzpm < 0.0 || lzsk < 0.0 || lzpk < 0.0 || pfree < 0.0 || side < 0.0 || saved < 0.0 || dt < 0.0)
+        if (uztwm < 0.0 || uzfwm < 0.0 || uzk < 0.0 || pctim < 0.0 || adimp < 0.0 || riva < 0.0 || zperc < 0.0 || rexp < 0.0 || lztwm < 0.0 || lzfsm < 0.0 || lzfpm < 0.0 || lzsk < 0.0 || lzpk < 0.0 || pfree < 0.0 || side < 0.0 || saved < 0.0 || dt < 0.0)
         {
             return 331;
         }
@@ -802,19 +802,19 @@ internal partial class Module1
         {
             return 332;
         }
-        if (uztwc_u > uztwm || uzfwc_u > uzfwm || lztwc_u > lztwm || lzfsc_u > lzfsm || lzfpc_u > lfzpm || adim_u > adimp)
+        if (uztwc_u > uztwm || uzfwc_u > uzfwm || lztwc_u > lztwm || lzfsc_u > lzfsm || lzfpc_u > lzfpm || adim_u > adimp)
         {
             return 333;
         }
         return 0;
     }
 
-    internal static unsafe void yf(Modelo_Nieve_1* self, double Num)
+    internal static unsafe void Nieve1_Estados(Modelo_Nieve_1* self, double Num)
     {
         *(double*)self = Num;
     }
 
-    internal static unsafe void yg(Modelo_Nieve_1* self, double tt, double dd)
+    internal static unsafe void Nieve1_Parametros(Modelo_Nieve_1* self, double tt, double dd)
     {
         *(double*)((long)self + 8L) = tt;
         *(double*)((long)self + 16L) = dd;
@@ -823,7 +823,7 @@ internal partial class Module1
     /// <summary>
     /// Negative threshold or factor returns 420, and a negative initial snow returns 421.
     /// </summary>
-    internal static unsafe int yh(Modelo_Nieve_1* self, double tt, double dd, double Hum)
+    internal static unsafe int Nieve1_Valida(Modelo_Nieve_1* self, double tt, double dd, double Hum)
     {
         if (tt < 0.0 || dd < 0.0)
         {
@@ -836,7 +836,7 @@ internal partial class Module1
         return 0;
     }
 
-    internal static unsafe void yi(Modelo_Nieve_2* self, double an, double bp, double tecta_cr, double tcp1, double tcp2, double tcr)
+    internal static unsafe void Nieve2_Parametros(Modelo_Nieve_2* self, double an, double bp, double tecta_cr, double tcp1, double tcp2, double tcr)
     {
         *(double*)((long)self + 16L) = an;
         *(double*)((long)self + 24L) = bp;
@@ -846,7 +846,7 @@ internal partial class Module1
         *(double*)((long)self + 56L) = tcr;
     }
 
-    internal static unsafe void yj(Modelo_Nieve_2* self, double Hum, double Tectaum)
+    internal static unsafe void Nieve2_Estados(Modelo_Nieve_2* self, double Hum, double Tectaum)
     {
         *(double*)self = Hum;
         *(double*)((long)self + 8L) = Tectaum;
@@ -856,7 +856,7 @@ internal partial class Module1
     /// States are checked before parameters. The two temperature thresholds are allowed down to -5,
     /// while the other parameters must be non-negative.
     /// </summary>
-    internal static unsafe int yk(Modelo_Nieve_2* self, double Hum, double Tectaum, double an, double bp, double tecta_cr, double tcp1, double tcp2, double tcr)
+    internal static unsafe int Nieve2_Valida(Modelo_Nieve_2* self, double Hum, double Tectaum, double an, double bp, double tecta_cr, double tcp1, double tcp2, double tcr)
     {
         if (Hum < 0.0 || Tectaum < 0.0)
         {
@@ -869,13 +869,13 @@ internal partial class Module1
         return 0;
     }
 
-    internal static unsafe void yl(Modelo_gr2m* self, double x1, double x5)
+    internal static unsafe void Gr2m_Parametros(Modelo_gr2m* self, double x1, double x5)
     {
         *(double*)((long)self + 16L) = x1;
         *(double*)((long)self + 24L) = x5;
     }
 
-    internal static unsafe void ym(Modelo_gr2m* self, double Sum, double Rum)
+    internal static unsafe void Gr2m_Estados(Modelo_gr2m* self, double Sum, double Rum)
     {
         *(double*)self = Sum;
         *(double*)((long)self + 8L) = Rum;
@@ -885,7 +885,7 @@ internal partial class Module1
     /// The initial production store must not exceed x1, which keeps the saturating formulas in
     /// Gr2m_Temp in range.
     /// </summary>
-    internal static unsafe int yn(Modelo_gr2m* self, double x1, double x5, double Sum, double Rum)
+    internal static unsafe int Gr2m_Valida(Modelo_gr2m* self, double x1, double x5, double Sum, double Rum)
     {
         if (Sum < 0.0 || Rum < 0.0)
         {
@@ -902,7 +902,7 @@ internal partial class Module1
         return 0;
     }
 
-    internal static unsafe void yq(Modelo_gr4j* self, double x1, double x2, double x3, double x4)
+    internal static unsafe void Gr4j_Parametros(Modelo_gr4j* self, double x1, double x2, double x3, double x4)
     {
         *(double*)((long)self + 16L) = x1;
         *(double*)((long)self + 24L) = x2;
@@ -910,7 +910,7 @@ internal partial class Module1
         *(double*)((long)self + 40L) = x4;
     }
 
-    internal static unsafe void yr(Modelo_gr4j* self, double Sum, double Rum)
+    internal static unsafe void Gr4j_Estados(Modelo_gr4j* self, double Sum, double Rum)
     {
         *(double*)self = Sum;
         *(double*)((long)self + 8L) = Rum;
@@ -920,7 +920,7 @@ internal partial class Module1
     /// The capacity checks compare against the stored fields at offsets 16 and 32, not the
     /// arguments, so the parameters must be stored before validating.
     /// </summary>
-    internal static unsafe int ys(Modelo_gr4j* self, double x1, double x2, double x3, double x4, double Sum, double Rum)
+    internal static unsafe int Gr4j_Valida(Modelo_gr4j* self, double x1, double x2, double x3, double x4, double Sum, double Rum)
     {
         if (x1 < 0.0 || x3 < 0.0)
         {
@@ -941,7 +941,7 @@ internal partial class Module1
         return 0;
     }
 
-    internal static unsafe void yu(Modelo_awbm* self, double cave, double bfi, double kb, double a1, double a2, double a3)
+    internal static unsafe void Awbm_Parametros(Modelo_awbm* self, double cave, double bfi, double kb, double a1, double a2, double a3)
     {
         *(double*)((long)self + 32L) = cave;
         *(double*)((long)self + 40L) = bfi;
@@ -951,7 +951,7 @@ internal partial class Module1
         *(double*)((long)self + 72L) = a3;
     }
 
-    internal static unsafe void yv(Modelo_awbm* self, double v1um, double v2um, double v3um, double vacuum)
+    internal static unsafe void Awbm_Estados(Modelo_awbm* self, double v1um, double v2um, double v3um, double vacuum)
     {
         *(double*)self = v1um;
         *(double*)((long)self + 8L) = v2um;
@@ -962,7 +962,7 @@ internal partial class Module1
     /// <summary>
     /// kb is a recession constant and must not exceed 1.
     /// </summary>
-    internal static unsafe int yw(Modelo_awbm* self, double cave, double bfi, double kb, double a1, double a2, double a3, double v1um, double v2um, double v3um, double vacuum)
+    internal static unsafe int Awbm_Valida(Modelo_awbm* self, double cave, double bfi, double kb, double a1, double a2, double a3, double v1um, double v2um, double v3um, double vacuum)
     {
         if (cave < 0.0 || bfi < 0.0 || kb < 0.0 || a1 < 0.0 || a2 < 0.0 || a3 < 0.0)
         {
