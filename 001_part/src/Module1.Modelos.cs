@@ -655,10 +655,10 @@ internal partial class Module1
     /// </summary>
     internal static unsafe int ValidaColumnas(Modelo* self, int col_ini_p, int col_total_p, int col_ini_etp, int col_total_etp)
     {
-        int rainColumns = *(int*)((long)self + 52L);
+        int rainColumns = self->COL_PRECIP;
         if (rainColumns <= col_total_p && rainColumns <= col_total_p - col_ini_p + 1)
         {
-            int etpColumns = *(int*)((long)self + 56L);
+            int etpColumns = self->COL_EVAPO;
             if (etpColumns <= col_total_etp && etpColumns <= col_total_etp - col_ini_etp + 1)
             {
                 return 0;
@@ -670,16 +670,16 @@ internal partial class Module1
 
     internal static unsafe void Temez_Parametros(Modelo_temez* self, double hmax, double par_c, double imax, double alfa)
     {
-        *(double*)((long)self + 16L) = hmax;
-        *(double*)((long)self + 24L) = par_c;
-        *(double*)((long)self + 32L) = imax;
-        *(double*)((long)self + 40L) = alfa;
+        self->hmax = hmax;
+        self->C = par_c;
+        self->imax = imax;
+        self->alfa = alfa;
     }
 
     internal static unsafe void Temez_Estados(Modelo_temez* self, double Hum, double volum)
     {
-        *(double*)self = Hum;
-        *(double*)((long)self + 8L) = volum;
+        self->H = Hum;
+        self->V = volum;
     }
 
     /// <summary>
@@ -714,26 +714,26 @@ internal partial class Module1
 
     internal static unsafe void HBV_Parametros(Modelo_hbv* self, double beta, double fc, double pwp, double lmax, double k0, double k1, double k2, double kperc)
     {
-        *(double*)((long)self + 40L) = beta;
-        *(double*)((long)self + 48L) = fc;
-        *(double*)((long)self + 56L) = pwp;
-        *(double*)((long)self + 64L) = lmax;
-        *(double*)((long)self + 72L) = k0;
-        *(double*)((long)self + 80L) = k1;
-        *(double*)((long)self + 88L) = k2;
-        *(double*)((long)self + 96L) = kperc;
+        self->beta = beta;
+        self->FC = fc;
+        self->PWP = pwp;
+        self->Lmax = lmax;
+        self->k0 = k0;
+        self->k1 = k1;
+        self->k2 = k2;
+        self->kperc = kperc;
     }
 
     /// <summary>
-    /// Also clears the two doubles at offsets 24 and 32 whenever states are set.
+    /// Also clears Pefec and Inf whenever states are set.
     /// </summary>
     internal static unsafe void HBV_Estados(Modelo_hbv* self, double Hum, double SUum, double SLum)
     {
-        *(double*)self = Hum;
-        *(double*)((long)self + 8L) = SUum;
-        *(double*)((long)self + 16L) = SLum;
-        *(double*)((long)self + 24L) = 0.0;
-        *(double*)((long)self + 32L) = 0.0;
+        self->H = Hum;
+        self->SU = SUum;
+        self->SL = SLum;
+        self->Pefec = 0.0;
+        self->Inf = 0.0;
     }
 
     /// <summary>
@@ -759,33 +759,33 @@ internal partial class Module1
 
     internal static unsafe void Sac_Parametros(Modelo_sac* self, double uztwm, double uzfwm, double uzk, double pctim, double adimp, double riva, double zperc, double rexp, double lztwm, double lzfsm, double lzfpm, double lzsk, double lzpk, double pfree, double side, double saved, double dt)
     {
-        *(double*)((long)self + 184L) = adimp;
-        *(double*)((long)self + 216L) = lzfpm;
-        *(double*)((long)self + 224L) = lzfsm;
-        *(double*)((long)self + 232L) = lztwm;
-        *(double*)((long)self + 240L) = lzpk;
-        *(double*)((long)self + 248L) = lzsk;
-        *(double*)((long)self + 176L) = pctim;
-        *(double*)((long)self + 256L) = pfree;
-        *(double*)((long)self + 152L) = uzfwm;
-        *(double*)((long)self + 160L) = uztwm;
-        *(double*)((long)self + 168L) = uzk;
-        *(double*)((long)self + 208L) = rexp;
-        *(double*)((long)self + 192L) = riva;
-        *(double*)((long)self + 200L) = zperc;
-        *(double*)((long)self + 264L) = side;
-        *(double*)((long)self + 272L) = saved;
-        *(double*)((long)self + 144L) = dt;
+        self->adimp = adimp;
+        self->lzfpm = lzfpm;
+        self->lzfsm = lzfsm;
+        self->lztwm = lztwm;
+        self->lzpk = lzpk;
+        self->lzsk = lzsk;
+        self->pctim = pctim;
+        self->pfree = pfree;
+        self->uzfwm = uzfwm;
+        self->uztwm = uztwm;
+        self->uzk = uzk;
+        self->rexp = rexp;
+        self->riva = riva;
+        self->zperc = zperc;
+        self->side = side;
+        self->saved = saved;
+        self->dt = dt;
     }
 
     internal static unsafe void Sac_Estados(Modelo_sac* self, double uztwc_u, double uzfwc_u, double lztwc_u, double lzfsc_u, double lzfpc_u, double adim_u)
     {
-        *(double*)self = uztwc_u;
-        *(double*)((long)self + 8L) = uzfwc_u;
-        *(double*)((long)self + 16L) = lztwc_u;
-        *(double*)((long)self + 24L) = lzfsc_u;
-        *(double*)((long)self + 32L) = lzfpc_u;
-        *(double*)((long)self + 40L) = adim_u;
+        self->uztwc = uztwc_u;
+        self->uzfwc = uzfwc_u;
+        self->lztwc = lztwc_u;
+        self->lzfsc = lzfsc_u;
+        self->lzfpc = lzfpc_u;
+        self->adimc = adim_u;
     }
 
     /// <summary>
@@ -811,13 +811,13 @@ internal partial class Module1
 
     internal static unsafe void Nieve1_Estados(Modelo_Nieve_1* self, double Num)
     {
-        *(double*)self = Num;
+        self->N = Num;
     }
 
     internal static unsafe void Nieve1_Parametros(Modelo_Nieve_1* self, double tt, double dd)
     {
-        *(double*)((long)self + 8L) = tt;
-        *(double*)((long)self + 16L) = dd;
+        self->Tt = tt;
+        self->DD = dd;
     }
 
     /// <summary>
@@ -838,18 +838,18 @@ internal partial class Module1
 
     internal static unsafe void Nieve2_Parametros(Modelo_Nieve_2* self, double an, double bp, double tecta_cr, double tcp1, double tcp2, double tcr)
     {
-        *(double*)((long)self + 16L) = an;
-        *(double*)((long)self + 24L) = bp;
-        *(double*)((long)self + 32L) = tecta_cr;
-        *(double*)((long)self + 40L) = tcp1;
-        *(double*)((long)self + 48L) = tcp2;
-        *(double*)((long)self + 56L) = tcr;
+        self->An = an;
+        self->Bp = bp;
+        self->Ocr = tecta_cr;
+        self->Tcp1 = tcp1;
+        self->Tcp2 = tcp2;
+        self->Tcr = tcr;
     }
 
     internal static unsafe void Nieve2_Estados(Modelo_Nieve_2* self, double Hum, double Tectaum)
     {
-        *(double*)self = Hum;
-        *(double*)((long)self + 8L) = Tectaum;
+        self->H = Hum;
+        self->O = Tectaum;
     }
 
     /// <summary>
@@ -871,14 +871,14 @@ internal partial class Module1
 
     internal static unsafe void Gr2m_Parametros(Modelo_gr2m* self, double x1, double x5)
     {
-        *(double*)((long)self + 16L) = x1;
-        *(double*)((long)self + 24L) = x5;
+        self->X1 = x1;
+        self->X5 = x5;
     }
 
     internal static unsafe void Gr2m_Estados(Modelo_gr2m* self, double Sum, double Rum)
     {
-        *(double*)self = Sum;
-        *(double*)((long)self + 8L) = Rum;
+        self->S = Sum;
+        self->R = Rum;
     }
 
     /// <summary>
@@ -904,21 +904,21 @@ internal partial class Module1
 
     internal static unsafe void Gr4j_Parametros(Modelo_gr4j* self, double x1, double x2, double x3, double x4)
     {
-        *(double*)((long)self + 16L) = x1;
-        *(double*)((long)self + 24L) = x2;
-        *(double*)((long)self + 32L) = x3;
-        *(double*)((long)self + 40L) = x4;
+        self->X1 = x1;
+        self->X2 = x2;
+        self->X3 = x3;
+        self->X4 = x4;
     }
 
     internal static unsafe void Gr4j_Estados(Modelo_gr4j* self, double Sum, double Rum)
     {
-        *(double*)self = Sum;
-        *(double*)((long)self + 8L) = Rum;
+        self->S = Sum;
+        self->R = Rum;
     }
 
     /// <summary>
-    /// The capacity checks compare against the stored fields at offsets 16 and 32, not the
-    /// arguments, so the parameters must be stored before validating.
+    /// The capacity checks compare against the stored X1 and X3, not the arguments, so the
+    /// parameters must be stored before validating.
     /// </summary>
     internal static unsafe int Gr4j_Valida(Modelo_gr4j* self, double x1, double x2, double x3, double x4, double Sum, double Rum)
     {
@@ -930,11 +930,11 @@ internal partial class Module1
         {
             return 342;
         }
-        if (Sum > *(double*)((long)self + 16L))
+        if (Sum > self->X1)
         {
             return 343;
         }
-        if (Rum > *(double*)((long)self + 32L))
+        if (Rum > self->X3)
         {
             return 344;
         }
@@ -943,20 +943,20 @@ internal partial class Module1
 
     internal static unsafe void Awbm_Parametros(Modelo_awbm* self, double cave, double bfi, double kb, double a1, double a2, double a3)
     {
-        *(double*)((long)self + 32L) = cave;
-        *(double*)((long)self + 40L) = bfi;
-        *(double*)((long)self + 48L) = kb;
-        *(double*)((long)self + 56L) = a1;
-        *(double*)((long)self + 64L) = a2;
-        *(double*)((long)self + 72L) = a3;
+        self->Cave = cave;
+        self->Bfi = bfi;
+        self->Kb = kb;
+        self->A1 = a1;
+        self->A2 = a2;
+        self->A3 = a3;
     }
 
     internal static unsafe void Awbm_Estados(Modelo_awbm* self, double v1um, double v2um, double v3um, double vacuum)
     {
-        *(double*)self = v1um;
-        *(double*)((long)self + 8L) = v2um;
-        *(double*)((long)self + 16L) = v3um;
-        *(double*)((long)self + 24L) = vacuum;
+        self->V1 = v1um;
+        self->V2 = v2um;
+        self->V3 = v3um;
+        self->Vacu = vacuum;
     }
 
     /// <summary>
