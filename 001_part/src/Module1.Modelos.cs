@@ -1,5 +1,6 @@
-// The engine's own logic, moved out of Module1.cs unchanged: the model steps, the parameter and
-// state setters and validators, and the column check. Module1.cs keeps the rest, out of the build.
+// The model steps of Sacramento (FLAND1), HBV, the two snow models and GR2M, the parameter and
+// state setters and validators of every model, and the column check. Module1.cs, out of the
+// build, holds the C runtime start-up and the C++ library code.
 internal partial class Module1
 {
     /// <summary>

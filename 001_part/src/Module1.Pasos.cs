@@ -1,7 +1,7 @@
 using System;
 
-// The steps of the models that have setters and validators but no step in Module1.cs (Temez,
-// GR4J, AWBM), in their usual published forms, and the C runtime's tanh that Gr2m_Temp calls.
+// The steps of Temez, GR4J and AWBM, in their usual published forms, and the C runtime's tanh
+// that Gr2m_Temp calls.
 internal partial class Module1
 {
     internal static double tanh(double x)

@@ -6,7 +6,7 @@ using Xunit;
 public class EngineTests
 {
     [Fact]
-    public unsafe void FirstCommitSteps_GiveHandCheckedValues()
+    public unsafe void SacramentoHbvSnowAndGr2mSteps_GiveHandCheckedValues()
     {
         // Sacramento: 10% of the rain runs off the impervious area, the rest fills upper tension
         // water after its evaporation share 10/50·5 = 1, taken over the pervious 90%.
@@ -30,14 +30,14 @@ public class EngineTests
         Module1.Nieve2_Temp(10, 4, &liquid, &pack, &ratio, 2, 0.01, 0.1, 0, 2, 0);
         Assert.Equal(new[] { 0, 41.2, 0.456311 }, new[] { liquid, pack, ratio }.Select(v => Math.Round(v, 6)));
 
-        // GR2M, whose tanh now computes: P 80, E 60, S 100, R 20, X1 300, X2 1.
+        // GR2M: P 80, E 60, S 100, R 20, X1 300, X2 1.
         double s = 100, r = 20, q;
         Module1.Gr2m_Temp(80, 60, &s, &r, 300, 1, &q);
         Assert.Equal(new[] { 15.108192, 118.239581, 23.487101 }, new[] { q, s, r }.Select(v => Math.Round(v, 6)));
     }
 
     [Fact]
-    public unsafe void NewSteps_GiveHandCheckedValues()
+    public unsafe void TemezGr4jAndAwbmSteps_GiveHandCheckedValues()
     {
         // Temez: P0 = 0.5·(100-50) = 25, excess 55²/110 = 27.5, infiltration 20·27.5/47.5.
         double h = 50, v = 10, etr, ii, esup, esub, aport;
