@@ -610,11 +610,11 @@ internal partial class Module1
         double routing = 0.0;
         double storageAfterEvap = 0.0;
         double storageAfterPerc = 0.0;
-        double rainTanh = Module1.tanh(Pi / X1);
+        double rainTanh = tanh(Pi / X1);
         // Rain fills the production store through a tanh-based saturating formula, so the store
         // never exceeds X1 and the rest passes on.
         storageAfterRain = (rainTanh * X1 + *So) / (*So * rainTanh / X1 + 1.0);
-        double evapTanh = Module1.tanh(Etp / X1);
+        double evapTanh = tanh(Etp / X1);
         // Evaporation takes from the store in the same saturating way, with less loss from a drier
         // store.
         storageAfterEvap = (1.0 - evapTanh) * storageAfterRain / ((1.0 - storageAfterRain / X1) * evapTanh + 1.0);
