@@ -111,7 +111,7 @@ Public Class Acuiferos
     End Sub
 
     Private Sub DG_Acuiferos_UserDeletingRow(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowCancelEventArgs) Handles DG_Acuiferos.UserDeletingRow
-        Dim result As Integer
+        Dim result As MsgBoxResult
 
         ' UserDeletingRow fires once for every selected row. Only the first call asks for
         ' confirmation; inicioBorrado False marks the rest of the same deletion as already
@@ -138,7 +138,7 @@ Public Class Acuiferos
 
         ' On the later calls of a confirmed deletion, result is still 0, so they take the Else
         ' branch without a prompt.
-        If result = DialogResult.Cancel Then
+        If result = MsgBoxResult.Cancel Then
             cancelado = True
             cuentaRows = 1
             e.Cancel = True
@@ -180,14 +180,14 @@ Public Class Acuiferos
 
             GuardaAcuiferos()
 
-            Dim ReadQuery As String
+            Dim consulta As String
             Form1.mcBDA.AbrirBDA()
             Dt_CodBorrado = Form1.mcBDA.dtConsultaBD("SELECT APO_CUENCAS.COD_ACUIF_DESAGUE FROM APO_ACUIFEROS RIGHT JOIN APO_CUENCAS ON APO_ACUIFEROS.cod_acuifero = APO_CUENCAS.COD_ACUIF_DESAGUE WHERE (((APO_ACUIFEROS.cod_acuifero) Is Null));", False)
 
             For Each row As DataRow In Dt_CodBorrado.Rows
                 Dim cod_acuif As Integer = row.Item("COD_ACUIF_DESAGUE")
-                ReadQuery = "UPDATE APO_CUENCAS SET APO_CUENCAS.COD_ACUIF_DESAGUE = 0 WHERE (((APO_CUENCAS.COD_ACUIF_DESAGUE)=" & CStr(cod_acuif) & "));"
-                Form1.mcBDA.InserSQL(ReadQuery)
+                consulta = "UPDATE APO_CUENCAS SET APO_CUENCAS.COD_ACUIF_DESAGUE = 0 WHERE (((APO_CUENCAS.COD_ACUIF_DESAGUE)=" & CStr(cod_acuif) & "));"
+                Form1.mcBDA.InserSQL(consulta)
             Next
 
             Form1.mcBDA.CerrarBDA()
@@ -260,9 +260,9 @@ Public Class Acuiferos
         'Agregar Apoyo y Subterraneo
         If AñadeAcuifModelo() Then
             Form1.mcBDA.AbrirBDA()
-            Form1.mcBDA.InserSQL2("UPDATE APO_ARCHIVOS_SIMULACION SET APO_ARCHIVOS_SIMULACION.RUTA = """ & Replace(rutaModelo, """", """""") & """ WHERE (((APO_ARCHIVOS_SIMULACION.CodArchivo)=" & CStr(10) & ") AND ((APO_ARCHIVOS_SIMULACION.CodModelo)=9));")
+            Form1.mcBDA.InserSQL2("UPDATE APO_ARCHIVOS_SIMULACION SET APO_ARCHIVOS_SIMULACION.RUTA = """ & Replace(rutaModelo, """", """""") & """ WHERE (((APO_ARCHIVOS_SIMULACION.CodArchivo)=10) AND ((APO_ARCHIVOS_SIMULACION.CodModelo)=9));")
 
-            Form1.mcBDA.InserSQL2("UPDATE APO_ARCHIVOS_SIMULACION SET APO_ARCHIVOS_SIMULACION.EXTRA = " & CStr(Form1.Escenario) & " WHERE (((APO_ARCHIVOS_SIMULACION.CodArchivo)=" & CStr(10) & ") AND ((APO_ARCHIVOS_SIMULACION.CodModelo)=9));")
+            Form1.mcBDA.InserSQL2("UPDATE APO_ARCHIVOS_SIMULACION SET APO_ARCHIVOS_SIMULACION.EXTRA = " & CStr(Form1.Escenario) & " WHERE (((APO_ARCHIVOS_SIMULACION.CodArchivo)=10) AND ((APO_ARCHIVOS_SIMULACION.CodModelo)=9));")
 
 
             Form1.mcBDA.CerrarBDA()
@@ -315,17 +315,16 @@ Public Class Acuiferos
     Public Sub GuardaAcuiferos()
         FuncionesEspeciales.SueltaFilaNueva(DG_Acuiferos, Form1.Dt_Acuiferos, "Nombre_acuifero")
         Form1.Dt_Acuiferos.AcceptChanges()
-        Dim NomAcuiferos As DataTable = Form1.Dt_Acuiferos
-        Dim ReadQuery As String
+        Dim consulta As String
         Dim iguales As Boolean = False
         Dim nodup As Integer = 2
-        Dim ncelds As Integer = 0
+        Dim nFilas As Integer = 0
 
 
-        ncelds = Form1.Dt_Acuiferos.Rows.Count
+        nFilas = Form1.Dt_Acuiferos.Rows.Count
         'comprueba si se están repitiendo nombres
-        For i As Integer = 0 To ncelds - 2
-            For j As Integer = i + 1 To ncelds - 1
+        For i As Integer = 0 To nFilas - 2
+            For j As Integer = i + 1 To nFilas - 1
 
                 If Form1.Dt_Acuiferos.Rows(i)(1) = Form1.Dt_Acuiferos.Rows(j)(1) Then
                     Form1.Dt_Acuiferos.Rows(j)(1) = Form1.Dt_Acuiferos.Rows(j)(1) & "_(" & nodup & ")"
@@ -344,21 +343,21 @@ Public Class Acuiferos
 
         Form1.mcBDA.AbrirBDA()
         For Each row As DataRow In Form1.Dt_Acuiferos.Rows
-            Dim cad1, cad2 As Object
-            If row.Item("COD_GIS").GetType Is System.Type.GetType("System.DBNull") Then
-                cad1 = "Null"
+            Dim codGis, codAquatool As Object
+            If IsDBNull(row.Item("COD_GIS")) Then
+                codGis = "Null"
             Else
-                cad1 = row.Item("COD_GIS")
+                codGis = row.Item("COD_GIS")
             End If
 
-            If row.Item("COD_AQUATOOL").GetType Is System.Type.GetType("System.DBNull") Then
-                cad2 = "Null"
+            If IsDBNull(row.Item("COD_AQUATOOL")) Then
+                codAquatool = "Null"
             Else
-                cad2 = row.Item("COD_AQUATOOL")
+                codAquatool = row.Item("COD_AQUATOOL")
             End If
 
-            ReadQuery = "UPDATE APO_ACUIFEROS SET APO_ACUIFEROS.COD_GIS = " & cad1 & ", APO_ACUIFEROS.COD_AQUATOOL = " & cad2 & "  WHERE (((APO_ACUIFEROS.cod_acuifero)=" & row.Item("cod_acuifero") & "));"
-            Form1.mcBDA.InserSQL2(ReadQuery)
+            consulta = "UPDATE APO_ACUIFEROS SET APO_ACUIFEROS.COD_GIS = " & codGis & ", APO_ACUIFEROS.COD_AQUATOOL = " & codAquatool & "  WHERE (((APO_ACUIFEROS.cod_acuifero)=" & row.Item("cod_acuifero") & "));"
+            Form1.mcBDA.InserSQL2(consulta)
 
         Next
         Form1.mcBDA.CerrarBDA()
@@ -425,14 +424,14 @@ Public Class Acuiferos
 
 
             For Each dr2 As DataRow In Form1.Dt_Acuiferos.Rows
-                If Not dr2.Item("COD_AQUATOOL").GetType Is System.Type.GetType("System.DBNull") Then
+                If Not IsDBNull(dr2.Item("COD_AQUATOOL")) Then
                     If CodAquatool = dr2.Item("COD_AQUATOOL").ToString Then
                         MsgBox(My.Resources.PDSubtAgregado & LB_Acuif.SelectedItems(ind), vbOKOnly, My.Resources.atencion)
                         FuncionesEspeciales.QuitaElemento(LB_Acuif, LB_Acuif.SelectedItems(ind))
 
                         ' An element already linked by COD_AQUATOOL is only removed from the list.
                         ' No row is added for it.
-                        GoTo salta
+                        Continue While
                     End If
                 End If
             Next
@@ -446,8 +445,6 @@ Public Class Acuiferos
             FuncionesEspeciales.QuitaElemento(LB_Acuif, LB_Acuif.SelectedItems(ind))
 
             codigo += 1
-
-salta:
 
         End While
 

@@ -35,16 +35,16 @@ Public Class PT_Desag
             Me.AñadeAportaModelo()
         Else
             Try
-                Dim Dt_d As DataTable
+                Dim dt As DataTable
                 Form1.mcBDA.AbrirBDA()
-                Dt_d = Form1.mcBDA.dtConsultaBD("SELECT APO_ARCHIVOS_SIMULACION.* FROM(APO_ARCHIVOS_SIMULACION) WHERE(((APO_ARCHIVOS_SIMULACION.CodModelo) = 9)) ORDER BY APO_ARCHIVOS_SIMULACION.CodArchivo;", False)
+                dt = Form1.mcBDA.dtConsultaBD("SELECT APO_ARCHIVOS_SIMULACION.* FROM(APO_ARCHIVOS_SIMULACION) WHERE(((APO_ARCHIVOS_SIMULACION.CodModelo) = 9)) ORDER BY APO_ARCHIVOS_SIMULACION.CodArchivo;", False)
                 Form1.mcBDA.CerrarBDA()
 
                 ' Row 10 of the query holds the stored model path and scenario; an empty EXTRA
                 ' gives scenario 0. Any failure here is ignored and the list stays empty.
-                Dim ruta As String = Dt_d.Rows(10).Item("RUTA").ToString
-                If Dt_d.Rows(10).Item("EXTRA").ToString <> "" Then
-                    Form1.Escenario = Dt_d.Rows(10).Item("EXTRA").ToString
+                Dim ruta As String = dt.Rows(10).Item("RUTA").ToString
+                If dt.Rows(10).Item("EXTRA").ToString <> "" Then
+                    Form1.Escenario = dt.Rows(10).Item("EXTRA").ToString
                 Else
                     Form1.Escenario = 0
                 End If
@@ -74,11 +74,11 @@ Public Class PT_Desag
 
         If DG_Desagues.IsCurrentCellInEditMode Then
             Me.DG_Desagues.SuspendLayout()
-            Dim datagridviewCell As DataGridViewCell
-            datagridviewCell = DG_Desagues.CurrentCell
+            Dim cel As DataGridViewCell
+            cel = DG_Desagues.CurrentCell
             DG_Desagues.CurrentCell = Nothing
             DG_Desagues.EndEdit()
-            DG_Desagues.CurrentCell = datagridviewCell
+            DG_Desagues.CurrentCell = cel
             Me.DG_Desagues.ResumeLayout()
         End If
 
@@ -89,20 +89,20 @@ Public Class PT_Desag
     Private Sub BT_SelecModel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_SelecModel.Click
 
         Dim OFD As OpenFileDialog
-        Dim ruta2 As String
+        Dim ruta As String
 
         OFD = New OpenFileDialog
         OFD.Title = My.Resources.SelecModelAqua
 
         If OFD.ShowDialog = DialogResult.OK Then
-            ruta2 = OFD.FileName
+            ruta = OFD.FileName
         Else
             NoCargar = True
             Exit Sub
         End If
         OFD = Nothing
 
-        Call Me.CargaBD_Aquatool(ruta2)
+        Call Me.CargaBD_Aquatool(ruta)
         ' The model counts as open only once it is loaded, which disables the button; after a
         ' cancelled scenario or a failed load it can be chosen again.
         If Not Me.BT_SelecModel.Enabled Then Form1.openModelo = True
@@ -117,16 +117,16 @@ Public Class PT_Desag
         '''''''''''''''''''''''''''''
         'ELIMINA UNA FILA DEL DATAGRID DE MANERA INDIVIDUAL
 
-        Dim jjj As Integer
+        Dim result As MsgBoxResult
 
         '''''''''''''''''''''''''''''
         'MENSAJE DE AVISO DE BORRADO AL SUPERAGREGAR
         If DG_Desagues.SelectedRows.Count > 1 And inicioBorrado = True Then
-            jjj = MsgBox(My.Resources.BorraDesagMult, MsgBoxStyle.OkCancel, My.Resources.atencion)
+            result = MsgBox(My.Resources.BorraDesagMult, MsgBoxStyle.OkCancel, My.Resources.atencion)
             inicioBorrado = False
         Else
             If DG_Desagues.SelectedRows.Count < 2 And inicioBorrado = True Then
-                jjj = MsgBox(My.Resources.BorraDesag, MsgBoxStyle.OkCancel, My.Resources.atencion)
+                result = MsgBox(My.Resources.BorraDesag, MsgBoxStyle.OkCancel, My.Resources.atencion)
                 inicioBorrado = False
                 '''''''''''''''''''''''''''''
                 'ELIMINA VARIAS FILAS
@@ -153,9 +153,9 @@ Public Class PT_Desag
             End If
         End If
 
-        ' A result of 2 is MsgBoxResult.Cancel. For a single selected row cuentaRows already
-        ' equals the count here, so the state resets at once.
-        If jjj = 2 Then
+        ' For a single selected row cuentaRows already equals the count here, so the state
+        ' resets at once.
+        If result = MsgBoxResult.Cancel Then
             cancelado = True
             cuentaRows = 1
             e.Cancel = True
@@ -198,7 +198,7 @@ Public Class PT_Desag
             ''''''''''''''''''''''''''''''''''
             'OBTIENE LOS CODIGOS DE LOS DRENAJES EXTERIORES
 
-            Dim sSQL_ As String
+            Dim consulta As String
             Dim cod As Integer
 
             Form1.mcBDA.AbrirBDA()
@@ -211,8 +211,8 @@ Public Class PT_Desag
             ' per basin row, with the same result.
             For Each row As DataRow In Dt_CodBorrado.Rows
                 cod = row("COD_DESAGUE_SUP")
-                sSQL_ = "UPDATE APO_CUENCAS SET APO_CUENCAS.COD_DESAGUE_SUP = 0" & " WHERE (((APO_CUENCAS.COD_DESAGUE_SUP)=" & cod & "));"
-                Form1.mcBDA.InserSQL(sSQL_)
+                consulta = "UPDATE APO_CUENCAS SET APO_CUENCAS.COD_DESAGUE_SUP = 0 WHERE (((APO_CUENCAS.COD_DESAGUE_SUP)=" & cod & "));"
+                Form1.mcBDA.InserSQL(consulta)
             Next
             Form1.mcBDA.CerrarBDA()
         End If
@@ -241,7 +241,7 @@ Public Class PT_Desag
     ''' several, the only one if there is one, left at 0 if there are none.
     ''' </summary>
     Public Sub CargaBD_Aquatool(ByVal rutaModelo As String)
-        Dim Dt_d As DataTable
+        Dim dtesc As DataTable
 
         Try
             Form1.mcBDA2 = New EditorBDA(rutaModelo, Form1.Escenario)
@@ -249,15 +249,15 @@ Public Class PT_Desag
             If Form1.Escenario = 0 Then
 
                 Form1.mcBDA2.AbrirBDA()
-                Dt_d = Form1.mcBDA2.dtConsultaBD("select NomEscenario, CodEscenario from Escenario", False)
+                dtesc = Form1.mcBDA2.dtConsultaBD("select NomEscenario, CodEscenario from Escenario", False)
                 Form1.mcBDA2.CerrarBDA()
 
-                If Dt_d.Rows.Count > 0 Then
+                If dtesc.Rows.Count > 0 Then
                     ''''''''''''''''''''''''''''''''''''''
                     'ELIGE EL ESCENARIO PARA CARGAR EL MODELO
-                    If Dt_d.Rows.Count > 1 Then
+                    If dtesc.Rows.Count > 1 Then
                         FormEscenario.CB_Escenario.Items.Clear()
-                        For Each row As DataRow In Dt_d.Rows
+                        For Each row As DataRow In dtesc.Rows
                             FormEscenario.CB_Escenario.Items.Add(row.Item(0).ToString)
                         Next
 
@@ -270,10 +270,10 @@ Public Class PT_Desag
                             Form1.mcBDA2 = Nothing
                             Exit Sub
                         Else
-                            Form1.Escenario = Dt_d.Rows(FormEscenario.IndEscenario).Item(1)
+                            Form1.Escenario = dtesc.Rows(FormEscenario.IndEscenario).Item(1)
                         End If
                     Else
-                        Form1.Escenario = Dt_d.Rows(0).Item(1)
+                        Form1.Escenario = dtesc.Rows(0).Item(1)
                     End If
                     Form1.mcBDA2.EscenarioProy = Form1.Escenario
 
@@ -292,8 +292,8 @@ Public Class PT_Desag
             Form1.mcBDA.AbrirBDA()
             ' Double quotes in the path are doubled to keep the SQL string literal intact. The
             ' stored path and scenario let the Load event reopen this model.
-            Form1.mcBDA.InserSQL2("UPDATE APO_ARCHIVOS_SIMULACION SET APO_ARCHIVOS_SIMULACION.RUTA = """ & Replace(rutaModelo, """", """""") & """ WHERE (((APO_ARCHIVOS_SIMULACION.CodArchivo)=" & 10 & ") AND ((APO_ARCHIVOS_SIMULACION.CodModelo)=9));")
-            Form1.mcBDA.InserSQL2("UPDATE APO_ARCHIVOS_SIMULACION SET APO_ARCHIVOS_SIMULACION.EXTRA = " & Form1.Escenario & " WHERE (((APO_ARCHIVOS_SIMULACION.CodArchivo)=" & 10 & ") AND ((APO_ARCHIVOS_SIMULACION.CodModelo)=9));")
+            Form1.mcBDA.InserSQL2("UPDATE APO_ARCHIVOS_SIMULACION SET APO_ARCHIVOS_SIMULACION.RUTA = """ & Replace(rutaModelo, """", """""") & """ WHERE (((APO_ARCHIVOS_SIMULACION.CodArchivo)=10) AND ((APO_ARCHIVOS_SIMULACION.CodModelo)=9));")
+            Form1.mcBDA.InserSQL2("UPDATE APO_ARCHIVOS_SIMULACION SET APO_ARCHIVOS_SIMULACION.EXTRA = " & Form1.Escenario & " WHERE (((APO_ARCHIVOS_SIMULACION.CodArchivo)=10) AND ((APO_ARCHIVOS_SIMULACION.CodModelo)=9));")
             Form1.mcBDA.CerrarBDA()
             Me.BT_SelecModel.Enabled = False
         End If
@@ -308,15 +308,15 @@ Public Class PT_Desag
     Public Function AñadeAportaModelo() As Boolean
         Try
 
-            Dim DT_Ao As DataTable
+            Dim dt As DataTable
             Dim Ind As Integer
             Dim esta As Boolean
             Form1.mcBDA2.AbrirBDA()
-            DT_Ao = Form1.mcBDA2.dtConsultaBD("SELECT TAuxEscElem.CodElemento, TAuxEscElem.NomElem FROM(TAuxEscElem) WHERE (((TAuxEscElem.CodTipoElem)=20) AND (TAuxEscElem.CodEscenario=" & Form1.Escenario & "));", False)
+            dt = Form1.mcBDA2.dtConsultaBD("SELECT TAuxEscElem.CodElemento, TAuxEscElem.NomElem FROM(TAuxEscElem) WHERE (((TAuxEscElem.CodTipoElem)=20) AND (TAuxEscElem.CodEscenario=" & Form1.Escenario & "));", False)
             Form1.mcBDA2.CerrarBDA()
             Ind = 0
             esta = False
-            For Each row As DataRow In DT_Ao.Rows
+            For Each row As DataRow In dt.Rows
                 For Each row2 As DataRow In Form1.Dt_DesAgues.Rows
                     If row2("COD_AQUATOOL").ToString = row("CodElemento").ToString Then
                         esta = True
@@ -346,28 +346,28 @@ Public Class PT_Desag
 
         '''''''''CHEQUEA QUE LOS DESAGUES NO TENGAN EL MISMO NOMBRE
         Form1.Dt_DesAgues.AcceptChanges()
-        Dim ha_camb As Boolean = False
-        Dim ind_cam As Integer = 2
+        Dim iguales As Boolean = False
+        Dim nodup As Integer = 2
 
-        Dim [Long] As Integer = 0
-        [Long] = Form1.Dt_DesAgues.Rows.Count
+        Dim nFilas As Integer = 0
+        nFilas = Form1.Dt_DesAgues.Rows.Count
         ' Each later duplicate of row i gets a numbered suffix. Example: names A, A, A become A,
         ' A_(2), A_(3); on the next pass A_(2) and A_(3) differ, so nothing more changes.
-        For i = 0 To [Long] - 2
-            For j = i + 1 To [Long] - 1
+        For i = 0 To nFilas - 2
+            For j = i + 1 To nFilas - 1
 
                 If Form1.Dt_DesAgues.Rows(i)(1) = Form1.Dt_DesAgues.Rows(j)(1) Then
 
                     ''''''''''''''''''''''
                     'CAMBIA EL NOMBRE DEL DESAGUE REPETIDO
-                    Form1.Dt_DesAgues.Rows(j)(1) = Form1.Dt_DesAgues.Rows(j)(1) & "_(" & ind_cam & ")"
-                    ind_cam = ind_cam + 1
-                    ha_camb = True
+                    Form1.Dt_DesAgues.Rows(j)(1) = Form1.Dt_DesAgues.Rows(j)(1) & "_(" & nodup & ")"
+                    nodup = nodup + 1
+                    iguales = True
                 End If
 
             Next
 
-            ind_cam = 2
+            nodup = 2
         Next
 
         ''''''''''''''''''''''
@@ -379,23 +379,23 @@ Public Class PT_Desag
 
         Form1.mcBDA.AbrirBDA()
 
-        Dim sSQL22 As String
-        Dim EsNNu As Object
-        Dim EsNNu2 As Object
+        Dim consulta As String
+        Dim codGis As Object
+        Dim codAquatool As Object
         For Each row As DataRow In Form1.Dt_DesAgues.Rows
             ' DBNull is written as the SQL literal Null; any other value is concatenated as is.
-            If row("COD_GIS").GetType() Is System.Type.GetType("System.DBNull") Then
-                EsNNu = "Null"
+            If IsDBNull(row("COD_GIS")) Then
+                codGis = "Null"
             Else
-                EsNNu = row("COD_GIS")
+                codGis = row("COD_GIS")
             End If
-            If row("COD_AQUATOOL").GetType() Is System.Type.GetType("System.DBNull") Then
-                EsNNu2 = "Null"
+            If IsDBNull(row("COD_AQUATOOL")) Then
+                codAquatool = "Null"
             Else
-                EsNNu2 = row("COD_AQUATOOL")
+                codAquatool = row("COD_AQUATOOL")
             End If
-            sSQL22 = "UPDATE APO_PUNTOS_DESAGUE SET APO_PUNTOS_DESAGUE.COD_GIS = " & EsNNu & ", APO_PUNTOS_DESAGUE.COD_AQUATOOL = " & EsNNu2 & "  WHERE (((APO_PUNTOS_DESAGUE.Cod_puntos_desague)=" & row("Cod_puntos_desague") & "));"
-            Form1.mcBDA.InserSQL2(sSQL22)
+            consulta = "UPDATE APO_PUNTOS_DESAGUE SET APO_PUNTOS_DESAGUE.COD_GIS = " & codGis & ", APO_PUNTOS_DESAGUE.COD_AQUATOOL = " & codAquatool & "  WHERE (((APO_PUNTOS_DESAGUE.Cod_puntos_desague)=" & row("Cod_puntos_desague") & "));"
+            Form1.mcBDA.InserSQL2(consulta)
         Next
         Form1.mcBDA.CerrarBDA()
         Form1.mcBDA.AbrirBDA()
@@ -413,7 +413,7 @@ Public Class PT_Desag
         Me.DG_Desagues.Columns(1).HeaderText = My.Resources.HeaderNom
         Me.DG_Desagues.PerformLayout()
 
-        If ha_camb Then
+        If iguales Then
             MsgBox(My.Resources.DesagDupli)
         End If
 
@@ -429,34 +429,34 @@ Public Class PT_Desag
 
     Private Sub BT_Left_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Left.Click
 
-        Dim cod_elem As Integer
-        Dim i_inf As Integer = 0
-        Dim cod_de As Integer = 0
-        Dim Dt_csupstemp As DataTable
+        Dim codAquatool As Integer
+        Dim ind As Integer = 0
+        Dim codigo As Integer = 0
+        Dim dt As DataTable
 
         ' Saving first renames duplicates and reloads Dt_DesAgues, so the highest code below comes
         ' from stored rows.
         Call Me.GuardaDesagues()
 
         Form1.mcBDA2.AbrirBDA()
-        Dt_csupstemp = Form1.mcBDA2.dtConsultaBD("SELECT TAuxEscElem.NomElem, TAuxEscElem.CodElemento FROM(TAuxEscElem) WHERE (((TAuxEscElem.CodTipoElem)=20) AND (TAuxEscElem.CodEscenario=" & Form1.Escenario & "));", False)
+        dt = Form1.mcBDA2.dtConsultaBD("SELECT TAuxEscElem.NomElem, TAuxEscElem.CodElemento FROM(TAuxEscElem) WHERE (((TAuxEscElem.CodTipoElem)=20) AND (TAuxEscElem.CodEscenario=" & Form1.Escenario & "));", False)
         Form1.mcBDA2.CerrarBDA()
 
         ' New outfalls get codes above the current maximum. Example: with a maximum of 7, two
         ' selected items get 8 and 9.
         For Each row As DataRow In Form1.Dt_DesAgues.Rows
-            If cod_de < row("Cod_puntos_desague") Then
-                cod_de = row("Cod_puntos_desague")
+            If codigo < row("Cod_puntos_desague") Then
+                codigo = row("Cod_puntos_desague")
             End If
         Next
 
         If LB_Desagues.SelectedIndex <> -1 Then
-            ' Removing an item from the ListBox also removes it from SelectedItems, so i_inf stays
+            ' Removing an item from the ListBox also removes it from SelectedItems, so ind stays
             ' 0 and the loop consumes the selection until it is empty.
-            Do While i_inf < LB_Desagues.SelectedItems.Count
-                For Each row As DataRow In Dt_csupstemp.Rows
-                    If row("NomElem") = LB_Desagues.SelectedItems(i_inf) Then
-                        cod_elem = row("CodElemento")
+            Do While ind < LB_Desagues.SelectedItems.Count
+                For Each row As DataRow In dt.Rows
+                    If row("NomElem") = LB_Desagues.SelectedItems(ind) Then
+                        codAquatool = row("CodElemento")
                         Exit For
                     End If
                 Next
@@ -464,22 +464,21 @@ Public Class PT_Desag
                 ' An element already linked through COD_AQUATOOL is reported and dropped from the
                 ' list without adding a row.
                 For Each row As DataRow In Form1.Dt_DesAgues.Rows
-                    If Not row("COD_AQUATOOL").GetType() Is System.Type.GetType("System.DBNull") Then
-                        If cod_elem = row("COD_AQUATOOL").ToString Then
-                            MsgBox(My.Resources.PDSuperAgregado & LB_Desagues.SelectedItems(i_inf), MsgBoxStyle.OkOnly, My.Resources.atencion)
-                            FuncionesEspeciales.QuitaElemento(LB_Desagues, LB_Desagues.SelectedItems(i_inf))
-                            GoTo 45
+                    If Not IsDBNull(row("COD_AQUATOOL")) Then
+                        If codAquatool = row("COD_AQUATOOL").ToString Then
+                            MsgBox(My.Resources.PDSuperAgregado & LB_Desagues.SelectedItems(ind), MsgBoxStyle.OkOnly, My.Resources.atencion)
+                            FuncionesEspeciales.QuitaElemento(LB_Desagues, LB_Desagues.SelectedItems(ind))
+                            Continue Do
                         End If
                     End If
                 Next
 
                 Form1.Dt_DesAgues.Rows.Add()
-                Form1.Dt_DesAgues.Rows(Form1.Dt_DesAgues.Rows.Count - 1)(0) = cod_de + 1
-                Form1.Dt_DesAgues.Rows(Form1.Dt_DesAgues.Rows.Count - 1)(1) = LB_Desagues.SelectedItems(i_inf)
-                Form1.Dt_DesAgues.Rows(Form1.Dt_DesAgues.Rows.Count - 1)(3) = cod_elem
-                FuncionesEspeciales.QuitaElemento(LB_Desagues, LB_Desagues.SelectedItems(i_inf))
-                cod_de = cod_de + 1
-45:
+                Form1.Dt_DesAgues.Rows(Form1.Dt_DesAgues.Rows.Count - 1)(0) = codigo + 1
+                Form1.Dt_DesAgues.Rows(Form1.Dt_DesAgues.Rows.Count - 1)(1) = LB_Desagues.SelectedItems(ind)
+                Form1.Dt_DesAgues.Rows(Form1.Dt_DesAgues.Rows.Count - 1)(3) = codAquatool
+                FuncionesEspeciales.QuitaElemento(LB_Desagues, LB_Desagues.SelectedItems(ind))
+                codigo = codigo + 1
             Loop
 
         Else
