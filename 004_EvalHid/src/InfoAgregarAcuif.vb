@@ -23,7 +23,7 @@ Public Class InfoAgregarAcuif
     End Property
 
 
-    Private Sub Form3_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub InfoAgregarAcuif_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         CB_Layers.Items.Clear()
         Dim map_layer As DotSpatial.Controls.MapPointLayer
@@ -35,11 +35,11 @@ Public Class InfoAgregarAcuif
                 map_layer = GISo.Layers.Item(i)
                 If Not map_layer Is Nothing Then
                     CB_Layers.Items.Add(map_layer.Name.ToString)
-                    Dim temp As Integer = vector_indices.Length
-                    vector_indices(temp - 1) = i
+                    Dim tamano As Integer = vector_indices.Length
+                    vector_indices(tamano - 1) = i
                     ' The array stays one slot longer than the entries filled. For example, point
                     ' layers at 0 and 2 give {0, 2, 0}.
-                    ReDim Preserve vector_indices(temp)
+                    ReDim Preserve vector_indices(tamano)
                 End If
             Catch ex As Exception
             End Try
@@ -94,7 +94,7 @@ Public Class InfoAgregarAcuif
             Dim columnas() As DataColumn
             'Determino si la columna seleccionada es de tipo Integer
 
-            If Not TabladeDatos.Columns.Item(column).DataType Is System.Type.GetType("System.Int32") Then
+            If Not TabladeDatos.Columns.Item(column).DataType Is GetType(Integer) Then
                 ' Clearing the selection re-enters this handler, where the -1 guard stops it.
                 If MsgBox(My.Resources.ColumnaInteger, MsgBoxStyle.YesNo, My.Resources.atencion) = MsgBoxResult.No Then CB_Code.SelectedIndex = -1 : Exit Sub
 
@@ -102,7 +102,7 @@ Public Class InfoAgregarAcuif
                 Try
                     ' Add throws if the column already exists, so ID_EvalHid is created at most
                     ' once.
-                    Layer.DataSet.DataTable.Columns.Add("ID_EvalHid", System.Type.GetType("System.Int32"))
+                    Layer.DataSet.DataTable.Columns.Add("ID_EvalHid", GetType(Integer))
 
                 Catch ex As Exception
                     MsgBox(My.Resources.YaID_EvalHid, MsgBoxStyle.OkOnly, My.Resources.atencion)
@@ -122,8 +122,6 @@ Public Class InfoAgregarAcuif
                 Layer.DataSet.Save()
 
                 'Cargar tabla
-                Dim Mitabla As DataTable = Layer.DataSet.DataTable
-
                 CB_Code.Items.Clear()
                 columnas = Layer.DataSet.GetColumns()
                 For j = 0 To columnas.Length - 1

@@ -17,7 +17,7 @@ Public Class InfoAgregarDesag
         End Set
     End Property
 
-    Private Sub Form3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub InfoAgregarDesag_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         CB_Layers.Items.Clear()
 
@@ -64,13 +64,13 @@ Public Class InfoAgregarDesag
         LayerDesag = vector_indices(CB_Layers.SelectedIndex)
 
         Dim pointLayer As MapPointLayer = CType(GISo.Layers(LayerDesag), MapPointLayer)
-        Dim Column() As DataColumn = CType(pointLayer.DataSet, IAttributeSource).GetColumns
+        Dim columnas() As DataColumn = CType(pointLayer.DataSet, IAttributeSource).GetColumns
         CB_Name.Items.Clear()
         CB_Code.Items.Clear()
 
-        For i = 0 To Column.Length - 1
-            CB_Code.Items.Add(Column(i).ColumnName())
-            CB_Name.Items.Add(Column(i).ColumnName())
+        For i = 0 To columnas.Length - 1
+            CB_Code.Items.Add(columnas(i).ColumnName())
+            CB_Name.Items.Add(columnas(i).ColumnName())
 
         Next
         Height = 208
@@ -82,11 +82,11 @@ Public Class InfoAgregarDesag
             Dim pointLayer As MapPointLayer = CType(GISo.Layers(LayerDesag), MapPointLayer)
             Dim table As DataTable = pointLayer.DataSet.DataTable
 
-            Dim DataTypee As Type
-            DataTypee = table.Columns(ColumSelec).DataType
+            Dim tipo As Type
+            tipo = table.Columns(ColumSelec).DataType
 
-            If DataTypee IsNot Type.GetType("System.Int32") Then
-                Dim res As MsgBoxResult = MsgBox((My.Resources.ColumnaInteger), vbYesNo, My.Resources.atencion)
+            If tipo IsNot GetType(Integer) Then
+                Dim res As MsgBoxResult = MsgBox(My.Resources.ColumnaInteger, vbYesNo, My.Resources.atencion)
                 If res = MsgBoxResult.No Then
                     Me.CB_Code.SelectedIndex = -1
                     Exit Sub
@@ -94,33 +94,31 @@ Public Class InfoAgregarDesag
                 Try
                     ' Adding a column whose name already exists throws, so an existing ID_EvalHid
                     ' field is never overwritten.
-                    pointLayer.DataSet.DataTable.Columns.Add("ID_EvalHid", Type.GetType("System.Int32"))
+                    pointLayer.DataSet.DataTable.Columns.Add("ID_EvalHid", GetType(Integer))
                 Catch ex As Exception
-                    MsgBox((My.Resources.YaID_EvalHid), , My.Resources.atencion)
+                    MsgBox(My.Resources.YaID_EvalHid, , My.Resources.atencion)
                     Me.CB_Code.SelectedIndex = -1
                     Exit Sub
                 End Try
 
-                Dim con As Integer = 1
+                Dim id As Integer = 1
                 For Each dr As DataRow In table.Rows
                     ' Rows are numbered 1 to N in table order, so the new codes are unique.
-                    pointLayer.DataSet.DataTable.Rows(con - 1)("ID_EvalHid") = con
-                    con += 1
+                    pointLayer.DataSet.DataTable.Rows(id - 1)("ID_EvalHid") = id
+                    id += 1
                 Next
 
                 pointLayer.DataSet.Save()
 
-                Dim datariw As DataTable = pointLayer.DataSet.DataTable
-
                 CB_Code.Items.Clear()
-                Dim Column() As DataColumn = CType(pointLayer.DataSet, IAttributeSource).GetColumns
-                For i = 0 To Column.Length - 1
-                    CB_Code.Items.Add(Column(i).ColumnName())
+                Dim columnas() As DataColumn = CType(pointLayer.DataSet, IAttributeSource).GetColumns
+                For i = 0 To columnas.Length - 1
+                    CB_Code.Items.Add(columnas(i).ColumnName())
                 Next
 
                 ' Setting the index fires this handler again. For the new Int32 field it then runs
                 ' the duplicate check below.
-                CB_Code.SelectedIndex = Column.Length - 1
+                CB_Code.SelectedIndex = columnas.Length - 1
                 Exit Sub
             Else
 
@@ -134,7 +132,7 @@ Public Class InfoAgregarDesag
 
                         Else
                             If dr(ColumSelec).Equals(dr2(ColumSelec)) Then
-                                MsgBox((My.Resources.NovaloresRepetidos), , My.Resources.atencion)
+                                MsgBox(My.Resources.NovaloresRepetidos, , My.Resources.atencion)
                                 Me.CB_Code.SelectedIndex = -1
                                 Exit Sub
                             End If

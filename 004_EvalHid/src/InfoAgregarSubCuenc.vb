@@ -25,12 +25,12 @@ Public Class InfoAgregarSubCuenc
     Dim vector_indices(0) As Integer
 
     Public WriteOnly Property DameGIS() As Map
-        Set(ByVal MiGIS_class As Map)
-            GISo = MiGIS_class
+        Set(ByVal value As Map)
+            GISo = value
         End Set
     End Property
 
-    Private Sub Form3_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
+    Private Sub InfoAgregarSubCuenc_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
 
         CB_Layers.Items.Clear()
         For i = 0 To GISo.Layers.Count - 1
@@ -42,10 +42,10 @@ Public Class InfoAgregarSubCuenc
 
                 If Not layer_polig Is Nothing Then
                     CB_Layers.Items.Add(layer_polig.Name.ToString)
-                    Dim vector_indices_size As Integer
-                    vector_indices_size = vector_indices.Length
-                    vector_indices(vector_indices_size - 1) = i
-                    ReDim Preserve vector_indices(vector_indices_size)
+                    Dim tamano As Integer
+                    tamano = vector_indices.Length
+                    vector_indices(tamano - 1) = i
+                    ReDim Preserve vector_indices(tamano)
                 End If
 
             Catch ex As Exception
@@ -82,18 +82,18 @@ Public Class InfoAgregarSubCuenc
         LayerSubCuenc = vector_indices(CB_Layers.SelectedIndex)
         Dim layer_polig As MapPolygonLayer
         layer_polig = CType(GISo.Layers(LayerSubCuenc), MapPolygonLayer)
-        Dim my_columnas() As DataColumn
-        my_columnas = layer_polig.DataSet.GetColumns()
+        Dim columnas() As DataColumn
+        columnas = layer_polig.DataSet.GetColumns()
 
         CB_Codigo.Items.Clear()
         CB_Name.Items.Clear()
         CB_Area.Items.Clear()
 
 
-        For i = 0 To my_columnas.Length - 1
-            CB_Codigo.Items.Add(my_columnas(i).ColumnName)
-            CB_Name.Items.Add(my_columnas(i).ColumnName)
-            CB_Area.Items.Add(my_columnas(i).ColumnName)
+        For i = 0 To columnas.Length - 1
+            CB_Codigo.Items.Add(columnas(i).ColumnName)
+            CB_Name.Items.Add(columnas(i).ColumnName)
+            CB_Area.Items.Add(columnas(i).ColumnName)
         Next
 
         Me.Height = 250
@@ -102,18 +102,18 @@ Public Class InfoAgregarSubCuenc
     Private Sub CB_Codigo_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles CB_Codigo.SelectedIndexChanged
 
         If CB_Codigo.SelectedIndex <> -1 Then
-            Dim StrColumna As String
-            StrColumna = CB_Codigo.SelectedItem.ToString
+            Dim columna As String
+            columna = CB_Codigo.SelectedItem.ToString
             Dim layer_polig As MapPolygonLayer
-            Dim mi_table As DataTable
+            Dim tabla As DataTable
 
 
             layer_polig = CType(GISo.Layers(LayerSubCuenc), MapPolygonLayer)
-            mi_table = layer_polig.DataSet.DataTable
+            tabla = layer_polig.DataSet.DataTable
 
             ' Only Int32 columns are accepted as codes; any other type offers to add a numbered ID
             ' column instead.
-            If mi_table.Columns.Item(StrColumna).DataType <> Type.GetType("System.Int32") Then
+            If tabla.Columns.Item(columna).DataType <> GetType(Integer) Then
                 If MsgBox(My.Resources.ColumnaInteger, MsgBoxStyle.YesNo, My.Resources.atencion) = MsgBoxResult.No Then
                     ' Clearing the selection raises this handler again with -1, which the outer If
                     ' ignores.
@@ -124,7 +124,7 @@ Public Class InfoAgregarSubCuenc
                     Try
                         ' Adding a column whose name already exists in the table throws, which is
                         ' how an existing ID_EvalHid is detected.
-                        layer_polig.DataSet.DataTable.Columns.Add("ID_EvalHid", Type.GetType("System.Int32"))
+                        layer_polig.DataSet.DataTable.Columns.Add("ID_EvalHid", GetType(Integer))
                     Catch ex As Exception
                         MsgBox(My.Resources.YaID_EvalHid, vbOKOnly, My.Resources.atencion)
                         CB_Codigo.SelectedIndex = -1
@@ -132,7 +132,7 @@ Public Class InfoAgregarSubCuenc
                     End Try
 
                     Dim i As Integer = 1
-                    For Each objDataRow As DataRow In mi_table.Rows
+                    For Each objDataRow As DataRow In tabla.Rows
                         ' Rows get 1..N in table order, so three rows get 1, 2 and 3 and every
                         ' code is unique.
                         layer_polig.DataSet.DataTable.Rows(i - 1).Item("ID_EvalHid") = i
@@ -141,19 +141,16 @@ Public Class InfoAgregarSubCuenc
                     'Guardamos
                     layer_polig.DataSet.Save()
 
-                    Dim miTabla As DataTable
-                    miTabla = layer_polig.DataSet.DataTable
-
                     'Actualizamos el combo de columnas
                     CB_Codigo.Items.Clear()
-                    Dim my_columnas() As DataColumn
-                    my_columnas = layer_polig.DataSet.GetColumns()
+                    Dim columnas() As DataColumn
+                    columnas = layer_polig.DataSet.GetColumns()
 
-                    For i = 0 To my_columnas.Length - 1
-                        CB_Codigo.Items.Add(my_columnas(i).ColumnName)
+                    For i = 0 To columnas.Length - 1
+                        CB_Codigo.Items.Add(columnas(i).ColumnName)
                     Next
                     'La nueva columna es la ultima... por lo menos deberia de serlo!
-                    CB_Codigo.SelectedIndex = my_columnas.Length - 1
+                    CB_Codigo.SelectedIndex = columnas.Length - 1
 
                     ' Setting SelectedIndex above raises this handler again, so the new column
                     ' goes through the duplicate check before this exit.
@@ -163,23 +160,23 @@ Public Class InfoAgregarSubCuenc
                 End If
             End If
 
-            ' suma and suma2 are row positions; equal positions mean a row compared with itself
+            ' pos and pos2 are row positions; equal positions mean a row compared with itself
             ' and are skipped. Each pair is checked both ways, so 4 rows give 16 comparisons, 12
             ' of them between different rows.
-            Dim suma As Integer = 0
+            Dim pos As Integer = 0
 
-            Dim suma2 As Integer = 0
-            For Each objDataRow As DataRow In mi_table.Rows
-                For Each objDataRow2 As DataRow In mi_table.Rows
-                    If suma <> suma2 AndAlso objDataRow(StrColumna).Equals(objDataRow2(StrColumna)) Then
+            Dim pos2 As Integer = 0
+            For Each objDataRow As DataRow In tabla.Rows
+                For Each objDataRow2 As DataRow In tabla.Rows
+                    If pos <> pos2 AndAlso objDataRow(columna).Equals(objDataRow2(columna)) Then
                         MsgBox(My.Resources.NovaloresRepetidos, vbOKOnly, My.Resources.atencion)
                         CB_Codigo.SelectedIndex = -1
                         Exit Sub
                     End If
-                    suma2 += 1
+                    pos2 += 1
                 Next
-                suma += 1
-                suma2 = 0
+                pos += 1
+                pos2 = 0
             Next
 
         End If
@@ -188,25 +185,25 @@ Public Class InfoAgregarSubCuenc
 
     Private Sub CB_Area_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles CB_Area.SelectedIndexChanged
         If CB_Area.SelectedIndex <> -1 Then
-            Dim StrColumna As String
-            StrColumna = CB_Area.SelectedItem.ToString
+            Dim columna As String
+            columna = CB_Area.SelectedItem.ToString
             Dim layer_polig As MapPolygonLayer
-            Dim mi_table As DataTable
+            Dim tabla As DataTable
             layer_polig = CType(GISo.Layers(LayerSubCuenc), MapPolygonLayer)
-            mi_table = layer_polig.DataSet.DataTable
+            tabla = layer_polig.DataSet.DataTable
 
             Try
                 Dim aux As Double
                 ' Only the first row is converted. An empty table also ends in the Catch, because
                 ' Rows(0) does not exist, and the column is rejected.
-                aux = Convert.ToDouble(mi_table.Rows(0).Item(StrColumna))
+                aux = Convert.ToDouble(tabla.Rows(0).Item(columna))
 
             Catch ex As Exception
                 MsgBox(My.Resources.AreaNoString, vbOKOnly, My.Resources.atencion)
                 CB_Area.SelectedIndex = -1
                 Exit Sub
             End Try
-            If mi_table.Columns.Item(StrColumna).DataType = Type.GetType("System.String") Then
+            If tabla.Columns.Item(columna).DataType = GetType(String) Then
 
             End If
 
