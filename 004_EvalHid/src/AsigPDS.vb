@@ -30,12 +30,12 @@ Public Class AsigPDS
         Next
 
         'CONSULTA LISTA DE PDS
-        FormGIS.LlamarFormInfo3()
+        FormGIS.LlamarFormInfoDesag()
 
-        If (FormGIS.NewInfoAgregar3 = True) Then
-            FormGIS.Gis1.LayerPDSuper = FormGIS.numLayer3
-            FormGIS.Gis1.ColumName3 = FormGIS.C_name_desag
-            FormGIS.Gis1.ColumCode3 = FormGIS.C_code_desag
+        If (FormGIS.NewInfoAgregarDesag = True) Then
+            FormGIS.Gis1.LayerPDSuper = FormGIS.numLayerDesag
+            FormGIS.Gis1.ColumNameDesag = FormGIS.C_name_desag
+            FormGIS.Gis1.ColumCodeDesag = FormGIS.C_code_desag
 
         End If
 
@@ -90,18 +90,18 @@ Public Class AsigPDS
         Form1.mcBDA.AbrirBDA()
         ' Quotes in the point name are doubled so a name with an apostrophe stays inside the SQL
         ' string literal.
-        Dim Capturar_codeP As DataTable = Form1.mcBDA.dtConsultaBD("SELECT APO_PUNTOS_DESAGUE.Cod_puntos_desague, APO_PUNTOS_DESAGUE.Nombre_puntos_desague FROM APO_PUNTOS_DESAGUE WHERE (((APO_PUNTOS_DESAGUE.Nombre_puntos_desague)='" & Convert.ToString(Me.LB_PDS.SelectedItem).Replace("'", "''") & "'));", False)
+        Dim dtPunto As DataTable = Form1.mcBDA.dtConsultaBD("SELECT APO_PUNTOS_DESAGUE.Cod_puntos_desague, APO_PUNTOS_DESAGUE.Nombre_puntos_desague FROM APO_PUNTOS_DESAGUE WHERE (((APO_PUNTOS_DESAGUE.Nombre_puntos_desague)='" & Convert.ToString(Me.LB_PDS.SelectedItem).Replace("'", "''") & "'));", False)
         Form1.mcBDA.CerrarBDA()
-        Dim capturacodeP As Integer
+        Dim codPunto As Integer
         ' The point name is the lookup key, so if two points share a name, the first returned
         ' row's code is used.
-        capturacodeP = Capturar_codeP.Rows(0).Item(0)
+        codPunto = dtPunto.Rows(0).Item(0)
 
         ' Every checked sub-basin gets the same point code, with one UPDATE per name.
         For i As Integer = 0 To Me.CLB_Subc.CheckedItems.Count - 1
 
             Form1.mcBDA.AbrirBDA()
-            Form1.mcBDA.dtConsultaBD("UPDATE APO_CUENCAS INNER JOIN TAuxEscElem ON APO_CUENCAS.CODIGO_CUENCA = TAuxEscElem.CodElemento SET APO_CUENCAS.COD_DESAGUE_SUP = " & capturacodeP & " WHERE (((TAuxEscElem.NomElem)='" & Convert.ToString(Me.CLB_Subc.CheckedItems(i)).Replace("'", "''") & "'));", False)
+            Form1.mcBDA.dtConsultaBD("UPDATE APO_CUENCAS INNER JOIN TAuxEscElem ON APO_CUENCAS.CODIGO_CUENCA = TAuxEscElem.CodElemento SET APO_CUENCAS.COD_DESAGUE_SUP = " & codPunto & " WHERE (((TAuxEscElem.NomElem)='" & Convert.ToString(Me.CLB_Subc.CheckedItems(i)).Replace("'", "''") & "'));", False)
             Form1.mcBDA.CerrarBDA()
 
         Next

@@ -8,10 +8,10 @@ Public Class FormGIS
     Private DT_cuencas As DataTable 'Subcuencas del proyecto
     Private DT_acuif As DataTable
     Private DT_desag As DataTable
-    Public NewInfoAgregar, NewInfoAgregar2, NewInfoAgregar3 As Boolean
+    Public NewInfoAgregar, NewInfoAgregarAcuif, NewInfoAgregarDesag As Boolean
     Public numLayer As Integer = -1 'Capa de subcuencas
-    Public numLayer2 As Integer = -1 'Capa de acuíferos
-    Public numLayer3 As Integer = -1 'Capa de puntos de desagüe
+    Public numLayerAcuif As Integer = -1 'Capa de acuíferos
+    Public numLayerDesag As Integer = -1 'Capa de puntos de desagüe
     Public C_name, C_area, C_code As String
     Public C_name_acuif, C_code_acuif As String
     Public C_name_desag, C_code_desag As String
@@ -59,8 +59,8 @@ Public Class FormGIS
         Next
         capas.Add(CapaElegida("Subcuencas", numLayer, C_name, C_code))
         capas.Element("Subcuencas").SetAttributeValue("area", C_area)
-        capas.Add(CapaElegida("Acuiferos", numLayer2, C_name_acuif, C_code_acuif))
-        capas.Add(CapaElegida("Desagues", numLayer3, C_name_desag, C_code_desag))
+        capas.Add(CapaElegida("Acuiferos", numLayerAcuif, C_name_acuif, C_code_acuif))
+        capas.Add(CapaElegida("Desagues", numLayerDesag, C_name_desag, C_code_desag))
         capas.Save(RutaCapas())
     End Sub
 
@@ -95,10 +95,10 @@ Public Class FormGIS
         C_name = CStr(capas.Element("Subcuencas").Attribute("nombre"))
         C_area = CStr(capas.Element("Subcuencas").Attribute("area"))
         C_code = CStr(capas.Element("Subcuencas").Attribute("codigo"))
-        numLayer2 = CStr(capas.Element("Acuiferos").Attribute("capa"))
+        numLayerAcuif = CStr(capas.Element("Acuiferos").Attribute("capa"))
         C_name_acuif = CStr(capas.Element("Acuiferos").Attribute("nombre"))
         C_code_acuif = CStr(capas.Element("Acuiferos").Attribute("codigo"))
-        numLayer3 = CStr(capas.Element("Desagues").Attribute("capa"))
+        numLayerDesag = CStr(capas.Element("Desagues").Attribute("capa"))
         C_name_desag = CStr(capas.Element("Desagues").Attribute("nombre"))
         C_code_desag = CStr(capas.Element("Desagues").Attribute("codigo"))
         PasaInfoGis()
@@ -141,30 +141,30 @@ Public Class FormGIS
     End Sub
 
     ''' <summary>The same for the aquifer point layer (InfoAgregarAcuif).</summary>
-    Public Sub LlamarFormInfo2()
-        NewInfoAgregar2 = CapaValida(numLayer2, GetType(DotSpatial.Controls.MapPointLayer), C_code_acuif)
-        If NewInfoAgregar2 Or Gis1.Map1.Layers.Count = 0 Then Return
+    Public Sub LlamarFormInfoAcuif()
+        NewInfoAgregarAcuif = CapaValida(numLayerAcuif, GetType(DotSpatial.Controls.MapPointLayer), C_code_acuif)
+        If NewInfoAgregarAcuif Or Gis1.Map1.Layers.Count = 0 Then Return
         Dim info As New InfoAgregarAcuif
         info.DameGIS = Gis1.Map1
         info.ShowDialog()
-        NewInfoAgregar2 = info.SeleccLayer
-        If NewInfoAgregar2 Then
-            numLayer2 = info.LayerAcuif
+        NewInfoAgregarAcuif = info.SeleccLayer
+        If NewInfoAgregarAcuif Then
+            numLayerAcuif = info.LayerAcuif
             C_name_acuif = info.ColumnName
             C_code_acuif = info.ColumnCode
         End If
     End Sub
 
     ''' <summary>The same for the outlet point layer (InfoAgregarDesag).</summary>
-    Public Sub LlamarFormInfo3()
-        NewInfoAgregar3 = CapaValida(numLayer3, GetType(DotSpatial.Controls.MapPointLayer), C_code_desag)
-        If NewInfoAgregar3 Or Gis1.Map1.Layers.Count = 0 Then Return
+    Public Sub LlamarFormInfoDesag()
+        NewInfoAgregarDesag = CapaValida(numLayerDesag, GetType(DotSpatial.Controls.MapPointLayer), C_code_desag)
+        If NewInfoAgregarDesag Or Gis1.Map1.Layers.Count = 0 Then Return
         Dim info As New InfoAgregarDesag
         info.DameGIS = Gis1.Map1
         info.ShowDialog()
-        NewInfoAgregar3 = info.SeleccLayer
-        If NewInfoAgregar3 Then
-            numLayer3 = info.LayerDesag
+        NewInfoAgregarDesag = info.SeleccLayer
+        If NewInfoAgregarDesag Then
+            numLayerDesag = info.LayerDesag
             C_name_desag = info.ColumnName
             C_code_desag = info.ColumnCode
         End If
@@ -211,7 +211,7 @@ Public Class FormGIS
         Dim dt As DataTable
         Dim columnaCodigo, columnaNombre, tabla, titulo, etiqueta As String
         If desague Then
-            capa = Gis1.Map1.Layers(numLayer3)
+            capa = Gis1.Map1.Layers(numLayerDesag)
             dt = DT_desag
             columnaCodigo = C_code_desag
             columnaNombre = C_name_desag
@@ -219,7 +219,7 @@ Public Class FormGIS
             titulo = My.Resources.LinkPDSuper
             etiqueta = My.Resources.SeleccionarPtoDesague
         Else
-            capa = Gis1.Map1.Layers(numLayer2)
+            capa = Gis1.Map1.Layers(numLayerAcuif)
             dt = DT_acuif
             columnaCodigo = C_code_acuif
             columnaNombre = C_name_acuif
@@ -232,7 +232,7 @@ Public Class FormGIS
         Dim codigo As Object = punto(columnaCodigo)
         Dim libres As New List(Of DataRow)
         For Each fila As DataRow In dt.Rows
-            If fila("COD_GIS").GetType Is Type.GetType("System.DBNull") Then
+            If IsDBNull(fila("COD_GIS")) Then
                 libres.Add(fila)
             ElseIf fila("COD_GIS") = codigo Then
                 If desague Then
@@ -265,8 +265,8 @@ Public Class FormGIS
     End Sub
 
     Private Sub Map1_MouseUp(sender As Object, e As MouseEventArgs)
-        If TSP_Desag.Checked AndAlso numLayer3 <> -1 Then VinculaPunto(True)
-        If TSB_Acuif.Checked AndAlso numLayer2 <> -1 Then VinculaPunto(False)
+        If TSP_Desag.Checked AndAlso numLayerDesag <> -1 Then VinculaPunto(True)
+        If TSB_Acuif.Checked AndAlso numLayerAcuif <> -1 Then VinculaPunto(False)
     End Sub
 
     ''' <summary>
@@ -278,9 +278,9 @@ Public Class FormGIS
         Gis1.ColumName = C_name
         Gis1.ColumArea = C_area
         Gis1.ColumCode = C_code
-        Gis1.LayerPDSuperficial = numLayer3
-        Gis1.ColumName3 = C_name_desag
-        Gis1.ColumCode3 = C_code_desag
+        Gis1.LayerPDSuperficial = numLayerDesag
+        Gis1.ColumNameDesag = C_name_desag
+        Gis1.ColumCodeDesag = C_code_desag
     End Sub
 
     Private Sub TSB_Capa_Click(sender As Object, e As EventArgs) Handles TSB_Capa.Click
@@ -302,8 +302,8 @@ Public Class FormGIS
         ElseIf MsgBox(My.Resources.BorrarShapes, MsgBoxStyle.YesNo, My.Resources.atencion) = MsgBoxResult.Yes Then
             Gis1.Map1.Layers.RemoveAt(i)
             numLayer = CapaTrasQuitar(numLayer, i)
-            numLayer2 = CapaTrasQuitar(numLayer2, i)
-            numLayer3 = CapaTrasQuitar(numLayer3, i)
+            numLayerAcuif = CapaTrasQuitar(numLayerAcuif, i)
+            numLayerDesag = CapaTrasQuitar(numLayerDesag, i)
             PasaInfoGis()
         End If
     End Sub
@@ -367,21 +367,21 @@ Public Class FormGIS
     ''' </summary>
     Private Sub TSP_Desag_Click(sender As Object, e As EventArgs) Handles TSP_Desag.Click
         If Not TSP_Desag.Checked Then Exit Sub
-        numLayer3 = -1
-        LlamarFormInfo3()
-        If NewInfoAgregar3 Then PasaInfoGis() Else If Gis1.Map1.Layers.Count = 0 Then MsgBox(My.Resources.AnyadirCapa, , My.Resources.atencion)
-        TSP_Desag.Checked = NewInfoAgregar3
-        If NewInfoAgregar3 Then ModoVincular(TSB_Acuif)
+        numLayerDesag = -1
+        LlamarFormInfoDesag()
+        If NewInfoAgregarDesag Then PasaInfoGis() Else If Gis1.Map1.Layers.Count = 0 Then MsgBox(My.Resources.AnyadirCapa, , My.Resources.atencion)
+        TSP_Desag.Checked = NewInfoAgregarDesag
+        If NewInfoAgregarDesag Then ModoVincular(TSB_Acuif)
     End Sub
 
     ''' <summary>Aquifer mode: the same for the aquifer layer.</summary>
     Private Sub TSB_Acuif_Click(sender As Object, e As EventArgs) Handles TSB_Acuif.Click
         If Not TSB_Acuif.Checked Then Exit Sub
-        numLayer2 = -1
-        LlamarFormInfo2()
-        If Not NewInfoAgregar2 AndAlso Gis1.Map1.Layers.Count = 0 Then MsgBox(My.Resources.AnyadirCapa, , My.Resources.atencion)
-        TSB_Acuif.Checked = NewInfoAgregar2
-        If NewInfoAgregar2 Then ModoVincular(TSP_Desag)
+        numLayerAcuif = -1
+        LlamarFormInfoAcuif()
+        If Not NewInfoAgregarAcuif AndAlso Gis1.Map1.Layers.Count = 0 Then MsgBox(My.Resources.AnyadirCapa, , My.Resources.atencion)
+        TSB_Acuif.Checked = NewInfoAgregarAcuif
+        If NewInfoAgregarAcuif Then ModoVincular(TSP_Desag)
     End Sub
 
     ''' <summary>A linking mode starts: the other one and the info mode stop, and clicks select.</summary>

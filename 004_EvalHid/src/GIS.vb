@@ -16,8 +16,8 @@ Public Class GIS
     Public C_Name As String 'en el dbf porque los nombre aun no se estandarizan
     Public C_Area As String
     Public C_Code As String
-    Public C_Name3 As String
-    Public C_Code3 As String
+    Public C_NameDesag As String
+    Public C_CodeDesag As String
     Public FormuGis As FormGIS
     Public PideInfo As Boolean = False 'forma para que no entre en loop
 
@@ -33,15 +33,15 @@ Public Class GIS
             LayerPDSuper = value
         End Set
     End Property
-    Public WriteOnly Property ColumName3() As String
+    Public WriteOnly Property ColumNameDesag() As String
         Set(ByVal value As String)
-            C_Name3 = value
+            C_NameDesag = value
         End Set
     End Property
 
-    Public WriteOnly Property ColumCode3() As String
+    Public WriteOnly Property ColumCodeDesag() As String
         Set(ByVal value As String)
-            C_Code3 = value
+            C_CodeDesag = value
         End Set
     End Property
 
@@ -79,7 +79,7 @@ Public Class GIS
     ''' Runs on every mouse-up over the map, not only on double clicks. Any Return below also skips
     ''' the AsigPDS marking further down.
     ''' </summary>
-    Private Sub Map1_DoubleClick(sender As Object, e As EventArgs) Handles Map1.MouseUp
+    Private Sub Map1_MouseUp(sender As Object, e As EventArgs) Handles Map1.MouseUp
 
         Dim DT As New DataTable
         Dim SubCuencas As MapPolygonLayer
@@ -301,11 +301,11 @@ Public Class GIS
                         If numsel = 1 Then ' si ha seleccionado un solo punto
                             DT = CType(PDSuperficiales.Selection, DotSpatial.Data.IAttributeSource).GetAttributes(0, numsel) 'se toman los datos del shape
                             Form1.mcBDA.AbrirBDA()
-                            ' Drainage points are matched through the C_Code3 column, not C_Code.
+                            ' Drainage points are matched through the C_CodeDesag column, not C_Code.
                             ' A code that is not a number is shown and selects nothing.
                             Dim DTAux As New DataTable
                             Try
-                                DTAux = Form1.mcBDA.dtConsultaBD("SELECT APO_PUNTOS_DESAGUE.Nombre_puntos_desague FROM APO_PUNTOS_DESAGUE WHERE (((APO_PUNTOS_DESAGUE.COD_GIS)=" & CodigoGisSQL(DT.Rows(0)(C_Code3)) & "));", False)
+                                DTAux = Form1.mcBDA.dtConsultaBD("SELECT APO_PUNTOS_DESAGUE.Nombre_puntos_desague FROM APO_PUNTOS_DESAGUE WHERE (((APO_PUNTOS_DESAGUE.COD_GIS)=" & CodigoGisSQL(DT.Rows(0)(C_CodeDesag)) & "));", False)
                             Catch ex As Exception
                                 MsgBox(ex.Message, , My.Resources.atencion)
                             Finally
@@ -370,18 +370,18 @@ Public Class GIS
                 SubCuencas.SelectByAttribute(C_Code & " = " & codgis)
                 SubCuencas.ZoomToSelectedFeatures()
                 ' This counts every feature in the layer, not only the selected ones.
-                Dim NumSubCSel As Integer = SubCuencas.DataSet.DataTable.Rows.Count
+                Dim NumSubCuencas As Integer = SubCuencas.DataSet.DataTable.Rows.Count
                 Dim MasZoom As Integer = 0
                 ' Extra zoom-outs after zooming to the selection: 1 to 19 features give 1, 20 to
                 ' 49 give 2, and 50 or more give 3. For example, a layer with 35 features zooms
                 ' out twice, and an empty layer does not zoom out at all.
-                If NumSubCSel > 0 And NumSubCSel < 20 Then
+                If NumSubCuencas > 0 And NumSubCuencas < 20 Then
                     MasZoom = 1
                 End If
-                If NumSubCSel > 19 And NumSubCSel < 50 Then
+                If NumSubCuencas > 19 And NumSubCuencas < 50 Then
                     MasZoom = 2
                 End If
-                If NumSubCSel > 49 Then
+                If NumSubCuencas > 49 Then
                     MasZoom = 3
                 End If
                 For i = 0 To MasZoom - 1

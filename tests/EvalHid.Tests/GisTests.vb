@@ -174,7 +174,7 @@ Public Class GisTests
             principal.AbrirProyecto()
             mapa.Dame_DT_desag = principal.Dt_DesAgues
             Dim capa As DotSpatial.Controls.MapPointLayer = mapa.Gis1.Map1.AddLayer(shp)
-            mapa.numLayer3 = 0
+            mapa.numLayerDesag = 0
             mapa.C_name_desag = "NOMBRE"
             mapa.C_code_desag = "CODIGO"
             capa.SelectByAttribute("CODIGO = 31")
