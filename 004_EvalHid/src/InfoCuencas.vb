@@ -6,18 +6,18 @@ Public Class InfoCuencas
     Dim CodigoElegido As Integer
     Dim Modelo_prev As Integer
     Dim Modelo_prevNieve As Integer
-    Dim cuenc As Integer
+    Dim codCuenca As Integer
     Public errorr As Boolean = False
     Dim guardado As Boolean = False
 
     Private Sub InfoCuencas_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         'coloca en el bucle los nombres de las cuencas
-        Dim inde As Integer = 0
+        Dim ind As Integer = 0
 
         CB_SelectCuenca.Items.Clear()
         For Each fila As DataRow In Form1.Dt_NomCuencas.Rows
-            CB_SelectCuenca.Items.Insert(inde, fila("NomElem"))
-            inde = inde + 1
+            CB_SelectCuenca.Items.Insert(ind, fila("NomElem"))
+            ind = ind + 1
         Next
 
         'Oculta las fichas de los parámetros y las variables de estado
@@ -94,24 +94,24 @@ Public Class InfoCuencas
 
         General()
 
-        For Each Mg As Form In Application.OpenForms
-            If UCase(Mg.Name) = UCase("FormGIS") Then
-                Dim coD As Integer = -1
+        For Each frm As Form In Application.OpenForms
+            If UCase(frm.Name) = UCase("FormGIS") Then
+                Dim codGis As Integer = -1
                 If FormGIS.Gis1.PideInfo = False Then
                     Try
-                        ' coD stays -1 when the basin row has no COD_GIS value.
-                        coD = Dt_InfoGeneral.Rows(0).Item("COD_GIS")
+                        ' codGis stays -1 when the basin row has no COD_GIS value.
+                        codGis = Dt_InfoGeneral.Rows(0).Item("COD_GIS")
                     Catch ex As Exception
                         'el tío no tiene geometrías en el sig
                     End Try
 
-                    Dim graf As Boolean = False
+                    Dim hayPoligonos As Boolean = False
                     For i = 0 To FormGIS.Gis1.Map1.Layers.Count - 1
                         Try
                             ' CType throws for layers that are not polygon layers, and the Catch
-                            ' skips them, so graf is set by the first polygon layer found.
+                            ' skips them, so hayPoligonos is set by the first polygon layer found.
                             If CType(FormGIS.Gis1.Map1.Layers(i), DotSpatial.Controls.MapPolygonLayer) IsNot Nothing Then
-                                graf = True
+                                hayPoligonos = True
                                 Exit For
                             End If
                         Catch ex As Exception
@@ -119,14 +119,14 @@ Public Class InfoCuencas
                     Next
                     ' Without a polygon layer, leaves the open-forms loop and nothing is
                     ' highlighted.
-                    If graf = False Then Exit For
+                    If hayPoligonos = False Then Exit For
                     FormGIS.LlamarFormInfo()
                     If FormGIS.NewInfoAgregar Then
                         FormGIS.Gis1.LayerSubCuenc = FormGIS.numLayer
                         FormGIS.Gis1.ColumName = FormGIS.C_name
                         FormGIS.Gis1.ColumArea = FormGIS.C_area
                         FormGIS.Gis1.ColumCode = FormGIS.C_code
-                        FormGIS.Gis1.SeleccionarSubcuenca(coD)
+                        FormGIS.Gis1.SeleccionarSubcuenca(codGis)
                     End If
                 End If
             End If
@@ -427,7 +427,7 @@ Public Class InfoCuencas
     Public Sub GuardaGeneral()
 
         'Obtiene el código de la cuenca seleccionada
-        cuenc = Form1.Dt_NomCuencas.Rows(CB_SelectCuenca.SelectedIndex).Item("CodElemento")
+        codCuenca = Form1.Dt_NomCuencas.Rows(CB_SelectCuenca.SelectedIndex).Item("CodElemento")
 
         Dim Supf As Double
         If TB_Superficie.Text = "" Then
@@ -437,9 +437,9 @@ Public Class InfoCuencas
             Supf = TB_Superficie.Text
         End If
 
-        Dim Precp As Integer = CB_Precip.SelectedIndex
-        Dim ET As Integer = CB_ETP.SelectedIndex
-        Dim Term As Integer = CB_Temp.SelectedIndex
+        Dim ColPrecip As Integer = CB_Precip.SelectedIndex
+        Dim ColETP As Integer = CB_ETP.SelectedIndex
+        Dim ColTemp As Integer = CB_Temp.SelectedIndex
         Dim ResPar As Integer = CB_Parciales.SelectedIndex
 
         Dim ID_Desague As Integer = 0
@@ -483,12 +483,12 @@ Public Class InfoCuencas
         ' stored code is index + 1. For example, index 1 saves code 2, and index -1 (no model)
         ' gives 0, which is written as the SQL literal Null.
         Dim Model As Integer = CB_Model.SelectedIndex + 1
-        Dim Modelo As Object
+        Dim ModeloSQL As Object
 
         If Model = 0 Then
-            Modelo = "Null"
+            ModeloSQL = "Null"
         Else
-            Modelo = Model
+            ModeloSQL = Model
         End If
 
         Dim Nieve As Integer
@@ -512,22 +512,22 @@ Public Class InfoCuencas
         Dim ConsultaSQL As String = ""
         Form1.mcBDA.AbrirBDA()
 
-        ConsultaSQL = "UPDATE APO_CUENCAS SET APO_CUENCAS.SUPERFICIE_CUENCA = " & FuncionesEspeciales.NumeroSQL(Supf) & ", APO_CUENCAS.COL_PRECIP = " & Precp & ", APO_CUENCAS.COL_EVAPO = " & ET & ", APO_CUENCAS.COL_TEMP = " & Term & ", APO_CUENCAS.RES_PARCIALES = " & ResPar & ", APO_CUENCAS.AJ_PRECIP = " & FuncionesEspeciales.NumeroSQL(AjPrec) & ", APO_CUENCAS.AJ_ETP = " & FuncionesEspeciales.NumeroSQL(AjEva) & ", APO_CUENCAS.AJ_TEMP = " & FuncionesEspeciales.NumeroSQL(AjTemp) & ", APO_CUENCAS.TIPO_MODELO_CUENCA = " & Modelo & ", APO_CUENCAS.TIPO_MODELO_NIEVE = " & Nieve & ", APO_CUENCAS.COD_DESAGUE_SUP = " & ID_Desague & ", APO_CUENCAS.COD_ACUIF_DESAGUE = " & ID_AcuDesague & " WHERE (((APO_CUENCAS.CODIGO_CUENCA)=" & cuenc & "));"
+        ConsultaSQL = "UPDATE APO_CUENCAS SET APO_CUENCAS.SUPERFICIE_CUENCA = " & FuncionesEspeciales.NumeroSQL(Supf) & ", APO_CUENCAS.COL_PRECIP = " & ColPrecip & ", APO_CUENCAS.COL_EVAPO = " & ColETP & ", APO_CUENCAS.COL_TEMP = " & ColTemp & ", APO_CUENCAS.RES_PARCIALES = " & ResPar & ", APO_CUENCAS.AJ_PRECIP = " & FuncionesEspeciales.NumeroSQL(AjPrec) & ", APO_CUENCAS.AJ_ETP = " & FuncionesEspeciales.NumeroSQL(AjEva) & ", APO_CUENCAS.AJ_TEMP = " & FuncionesEspeciales.NumeroSQL(AjTemp) & ", APO_CUENCAS.TIPO_MODELO_CUENCA = " & ModeloSQL & ", APO_CUENCAS.TIPO_MODELO_NIEVE = " & Nieve & ", APO_CUENCAS.COD_DESAGUE_SUP = " & ID_Desague & ", APO_CUENCAS.COD_ACUIF_DESAGUE = " & ID_AcuDesague & " WHERE (((APO_CUENCAS.CODIGO_CUENCA)=" & codCuenca & "));"
 
         Form1.mcBDA.dtConsultaBD(ConsultaSQL, False)
 
         'Si cambia el modelo hidrológico hay que actualizar los parámetros y las variables de estado
         If Model <> Modelo_prev Then
             'primero hay que borrar las que hubiera
-            Form1.mcBDA.dtConsultaBD("DELETE APO_PARAMETROS.* FROM APO_PARAMETROS WHERE (((APO_PARAMETROS.CODIGO_CUENCA)=" & cuenc & ") AND ((APO_PARAMETROS.TIPO_MODELO)=0));", False)
-            Form1.mcBDA.dtConsultaBD("DELETE APO_VAR_ESTADO.* FROM APO_VAR_ESTADO WHERE (((APO_VAR_ESTADO.CODIGO_CUENCA)=" & cuenc & ") AND ((APO_VAR_ESTADO.TIPO_MODELO)=0));", False)
+            Form1.mcBDA.dtConsultaBD("DELETE APO_PARAMETROS.* FROM APO_PARAMETROS WHERE (((APO_PARAMETROS.CODIGO_CUENCA)=" & codCuenca & ") AND ((APO_PARAMETROS.TIPO_MODELO)=0));", False)
+            Form1.mcBDA.dtConsultaBD("DELETE APO_VAR_ESTADO.* FROM APO_VAR_ESTADO WHERE (((APO_VAR_ESTADO.CODIGO_CUENCA)=" & codCuenca & ") AND ((APO_VAR_ESTADO.TIPO_MODELO)=0));", False)
 
             'Obtiene los parámetros del modelo
             ConsultaSQL = ""
             Dim Dt_ModelParam As DataTable = Form1.mcBDA.dtConsultaBD("SELECT APO_DEF_PARAMETROS.* FROM APO_DEF_PARAMETROS WHERE (((APO_DEF_PARAMETROS.CODIGO_TIPO_MODELO)=" & Model & ") AND ((APO_DEF_PARAMETROS.TIPO_MODELO)=0));", False)
             For Each fila As DataRow In Dt_ModelParam.Rows
                 ConsultaSQL = "INSERT INTO APO_PARAMETROS(CODIGO_CUENCA, CODIGO_PARAMETRO, VALOR_PARAMETRO, TIPO_MODELO) VALUES "
-                ConsultaSQL = ConsultaSQL & "(" & cuenc & ", " & fila("CODIGO_PARAMETRO") & " ," & FuncionesEspeciales.NumeroSQL(fila("VALORES_DEFECTO")) & " ," & 0 & ")"
+                ConsultaSQL = ConsultaSQL & "(" & codCuenca & ", " & fila("CODIGO_PARAMETRO") & " ," & FuncionesEspeciales.NumeroSQL(fila("VALORES_DEFECTO")) & " ,0)"
                 Form1.mcBDA.InserSQL2(ConsultaSQL)
             Next
 
@@ -535,7 +535,7 @@ Public Class InfoCuencas
             Dim Dt_ModelVE As DataTable = Form1.mcBDA.dtConsultaBD("SELECT APO_DEF_VAR_ESTADO.* FROM APO_DEF_VAR_ESTADO WHERE (((APO_DEF_VAR_ESTADO.CODIGO_TIPO_MODELO)=" & Model & ") AND ((APO_DEF_VAR_ESTADO.TIPO_MODELO)=0));", False)
             For Each fila As DataRow In Dt_ModelVE.Rows
                 ConsultaSQL = "INSERT INTO APO_VAR_ESTADO(CODIGO_CUENCA, CODIGO_VARIABLE_ESTADO, VALOR_VARIABLE_ESTADO, TIPO_MODELO) VALUES "
-                ConsultaSQL = ConsultaSQL & "(" & cuenc & ", " & fila("CODIGO_VARIABLE_ESTADO") & " ," & FuncionesEspeciales.NumeroSQL(fila("VALORES_DEFECTO")) & " ," & 0 & ")"
+                ConsultaSQL = ConsultaSQL & "(" & codCuenca & ", " & fila("CODIGO_VARIABLE_ESTADO") & " ," & FuncionesEspeciales.NumeroSQL(fila("VALORES_DEFECTO")) & " ,0)"
                 Form1.mcBDA.InserSQL2(ConsultaSQL)
             Next
 
@@ -545,13 +545,13 @@ Public Class InfoCuencas
         If Nieve <> Modelo_prevNieve Then
             'borra los antiguos
 
-            Form1.mcBDA.dtConsultaBD("DELETE APO_PARAMETROS.* FROM APO_PARAMETROS WHERE (((APO_PARAMETROS.CODIGO_CUENCA)=" & cuenc & ") AND ((APO_PARAMETROS.TIPO_MODELO)=1));", False)
-            Form1.mcBDA.dtConsultaBD("DELETE APO_VAR_ESTADO.* FROM APO_VAR_ESTADO WHERE (((APO_VAR_ESTADO.CODIGO_CUENCA)=" & cuenc & ") AND ((APO_VAR_ESTADO.TIPO_MODELO)=1));", False)
+            Form1.mcBDA.dtConsultaBD("DELETE APO_PARAMETROS.* FROM APO_PARAMETROS WHERE (((APO_PARAMETROS.CODIGO_CUENCA)=" & codCuenca & ") AND ((APO_PARAMETROS.TIPO_MODELO)=1));", False)
+            Form1.mcBDA.dtConsultaBD("DELETE APO_VAR_ESTADO.* FROM APO_VAR_ESTADO WHERE (((APO_VAR_ESTADO.CODIGO_CUENCA)=" & codCuenca & ") AND ((APO_VAR_ESTADO.TIPO_MODELO)=1));", False)
 
             Dim Dt_ModelParamN As DataTable = Form1.mcBDA.dtConsultaBD("SELECT APO_DEF_PARAMETROS.* FROM APO_DEF_PARAMETROS WHERE (((APO_DEF_PARAMETROS.CODIGO_TIPO_MODELO)=" & Nieve & ") AND ((APO_DEF_PARAMETROS.TIPO_MODELO)=1));", False)
             For Each fila As DataRow In Dt_ModelParamN.Rows
                 ConsultaSQL = "INSERT INTO APO_PARAMETROS(CODIGO_CUENCA, CODIGO_PARAMETRO, VALOR_PARAMETRO, TIPO_MODELO) VALUES "
-                ConsultaSQL = ConsultaSQL & "(" & cuenc & ", " & fila("CODIGO_PARAMETRO") & " ," & FuncionesEspeciales.NumeroSQL(fila("VALORES_DEFECTO")) & " ," & 1 & ")"
+                ConsultaSQL = ConsultaSQL & "(" & codCuenca & ", " & fila("CODIGO_PARAMETRO") & " ," & FuncionesEspeciales.NumeroSQL(fila("VALORES_DEFECTO")) & " ,1)"
                 Form1.mcBDA.InserSQL2(ConsultaSQL)
             Next
 
@@ -559,7 +559,7 @@ Public Class InfoCuencas
             Dim Dt_ModelVE As DataTable = Form1.mcBDA.dtConsultaBD("SELECT APO_DEF_VAR_ESTADO.* FROM APO_DEF_VAR_ESTADO WHERE (((APO_DEF_VAR_ESTADO.CODIGO_TIPO_MODELO)=" & Nieve & ") AND ((APO_DEF_VAR_ESTADO.TIPO_MODELO)=1));", False)
             For Each fila As DataRow In Dt_ModelVE.Rows
                 ConsultaSQL = "INSERT INTO APO_VAR_ESTADO(CODIGO_CUENCA, CODIGO_VARIABLE_ESTADO, VALOR_VARIABLE_ESTADO, TIPO_MODELO) VALUES "
-                ConsultaSQL = ConsultaSQL & "(" & cuenc & ", " & fila("CODIGO_VARIABLE_ESTADO") & " ," & FuncionesEspeciales.NumeroSQL(fila("VALORES_DEFECTO")) & " ," & 1 & ")"
+                ConsultaSQL = ConsultaSQL & "(" & codCuenca & ", " & fila("CODIGO_VARIABLE_ESTADO") & " ," & FuncionesEspeciales.NumeroSQL(fila("VALORES_DEFECTO")) & " ,1)"
                 Form1.mcBDA.InserSQL2(ConsultaSQL)
             Next
 
@@ -744,9 +744,9 @@ Public Class InfoCuencas
     End Sub
 
     ''' <summary>
-    ''' Same DataError handling as DataGridView_param_Edit, for the snow parameters grid.
+    ''' Same DataError handling as DG_Param_DataError, for the snow parameters grid.
     ''' </summary>
-    Private Sub DataGridView_paramNieve_Edit(ByVal sender As Object, ByVal e As System.EventArgs) Handles DG_ParamNieve.DataError
+    Private Sub DG_ParamNieve_DataError(ByVal sender As Object, ByVal e As System.EventArgs) Handles DG_ParamNieve.DataError
         errorr = True
         If Me.TopMost Then
             Me.TopMost = False
@@ -762,7 +762,7 @@ Public Class InfoCuencas
     ''' <summary>
     ''' Same DataError handling for the snow state-variable grid.
     ''' </summary>
-    Private Sub DataGridView_veNieve_Edit(ByVal sender As Object, ByVal e As System.EventArgs) Handles DG_VENieve.DataError
+    Private Sub DG_VENieve_DataError(ByVal sender As Object, ByVal e As System.EventArgs) Handles DG_VENieve.DataError
         errorr = True
         If Me.TopMost Then
             Me.TopMost = False
@@ -781,7 +781,7 @@ Public Class InfoCuencas
     ''' dropped and the cell shows its kept value again: left in the editor, it would fail every
     ''' later commit (a click, the next close) in turn.
     ''' </summary>
-    Private Sub DataGridView_param_Edit(ByVal sender As Object, ByVal e As System.EventArgs) Handles DG_Param.DataError
+    Private Sub DG_Param_DataError(ByVal sender As Object, ByVal e As System.EventArgs) Handles DG_Param.DataError
         errorr = True
         If Me.TopMost Then
             Me.TopMost = False
@@ -797,7 +797,7 @@ Public Class InfoCuencas
     ''' <summary>
     ''' Same DataError handling for the state-variable grid.
     ''' </summary>
-    Private Sub DataGridView_ve_Edit(ByVal sender As Object, ByVal e As System.EventArgs) Handles DG_VE.DataError
+    Private Sub DG_VE_DataError(ByVal sender As Object, ByVal e As System.EventArgs) Handles DG_VE.DataError
         errorr = True
         If Me.TopMost Then
             Me.TopMost = False
@@ -819,14 +819,12 @@ Public Class InfoCuencas
         Call GuardaGeneral()
         guardado = False
 
-        Dim CBnieve As Integer = CB_Nieve.SelectedIndex
         ' With 0 (no snow model) ParametrosNieve does nothing, and the snow grids keep their
         ' previous tables.
-        Call ParametrosNieve(CBnieve)
+        Call ParametrosNieve(CB_Nieve.SelectedIndex)
 
-        Dim CBmodel As Integer = CB_Model.SelectedIndex + 1
         If (CB_Model.SelectedIndex > -1) Then
-            Call Parametros(CBmodel)
+            Call Parametros(CB_Model.SelectedIndex + 1)
         End If
     End Sub
 
@@ -872,8 +870,8 @@ Public Class InfoCuencas
         Dim cant As Integer = 0
 
         Form1.mcBDA.AbrirBDA()
-        Dim Dt_ParamDef As DataTable = Form1.mcBDA.dtConsultaBD("SELECT APO_DEF_PARAMETROS.* FROM APO_DEF_PARAMETROS WHERE (((APO_DEF_PARAMETROS.CODIGO_TIPO_MODELO)=" & CB_Model.SelectedIndex + 1 & ") AND ((APO_DEF_PARAMETROS.TIPO_MODELO)=" & 0 & "));", False)
-        Dim Dt_VarDef As DataTable = Form1.mcBDA.dtConsultaBD("SELECT APO_DEF_VAR_ESTADO.* FROM APO_DEF_VAR_ESTADO WHERE (((APO_DEF_VAR_ESTADO.CODIGO_TIPO_MODELO)=" & CB_Model.SelectedIndex + 1 & ") AND ((APO_DEF_VAR_ESTADO.TIPO_MODELO)=" & 0 & "));", False)
+        Dim Dt_ParamDef As DataTable = Form1.mcBDA.dtConsultaBD("SELECT APO_DEF_PARAMETROS.* FROM APO_DEF_PARAMETROS WHERE (((APO_DEF_PARAMETROS.CODIGO_TIPO_MODELO)=" & CB_Model.SelectedIndex + 1 & ") AND ((APO_DEF_PARAMETROS.TIPO_MODELO)=0));", False)
+        Dim Dt_VarDef As DataTable = Form1.mcBDA.dtConsultaBD("SELECT APO_DEF_VAR_ESTADO.* FROM APO_DEF_VAR_ESTADO WHERE (((APO_DEF_VAR_ESTADO.CODIGO_TIPO_MODELO)=" & CB_Model.SelectedIndex + 1 & ") AND ((APO_DEF_VAR_ESTADO.TIPO_MODELO)=0));", False)
         Form1.mcBDA.CerrarBDA()
 
         cant = 0
@@ -896,8 +894,8 @@ Public Class InfoCuencas
         Dim cant As Integer = 0
 
         Form1.mcBDA.AbrirBDA()
-        Dim Dt_ParamDef As DataTable = Form1.mcBDA.dtConsultaBD("SELECT APO_DEF_PARAMETROS.* FROM APO_DEF_PARAMETROS WHERE (((APO_DEF_PARAMETROS.CODIGO_TIPO_MODELO)=" & CB_Nieve.SelectedIndex & ") AND ((APO_DEF_PARAMETROS.TIPO_MODELO)=" & 1 & "));", False)
-        Dim Dt_VarDef As DataTable = Form1.mcBDA.dtConsultaBD("SELECT APO_DEF_VAR_ESTADO.* FROM APO_DEF_VAR_ESTADO WHERE (((APO_DEF_VAR_ESTADO.CODIGO_TIPO_MODELO)=" & CB_Nieve.SelectedIndex & ") AND ((APO_DEF_VAR_ESTADO.TIPO_MODELO)=" & 1 & "));", False)
+        Dim Dt_ParamDef As DataTable = Form1.mcBDA.dtConsultaBD("SELECT APO_DEF_PARAMETROS.* FROM APO_DEF_PARAMETROS WHERE (((APO_DEF_PARAMETROS.CODIGO_TIPO_MODELO)=" & CB_Nieve.SelectedIndex & ") AND ((APO_DEF_PARAMETROS.TIPO_MODELO)=1));", False)
+        Dim Dt_VarDef As DataTable = Form1.mcBDA.dtConsultaBD("SELECT APO_DEF_VAR_ESTADO.* FROM APO_DEF_VAR_ESTADO WHERE (((APO_DEF_VAR_ESTADO.CODIGO_TIPO_MODELO)=" & CB_Nieve.SelectedIndex & ") AND ((APO_DEF_VAR_ESTADO.TIPO_MODELO)=1));", False)
         Form1.mcBDA.CerrarBDA()
 
         cant = 0
