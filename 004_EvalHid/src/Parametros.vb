@@ -11,7 +11,7 @@ Public Class Parametros
     ''' Set by either grid's DataError handler. Closing the form and BT_Asignar both read it and
     ''' clear it, so the next attempt goes ahead.
     ''' </summary>
-    Dim errorr As Boolean = False
+    Dim hayError As Boolean = False
     Dim Dt_NomModelos As DataTable
 
     Private Sub Parametros_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -32,8 +32,8 @@ Public Class Parametros
 
         ' Index 0 holds the no-filter entry, so outlet row i goes to index i + 1.
         count = 1
-        Dim dt_as As DataTable = Form1.mcBDA.dtConsultaBD("SELECT APO_PUNTOS_DESAGUE.* FROM APO_PUNTOS_DESAGUE;", False)
-        For Each linea As DataRow In dt_as.Rows
+        Dim dtDesagues As DataTable = Form1.mcBDA.dtConsultaBD("SELECT APO_PUNTOS_DESAGUE.* FROM APO_PUNTOS_DESAGUE;", False)
+        For Each linea As DataRow In dtDesagues.Rows
             CB_Filtro.Items.Insert(count, linea.Item("Nombre_puntos_desague"))
             count = count + 1
         Next
@@ -45,11 +45,11 @@ Public Class Parametros
     Private Sub Parametros_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
 
         ' Committing pending cell edits makes an invalid value raise DataError now, which sets
-        ' errorr before the check below.
+        ' hayError before the check below.
         DG_Param.CommitEdit(DataGridViewDataErrorContexts.Commit)
         DG_VE.CommitEdit(DataGridViewDataErrorContexts.Commit)
-        If errorr Then
-            errorr = False
+        If hayError Then
+            hayError = False
             e.Cancel = True
         Else
             GuardaValoresPorDefecto()
@@ -105,24 +105,24 @@ Public Class Parametros
     End Sub
 
     Private Sub BT_Asignar_Click(sender As Object, e As EventArgs) Handles BT_Asignar.Click
-        Dim elemen As String
+        Dim nomCuenca As String
         Dim sqlTexto As String = ""
-        Dim idC As Integer
+        Dim codCuenca As Integer
         If Not LB_CuenModel.SelectedIndex = -1 Then
-            If Not errorr Then
+            If Not hayError Then
                 ' The stored defaults are saved first, so the basins receive the same values that
                 ' were saved.
                 GuardaValoresPorDefecto()
                 For i = 0 To LB_CuenModel.SelectedItems.Count() - 1
-                    elemen = LB_CuenModel.SelectedItems.Item(i).ToString
+                    nomCuenca = LB_CuenModel.SelectedItems.Item(i).ToString
 
                     Form1.mcBDA.AbrirBDA()
-                    sqlTexto = "SELECT  TAuxEscElem.CodElemento FROM(TAuxEscElem) WHERE (((TAuxEscElem.NomElem)='" & Replace(elemen, "'", "''") & "'));"
-                    Dim datosC As DataTable = Form1.mcBDA.dtConsultaBD(sqlTexto, False)
+                    sqlTexto = "SELECT  TAuxEscElem.CodElemento FROM(TAuxEscElem) WHERE (((TAuxEscElem.NomElem)='" & Replace(nomCuenca, "'", "''") & "'));"
+                    Dim dtCuenca As DataTable = Form1.mcBDA.dtConsultaBD(sqlTexto, False)
                     Form1.mcBDA.CerrarBDA()
                     ' If several elements share this name, the code of the last row is used.
-                    For Each linea As DataRow In datosC.Rows
-                        idC = linea.Item("CodElemento")
+                    For Each linea As DataRow In dtCuenca.Rows
+                        codCuenca = linea.Item("CodElemento")
                     Next
 
                     Dim sql As String = ""
@@ -132,7 +132,7 @@ Public Class Parametros
                     ' is left without that value.
                     For Each linea As DataRow In dt_param.Rows
                         sql = "UPDATE APO_PARAMETROS SET APO_PARAMETROS.VALOR_PARAMETRO =" & FuncionesEspeciales.NumeroSQL(linea("VALORES_DEFECTO")) &
-                            " WHERE (((APO_PARAMETROS.CODIGO_CUENCA)=" & idC & ")" &
+                            " WHERE (((APO_PARAMETROS.CODIGO_CUENCA)=" & codCuenca & ")" &
                             " AND ((APO_PARAMETROS.CODIGO_PARAMETRO)=" & linea("CODIGO_PARAMETRO") & ")" &
                             " AND ((APO_PARAMETROS.TIPO_MODELO)=" & linea("TIPO_MODELO") & "));"
                         Form1.mcBDA.InserSQL2(sql)
@@ -140,7 +140,7 @@ Public Class Parametros
 
                     For Each linea As DataRow In dt_ve.Rows
                         sql = "UPDATE APO_VAR_ESTADO SET APO_VAR_ESTADO.VALOR_VARIABLE_ESTADO =" & FuncionesEspeciales.NumeroSQL(linea("VALORES_DEFECTO")) &
-                            " WHERE (((APO_VAR_ESTADO.CODIGO_CUENCA)=" & idC & ")" &
+                            " WHERE (((APO_VAR_ESTADO.CODIGO_CUENCA)=" & codCuenca & ")" &
                             " AND ((APO_VAR_ESTADO.CODIGO_VARIABLE_ESTADO)=" & linea("CODIGO_VARIABLE_ESTADO") & ")" &
                             " AND ((APO_VAR_ESTADO.TIPO_MODELO)=" & linea("TIPO_MODELO") & "));"
                         Form1.mcBDA.InserSQL2(sql)
@@ -151,7 +151,7 @@ Public Class Parametros
             Else
                 ' After a rejected cell value, the first press only clears the flag. A second
                 ' press applies the values.
-                errorr = False
+                hayError = False
             End If
         Else
             MsgBox(My.Resources.SelecCuenca)
@@ -231,13 +231,13 @@ Public Class Parametros
 
     End Sub
 
-    Private Sub DataGridView_param_Edit(sender As Object, e As EventArgs) Handles DG_Param.DataError
-        errorr = True
+    Private Sub DG_Param_DataError(sender As Object, e As EventArgs) Handles DG_Param.DataError
+        hayError = True
         MsgBox(My.Resources.ValorErroneo, , My.Resources.atencion)
     End Sub
 
-    Private Sub DataGridView_ve_Edit(sender As Object, e As EventArgs) Handles DG_VE.DataError
-        errorr = True
+    Private Sub DG_VE_DataError(sender As Object, e As EventArgs) Handles DG_VE.DataError
+        hayError = True
         MsgBox(My.Resources.ValorErroneo, , My.Resources.atencion)
     End Sub
 
@@ -251,13 +251,13 @@ Public Class Parametros
         Else
             Dim modelo As Integer = Dt_NomModelos.Rows(id_sel).Item(0)
             Dim tipo As Integer = Dt_NomModelos.Rows(id_sel).Item(2)
-            Dim cad As String = CB_Filtro.SelectedItem
+            Dim filtro As String = CB_Filtro.SelectedItem
             Dim filtroSQL As String
 
-            If cad = My.Resources.SinFiltro Then
+            If filtro = My.Resources.SinFiltro Then
                 filtroSQL = ""
             Else
-                filtroSQL = " AND ((APO_PUNTOS_DESAGUE.Nombre_puntos_desague)='" & Replace(cad, "'", "''") & "')"
+                filtroSQL = " AND ((APO_PUNTOS_DESAGUE.Nombre_puntos_desague)='" & Replace(filtro, "'", "''") & "')"
             End If
 
             If tipo = 0 Then
