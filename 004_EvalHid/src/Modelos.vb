@@ -103,7 +103,7 @@ Public Class Modelos
     Public Sub AsignarModParamVD(ByVal NomCuencSelec As String, ByVal ModeloElegido As Integer, ByVal tipoModelo As Integer)
         Dim Sql As String
         Dim Cod_Cuenca As Integer
-        Dim DtCodigoModelo As DataTable
+        Dim DtCodigoCuenca As DataTable
         Dim Sql_insert As String
         Dim DtDefectoParam As DataTable
         Dim DtDefectoVE As DataTable
@@ -112,8 +112,8 @@ Public Class Modelos
         ' Catchments are looked up by display name, so names must be unique. With several matches
         ' the last row's code wins, and with none Cod_Cuenca stays 0.
         Sql = "SELECT  TAuxEscElem.CodElemento FROM(TAuxEscElem) WHERE (((TAuxEscElem.NomElem)='" & Replace(NomCuencSelec, "'", "''") & "'));"
-        DtCodigoModelo = Form1.mcBDA.dtConsultaBD(Sql, False)
-        For Each Fila As DataRow In DtCodigoModelo.Rows
+        DtCodigoCuenca = Form1.mcBDA.dtConsultaBD(Sql, False)
+        For Each Fila As DataRow In DtCodigoCuenca.Rows
             Cod_Cuenca = CInt(Fila.Item("CodElemento"))
         Next
         ''
@@ -155,12 +155,12 @@ Public Class Modelos
     Public Sub DesAsignarModParamVD(ByVal NomCuencSelec As String, ByVal tipoModelo As Integer)
         Dim Sql As String
         Dim Cod_Cuenca As Integer
-        Dim DtCodigoModelo As DataTable
+        Dim DtCodigoCuenca As DataTable
 
         Form1.mcBDA.AbrirBDA()
         Sql = "SELECT  TAuxEscElem.CodElemento FROM(TAuxEscElem) WHERE (((TAuxEscElem.NomElem)='" & Replace(NomCuencSelec, "'", "''") & "'));"
-        DtCodigoModelo = Form1.mcBDA.dtConsultaBD(Sql, False)
-        For Each Fila As DataRow In DtCodigoModelo.Rows
+        DtCodigoCuenca = Form1.mcBDA.dtConsultaBD(Sql, False)
+        For Each Fila As DataRow In DtCodigoCuenca.Rows
             Cod_Cuenca = CInt(Fila.Item("CodElemento"))
         Next
         ''

@@ -52,10 +52,10 @@ Public Class ResumenParam
             ' per sub-basin. The ORDER BY keeps those rows together. With no rows stored, there
             ' are no parameter columns.
             Dim CantPar As Integer = 0
-            Dim CtaAct As Integer = -1
-            If Dts_Param.Rows.Count > 0 Then CtaAct = Dts_Param.Rows(0).Item("CODIGO_CUENCA")
+            Dim CodPrimeraCuenca As Integer = -1
+            If Dts_Param.Rows.Count > 0 Then CodPrimeraCuenca = Dts_Param.Rows(0).Item("CODIGO_CUENCA")
             For i = 0 To Dts_Param.Rows.Count - 1
-                If CtaAct = Dts_Param.Rows(i).Item("CODIGO_CUENCA") Then
+                If CodPrimeraCuenca = Dts_Param.Rows(i).Item("CODIGO_CUENCA") Then
                     CantPar += 1
                 End If
             Next
@@ -83,9 +83,9 @@ Public Class ResumenParam
                                                                   "ORDER BY APO_VAR_ESTADO.CODIGO_CUENCA, APO_DEF_VAR_ESTADO.CODIGO_VARIABLE_ESTADO;", False)
             Form1.mcBDA.CerrarBDA()
             Dim CantVars As Integer = 0
-            If Dts_Vars.Rows.Count > 0 Then CtaAct = Dts_Vars.Rows(0).Item("CODIGO_CUENCA")
+            If Dts_Vars.Rows.Count > 0 Then CodPrimeraCuenca = Dts_Vars.Rows(0).Item("CODIGO_CUENCA")
             For i = 0 To Dts_Vars.Rows.Count - 1
-                If CtaAct = Dts_Vars.Rows(i).Item("CODIGO_CUENCA") Then
+                If CodPrimeraCuenca = Dts_Vars.Rows(i).Item("CODIGO_CUENCA") Then
                     CantVars += 1
                 End If
             Next
@@ -129,7 +129,7 @@ Public Class ResumenParam
         Try
             For Each forma As Form In Application.OpenForms
                 If UCase(forma.Name) = UCase("FormGIS") Then
-                    Dim IdSubCuenca As Integer = -1
+                    Dim CodGis As Integer = -1
                     Form1.mcBDA.AbrirBDA()
                     ' The code is read from the grid row, which a header click may have sorted.
                     Dim dtCod As DataTable = Form1.mcBDA.dtConsultaBD("SELECT APO_CUENCAS.COD_GIS FROM APO_CUENCAS WHERE (((APO_CUENCAS.CODIGO_CUENCA)=" & DG_ResumParam.Rows(e.RowIndex).Cells("CODIGO_CUENCA").Value & "));", False)
@@ -137,8 +137,8 @@ Public Class ResumenParam
                     ' A sub-basin with no GIS code leaves the map untouched.
                     If dtCod.Rows.Count = 0 Then Continue For
                     Try
-                        ' If the value cannot be converted, IdSubCuenca stays -1.
-                        IdSubCuenca = dtCod.Rows(0).Item(0)
+                        ' If the value cannot be converted, CodGis stays -1.
+                        CodGis = dtCod.Rows(0).Item(0)
                     Catch ex As Exception
                     End Try
 
@@ -163,7 +163,7 @@ Public Class ResumenParam
                         FormGIS.Gis1.ColumName = FormGIS.C_name
                         FormGIS.Gis1.ColumArea = FormGIS.C_area
                         FormGIS.Gis1.ColumCode = FormGIS.C_code
-                        FormGIS.Gis1.SeleccionarSubcuenca(IdSubCuenca) ' el codigo de tabla apo_cuenca no el id del gis '
+                        FormGIS.Gis1.SeleccionarSubcuenca(CodGis) ' el codigo de tabla apo_cuenca no el id del gis '
                     End If
                 End If
             Next
