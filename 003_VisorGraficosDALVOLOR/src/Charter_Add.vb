@@ -330,12 +330,12 @@ Public Class Charter_Add
                                     ExisteOrden = True
                                     ' Leaves both loops with the match still selected and charts
                                     ' it.
-                                    GoTo 215
+                                    GoTo Graficar
                                 End If
                             Else
                                 If CB_S6.Text = NomElement Then
                                     ExisteOrden = True
-                                    GoTo 215
+                                    GoTo Graficar
                                 End If
                             End If
                         Next
@@ -373,8 +373,8 @@ Public Class Charter_Add
                     Exit Sub
                 End Try
             End If
-215:        anyadirSerie()
-216:
+Graficar:
+        anyadirSerie()
         End If
     End Sub
 

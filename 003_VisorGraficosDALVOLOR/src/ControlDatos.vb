@@ -616,7 +616,7 @@ Public Class ControlDatos
                     End Select
                 End If
                 'Colocamos las columnas en el ctable
-111:            For Col As Integer = 1 To NumDespleg
+                For Col As Integer = 1 To NumDespleg
                     Dim Columna As New DataColumn("Cod_" & Col, System.Type.GetType("System.Int32"))
                     DT_Datos_Codigos.Columns.Add(Columna)
                 Next
@@ -701,11 +701,10 @@ Public Class ControlDatos
                 End If
                 GoTo salir
 EtiqEmerg:
-214:            MsgBox("Falta información relativa a la Fecha.", MsgBoxStyle.Critical, My.Resources.Atencion)
+                MsgBox("Falta información relativa a la Fecha.", MsgBoxStyle.Critical, My.Resources.Atencion)
                 LectCorrecta = False
                 Exit Sub
 salir:
-215:
             End If
             If CodFecha = -14 Then
                 Dim Para_ANIINI As Integer = Aniini
@@ -1025,7 +1024,7 @@ salir:
                         conta += 1
                     Loop
 final1:
-21:                 If Not conta = LineasSerie.Length Then
+                    If Not conta = LineasSerie.Length Then
                         MsgBox("No coinciden las fechas con la longitud de las series.", MsgBoxStyle.Critical, My.Resources.Atencion)
                         LectCorrecta = False
                         Exit Sub
