@@ -64,8 +64,8 @@ Public Class Charter_Edicion
     ''' </summary>
     Private Sub CB_Tipo_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CB_Tipo.SelectedIndexChanged
         CB_Estilo.Items.Clear()
-        If CB_Tipo.SelectedIndex = 0 Then CB_Estilo.Items.AddRange([Enum].GetNames(GetType(Charter_Grafico.TipoPuntos)))
-        If CB_Tipo.SelectedIndex = 1 Then CB_Estilo.Items.AddRange([Enum].GetNames(GetType(Charter_Grafico.TipoLinea)))
+        If CB_Tipo.SelectedIndex = Charter_Grafico.TipoGrafico.Punto Then CB_Estilo.Items.AddRange([Enum].GetNames(GetType(Charter_Grafico.TipoPuntos)))
+        If CB_Tipo.SelectedIndex = Charter_Grafico.TipoGrafico.Linea Then CB_Estilo.Items.AddRange([Enum].GetNames(GetType(Charter_Grafico.TipoLinea)))
     End Sub
 
     Private Sub BT_Color_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Color.Click
@@ -78,8 +78,8 @@ Public Class Charter_Edicion
         If CB_Series.SelectedIndex = -1 Or CB_Tipo.SelectedIndex = -1 Or TB_Nombre.Text = "" Then Exit Sub
         Dim Indice As Integer = CB_Series.SelectedIndex
         Dim Estilo As Integer = 0
-        If CB_Tipo.SelectedIndex = 0 And CB_Estilo.SelectedIndex >= 0 Then Estilo = Puntos(CB_Estilo.SelectedIndex)
-        If CB_Tipo.SelectedIndex = 1 And CB_Estilo.SelectedIndex >= 0 Then Estilo = Lineas(CB_Estilo.SelectedIndex)
+        If CB_Tipo.SelectedIndex = Charter_Grafico.TipoGrafico.Punto And CB_Estilo.SelectedIndex >= 0 Then Estilo = Puntos(CB_Estilo.SelectedIndex)
+        If CB_Tipo.SelectedIndex = Charter_Grafico.TipoGrafico.Linea And CB_Estilo.SelectedIndex >= 0 Then Estilo = Lineas(CB_Estilo.SelectedIndex)
         GrafPrincipal.EditarSerie(TB_Nombre.Text, Tipos(CB_Tipo.SelectedIndex), Math.Max(CB_Eje.SelectedIndex, 0), BT_Color.BackColor, Estilo, Indice)
         CargaCBSeries()
         CB_Series.SelectedIndex = Indice

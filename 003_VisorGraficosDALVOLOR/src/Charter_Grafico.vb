@@ -263,25 +263,24 @@ Public Class Charter_Grafico
 
         '-----------------Definir la Serie en el Chart------------------------------------
         TipoDeSerie = LectorDatos.TipoSerie
-        ' The cases follow TipoSeries: 1 daily, 2 monthly, 3 yearly, 4 hourly, 5 text X.
         Select Case TipoDeSerie
-            Case 1
+            Case TipoSeries.SerieDiaria
                 Chart1.Series(nameSer).XValueType = ChartValueType.DateTime
                 Chart1.ChartAreas(0).AxisX.LabelStyle.Format = "dd/MM/yyyy"
 
-            Case 2
+            Case TipoSeries.SerieMensual
                 Chart1.Series(nameSer).XValueType = ChartValueType.DateTime
                 Chart1.ChartAreas(0).AxisX.LabelStyle.Format = "MMMM yyyy"
 
-            Case 3
+            Case TipoSeries.SerieAnual
                 Chart1.Series(nameSer).XValueType = ChartValueType.DateTime
                 Chart1.ChartAreas(0).AxisX.LabelStyle.Format = "yyyy"
 
-            Case 4
+            Case TipoSeries.SerieHoraria
                 Chart1.Series(nameSer).XValueType = ChartValueType.DateTime
                 Chart1.ChartAreas(0).AxisX.LabelStyle.Format = "hh:00" & vbCrLf & "dd/MM/yyyy"
 
-            Case 5
+            Case TipoSeries.SerieString
                 Chart1.Series(nameSer).XValueType = ChartValueType.Auto
 
         End Select
@@ -513,16 +512,16 @@ Public Class Charter_Grafico
                     Next
                     TipoDeSerie = LectorDatos.TipoSerie
                     Select Case TipoDeSerie
-                        Case 1
+                        Case TipoSeries.SerieDiaria
                             Chart1.ChartAreas(0).AxisX.LabelStyle.Format = "dd/MM/yyyy"
 
-                        Case 2
+                        Case TipoSeries.SerieMensual
                             Chart1.ChartAreas(0).AxisX.LabelStyle.Format = "MMMM yyyy"
 
-                        Case 3
+                        Case TipoSeries.SerieAnual
                             Chart1.ChartAreas(0).AxisX.LabelStyle.Format = "yyyy"
 
-                        Case 4
+                        Case TipoSeries.SerieHoraria
                             Chart1.ChartAreas(0).AxisX.LabelStyle.Format = "hh:00" & vbCrLf & "dd/MM/yyyy"
                     End Select
 
@@ -551,11 +550,11 @@ Public Class Charter_Grafico
                                     Case 1
                                         ValoresX(j) = Convert.ToDateTime(ValoresSeparador(1, i) & "-" & ValoresSeparador(2, i))
                                         Chart1.ChartAreas(0).AxisX.LabelStyle.Format = "MMMM yyyy"
-                                        TipoDeSerie = 2
+                                        TipoDeSerie = TipoSeries.SerieMensual
                                     Case 2
                                         ValoresX(j) = Convert.ToDateTime("1-1-" & ValoresSeparador(2, i))
                                         Chart1.ChartAreas(0).AxisX.LabelStyle.Format = "yyyy"
-                                        TipoDeSerie = 3
+                                        TipoDeSerie = TipoSeries.SerieAnual
                                 End Select
 
                             Case -2
@@ -563,7 +562,7 @@ Public Class Charter_Grafico
                                     Case 1
                                         ValoresX(j) = Convert.ToDateTime("1-1-" & ValoresSeparador(1, i))
                                         Chart1.ChartAreas(0).AxisX.LabelStyle.Format = "yyyy"
-                                        TipoDeSerie = 3
+                                        TipoDeSerie = TipoSeries.SerieAnual
                                 End Select
 
                             Case -15, -12, -11
@@ -571,7 +570,7 @@ Public Class Charter_Grafico
                                     Case 1
                                         ValoresX(j) = Convert.ToDateTime("1-1-" & ValoresSeparador(1, i))
                                         Chart1.ChartAreas(0).AxisX.LabelStyle.Format = "yyyy"
-                                        TipoDeSerie = 3
+                                        TipoDeSerie = TipoSeries.SerieAnual
                                 End Select
 
                             Case -14
@@ -627,12 +626,12 @@ Public Class Charter_Grafico
 
                     Select Case DiaOmes
                         Case 0
-                            TipoDeSerie = 5
+                            TipoDeSerie = TipoSeries.SerieString
                         Case -1
                             ' Text X values such as "Año Promedio" make the DateTime copy below
                             ' fail, and that skips the reordering.
                             ValoresX(j) = "Año Promedio"
-                            TipoDeSerie = 5
+                            TipoDeSerie = TipoSeries.SerieString
 
                         Case -2
                             Select Case aTipoG
@@ -641,10 +640,10 @@ Public Class Charter_Grafico
                                     ' every year lands on one common axis.
                                     ValoresX(j) = Convert.ToDateTime(ValoresSeparador(0, CInt(inicio)) & "-2000")
                                     Chart1.ChartAreas(0).AxisX.LabelStyle.Format = "MMMM"
-                                    TipoDeSerie = 2
+                                    TipoDeSerie = TipoSeries.SerieMensual
                                 Case 1
                                     ValoresX(j) = "Año Promedio"
-                                    TipoDeSerie = 5
+                                    TipoDeSerie = TipoSeries.SerieString
                             End Select
 
                         Case -3
@@ -652,14 +651,14 @@ Public Class Charter_Grafico
                                 Case 0
                                     ValoresX(j) = Convert.ToDateTime(ValoresSeparador(0, CInt(inicio)) & "-1-2000")
                                     Chart1.ChartAreas(0).AxisX.LabelStyle.Format = "dd"
-                                    TipoDeSerie = 2
+                                    TipoDeSerie = TipoSeries.SerieMensual
                                 Case 1
                                     ValoresX(j) = Convert.ToDateTime(ValoresSeparador(1, CInt(inicio)) & "-2000")
                                     Chart1.ChartAreas(0).AxisX.LabelStyle.Format = "MMMM"
-                                    TipoDeSerie = 2
+                                    TipoDeSerie = TipoSeries.SerieMensual
                                 Case 2
                                     ValoresX(j) = "Año Promedio"
-                                    TipoDeSerie = 5
+                                    TipoDeSerie = TipoSeries.SerieString
                             End Select
 
                         Case -4
@@ -671,18 +670,18 @@ Public Class Charter_Grafico
                                 Case 0
                                     ValoresX(j) = Convert.ToDateTime(ValoresSeparador(0, CInt(inicio)) & ":00")
                                     Chart1.ChartAreas(0).AxisX.LabelStyle.Format = "hh:mm"
-                                    TipoDeSerie = 4
+                                    TipoDeSerie = TipoSeries.SerieHoraria
                                 Case 1
                                     ValoresX(j) = Convert.ToDateTime(ValoresSeparador(1, CInt(inicio)) & "-1-2000")
                                     Chart1.ChartAreas(0).AxisX.LabelStyle.Format = "dd"
-                                    TipoDeSerie = 2
+                                    TipoDeSerie = TipoSeries.SerieMensual
                                 Case 2
                                     ValoresX(j) = Convert.ToDateTime(ValoresSeparador(2, CInt(inicio)) & "-2000")
                                     Chart1.ChartAreas(0).AxisX.LabelStyle.Format = "MMMM"
-                                    TipoDeSerie = 2
+                                    TipoDeSerie = TipoSeries.SerieMensual
                                 Case 3
                                     ValoresX(j) = "Año Promedio"
-                                    TipoDeSerie = 5
+                                    TipoDeSerie = TipoSeries.SerieString
                             End Select
 
                         Case -9
@@ -692,10 +691,10 @@ Public Class Charter_Grafico
                                 Case 0
                                     ValoresX(j) = Convert.ToDateTime(ValoresSeparador(0, CInt(inicio)) & "-2000")
                                     Chart1.ChartAreas(0).AxisX.LabelStyle.Format = "MMMM"
-                                    TipoDeSerie = 2
+                                    TipoDeSerie = TipoSeries.SerieMensual
                                 Case 1
                                     ValoresX(j) = "Año Promedio"
-                                    TipoDeSerie = 5
+                                    TipoDeSerie = TipoSeries.SerieString
                             End Select
 
                         Case -14
@@ -1274,15 +1273,15 @@ Terminar:
         TituloParentForm = "Graficos AquaTool -- " & LectorDatos.DameTituloVentana
 
         Select Case tiposSerie
-            Case 1
+            Case TipoSeries.SerieDiaria
                 Chart1.ChartAreas(0).AxisX.IntervalType = DateTimeIntervalType.Days
-            Case 2
+            Case TipoSeries.SerieMensual
                 Chart1.ChartAreas(0).AxisX.IntervalType = DateTimeIntervalType.Months
-            Case 3
+            Case TipoSeries.SerieAnual
                 Chart1.ChartAreas(0).AxisX.IntervalType = DateTimeIntervalType.Years
-            Case 4
+            Case TipoSeries.SerieHoraria
                 Chart1.ChartAreas(0).AxisX.IntervalType = DateTimeIntervalType.Hours
-            Case 5
+            Case TipoSeries.SerieString
                 Chart1.ChartAreas(0).AxisX.IntervalType = DateTimeIntervalType.Auto
         End Select
 
@@ -2079,15 +2078,14 @@ Terminar:
                 Dim cBorrar As Integer
                 If SerieSeleccionada.Length = 1 Then
                     cBorrar = MsgBox(My.Resources.BorrarSerie, MsgBoxStyle.YesNo, My.Resources.Atencion)
-                    ' 6 is the Yes result of a YesNo MsgBox.
-                    If cBorrar = 6 Then
+                    If cBorrar = MsgBoxResult.Yes Then
                         BorrarSerie(Chart1.Series.IndexOf(SerieSeleccionada(0)))
                         ReDim SerieSeleccionada(0)
                         ReDim PuntoSSeleccionada(0)
                     End If
                 Else
                     cBorrar = MsgBox(My.Resources.DeseaBorrar & SerieSeleccionada.Length & My.Resources.DeseaBorrar2, MsgBoxStyle.YesNo, My.Resources.Atencion)
-                    If cBorrar = 6 Then
+                    If cBorrar = MsgBoxResult.Yes Then
                         For i = 0 To SerieSeleccionada.Length - 1
                             ' Looks each series up by name again, since every removal shifts the
                             ' positions of the rest.
