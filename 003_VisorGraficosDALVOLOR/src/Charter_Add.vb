@@ -136,7 +136,7 @@ Public Class Charter_Add
             Next
         End If
         'Columna codigo de orden
-        Dim nColumOr As New DataColumn("CodOrden", Type.GetType("System.Int32"))
+        Dim nColumOr As New DataColumn("CodOrden", GetType(Integer))
         ' CodOrden keeps each row's position from before the sort below, which reorders rows when
         ' FromDALVOLOR is set. Series are charted by it instead of by the row index.
         DT_Contenido.Columns.Add(nColumOr)
@@ -155,7 +155,7 @@ Public Class Charter_Add
         End If
         If 0 < vtredim Then
             CB_S8.DataSource = Nothing
-            Dim nDtTem As New DataTable
+            Dim nDtTem As DataTable
             cargaDatos = True
             ' Top level: distinct pairs of name column 0 and code column vtredim.
             nDtTem = DT_Contenido.Select().CopyToDataTable.DefaultView.ToTable(True, {DT_Contenido.Columns(0).ColumnName, DT_Contenido.Columns(0 + vtredim).ColumnName})
@@ -357,7 +357,7 @@ Public Class Charter_Add
             ElseIf Iresul = 1 Or Iresul = 3 Then
                 Try
                     If CodDALVOLOR <> -1 Then
-                        CB_S7.SelectedValue = (CodDALVOLOR)
+                        CB_S7.SelectedValue = CodDALVOLOR
                         ' Assigning a value that is not in the list sets no selection, so
                         ' SelectedValue is Nothing and the element has no results.
                         If CB_S7.SelectedValue Is Nothing Then
@@ -416,10 +416,10 @@ Graficar:
         If LectorDatos.CodFecha = -11 Then
             ' These texts must equal the names shown in CB_S8 exactly. Other types get their
             ' labels back from the reader.
-            If CB_S8.Text.ToString = "Toma Demanda" Then
+            If CB_S8.Text = "Toma Demanda" Then
                 LB_S7.Text = "Nombre de la Demanda"
                 LB_S6.Text = "Nombre de la Toma"
-            ElseIf CB_S8.Text.ToString = "Parámetro Control" Then
+            ElseIf CB_S8.Text = "Parámetro Control" Then
                 LB_S7.Text = "Nombre del Acuífero"
                 LB_S6.Text = "Nombre del Parámetro"
             Else
@@ -635,7 +635,7 @@ Graficar:
                             GrafPrincipal.CambiarMensaje = "Hay algún desplegable sin datos."
                             Exit Sub
                         End If
-                        nombreDesp(nContaCb) = DirectCast(ctr, ComboBox).Text.ToString
+                        nombreDesp(nContaCb) = DirectCast(ctr, ComboBox).Text
                         nCodigoDesp(nContaCb) = DirectCast(ctr, ComboBox).SelectedValue
                         nContaCb += 1
                     End If
@@ -681,7 +681,7 @@ Graficar:
                 ' Several rows share every code: the user is told, and the first row found above
                 ' is charted.
                 If DT_Consulta.Rows.Count > 1 Then
-                    GrafPrincipal.CambiarMensaje = ("Hay " & (DT_Consulta.Rows.Count) & " series con el mismo nombre, se representará la primera que aparece.")
+                    GrafPrincipal.CambiarMensaje = "Hay " & DT_Consulta.Rows.Count & " series con el mismo nombre, se representará la primera que aparece."
                 End If
             End If
             Dim TituloSerie As String = ""
@@ -791,7 +791,7 @@ Graficar:
                 ' claveCodigo is the row's CodOrden, its position before any FromDALVOLOR sort.
                 If Not claveCodigo = -1 Then
                     GrafPrincipal.AnyadirSerie(TituloSerie, claveCodigo)
-                    GrafPrincipal.CambiarMensaje = ("")
+                    GrafPrincipal.CambiarMensaje = ""
 
                 End If
             End If
@@ -857,22 +857,22 @@ Graficar:
 
         For i1 = 1 To nRojo1
             ndG = proporcion * i1
-            vtColores(i1) = Color.FromArgb(Fix(ndR), Fix(ndG), Fix(ndB))
+            vtColores(i1) = Color.FromArgb(ndR, ndG, ndB)
         Next
         ndG = 255
         For i1 = 0 To nAmarillo1 - 1
             ndR = 255 - (proporcion - ResR1amarilla) - proporcion * i1
-            vtColores(i1 + nRojo1 + 1) = Color.FromArgb(Fix(ndR), Fix(ndG), Fix(ndB))
+            vtColores(i1 + nRojo1 + 1) = Color.FromArgb(ndR, ndG, ndB)
         Next
         ndR = 0
         For i1 = 0 To nVerde1 - 1
             ndB = proporcion * i1 + proporcion - ResA1verde
-            vtColores(i1 + nRojo1 + nAmarillo1 + 1) = Color.FromArgb(Fix(ndR), Fix(ndG), Fix(ndB))
+            vtColores(i1 + nRojo1 + nAmarillo1 + 1) = Color.FromArgb(ndR, ndG, ndB)
         Next
         ndB = 255
         For i1 = 0 To (nAzul1 - 2)
             ndG = 255 - proporcion * i1 - (proporcion - ResV1Azul)
-            vtColores(i1 + nRojo1 + nAmarillo1 + nVerde1 + 1) = Color.FromArgb(Fix(ndR), Fix(ndG), Fix(ndB))
+            vtColores(i1 + nRojo1 + nAmarillo1 + nVerde1 + 1) = Color.FromArgb(ndR, ndG, ndB)
         Next
         ' The last colour is always pure blue, whatever the ramps filled before it.
         vtColores(numSri) = Color.FromArgb(0, 0, 255)
@@ -910,10 +910,10 @@ Graficar:
         CB_S1.SelectedIndex = -1
         CB_S1.Items.Clear()
         If LectorDatos.CodFecha = -11 Then
-            If CB_S8.Text.ToString = "Toma Demanda" Then
+            If CB_S8.Text = "Toma Demanda" Then
                 LB_S7.Text = "Nombre de la Demanda"
                 LB_S6.Text = "Nombre de la Toma"
-            ElseIf CB_S8.Text.ToString = "Parametro Control" Then
+            ElseIf CB_S8.Text = "Parametro Control" Then
                 LB_S7.Text = "Nombre del Acuífero"
                 LB_S6.Text = "Nombre del Parámetro"
             Else
@@ -954,7 +954,7 @@ Graficar:
                         Next
                         If numVecesRepe = True Then
                             If LectorDatos.CodFecha <> -14 Then
-                                GrafPrincipal.CambiarMensaje = ("Hay almenos una combinación de resultados con el mismo nombre. Se representará la primera serie con dicha combinación.")
+                                GrafPrincipal.CambiarMensaje = "Hay almenos una combinación de resultados con el mismo nombre. Se representará la primera serie con dicha combinación."
                                 Exit Sub
                             End If
                         End If

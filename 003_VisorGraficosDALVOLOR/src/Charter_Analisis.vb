@@ -23,18 +23,17 @@ Public Class Charter_Analisis
     ''' LectorDatos must be assigned before this is called.
     ''' </summary>
     Public Sub Charter_Analisis_Load()
-        Dim I As Integer
+        Dim NumTitulos As Integer
         CB_Fexas.Items.Clear()
 
-        I = 0
-        I = LectorDatos.DameTitulosAcumula.Length
-        For n As Integer = 0 To I - 1
+        NumTitulos = LectorDatos.DameTitulosAcumula.Length
+        For n As Integer = 0 To NumTitulos - 1
             CB_Fexas.Items.Add(LectorDatos.DameTitulosAcumula(n))
         Next
         ' Setting these indexes raises SelectedIndexChanged, so FromSIMGES and FromGESCAL must
         ' already be set. A file of code 0 has no period to group by, so the module is disabled.
-        If I > 0 Then CB_Fexas.SelectedIndex = 0
-        Enabled = I > 0
+        If NumTitulos > 0 Then CB_Fexas.SelectedIndex = 0
+        Enabled = NumTitulos > 0
         CB_Agrupac.SelectedIndex = 0
 
         If FromSIMGES Then GB_SIMGES.Visible = True

@@ -290,7 +290,7 @@ Public Class Charter_Grafico
         Dim Serie As String() = LectorDatos.DameSerie(Result)
 
         For i = 0 To Leyenda.Length - 1
-            Chart1.Series(nameSer).Points.AddXY(Leyenda(i), New [Object]() {Serie(i)})
+            Chart1.Series(nameSer).Points.AddXY(Leyenda(i), New Object() {Serie(i)})
         Next
 
         '*****************************************************************************
@@ -384,7 +384,7 @@ Public Class Charter_Grafico
         ' are the ones actually shown.
         Chart1.ApplyPaletteColors()
 
-        Dim Colores(Chart1.Series.Count - 1) As Object
+        Dim Colores(Chart1.Series.Count - 1) As Color
         For i = 0 To Chart1.Series.Count - 1
             Colores(i) = Chart1.Series(i).Color
         Next
@@ -398,7 +398,7 @@ Public Class Charter_Grafico
             If i = indice Then
                 contador += 1
             End If
-            Chart1.Series(i).Color = CType(Colores(contador), Color)
+            Chart1.Series(i).Color = Colores(contador)
             contador += 1
         Next
 
@@ -838,15 +838,15 @@ Terminar:
             Chart1.Series(k).Points.Clear()
             If DiaOmes = 0 Then
                 For j = 0 To ValoresY.Length - 1
-                    Chart1.Series(k).Points.AddXY("Valor Promedio", New [Object]() {ValoresY(j)})
+                    Chart1.Series(k).Points.AddXY("Valor Promedio", New Object() {ValoresY(j)})
                 Next
             ElseIf DiaOmes > 0 Then
                 For j = 0 To ValoresY.Length - 1
-                    Chart1.Series(k).Points.AddXY(ValoresX2(j), New [Object]() {ValoresY(j)})
+                    Chart1.Series(k).Points.AddXY(ValoresX2(j), New Object() {ValoresY(j)})
                 Next
             Else
                 For j = 0 To ValoresY.Length - 1
-                    Chart1.Series(k).Points.AddXY(ValoresX(j), New [Object]() {ValoresY(j)})
+                    Chart1.Series(k).Points.AddXY(ValoresX(j), New Object() {ValoresY(j)})
                 Next
             End If
 
@@ -1043,7 +1043,7 @@ Terminar:
                 Dim Leyenda As Object = LectorDatos.DameLeyendaX(Convert.ToInt32(linea))
                 Dim Serie As String() = LectorDatos.DameSerie(Convert.ToInt32(linea))
                 For j = 0 To Leyenda.Length - 1
-                    Chart1.Series.Item(i).Points.AddXY(Leyenda(j), New [Object]() {Serie(j)})
+                    Chart1.Series.Item(i).Points.AddXY(Leyenda(j), New Object() {Serie(j)})
                 Next
 
                 Chart1.Series.Item(i).BorderWidth = 2
@@ -1254,13 +1254,6 @@ Terminar:
 
         End Try
 
-
-        Try
-
-        Catch ex As Exception
-
-        End Try
-
         CambiarMensaje = ""
     End Sub
 
@@ -1459,11 +1452,6 @@ Terminar:
         ' Resets the state of ZoomIn and of the wheel so both start again from the full view.
         inicio = True
         contaZoom = 0
-        Try
-
-        Catch ex As Exception
-
-        End Try
 
     End Sub
 
@@ -1483,23 +1471,23 @@ Terminar:
     ''' of 0.05, and the window is [v·(0.05+c), v·(1.95−c)], centred on v with width v·(1.9−2c).
     ''' Example: v 100 with c 0.05 gives 10 to 190; with c 0.8 it gives 85 to 115.
     ''' </summary>
-    Private Sub Chart1_MouseWhell(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Chart1.MouseWheel
+    Private Sub Chart1_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Chart1.MouseWheel
         If Zoomable = False Then
             Exit Sub
         End If
 
-        Dim Wheel As Object = Math.Sign(e.Delta) '(1 para arriba, -1 para abajo)
+        Dim Sentido As Integer = Math.Sign(e.Delta) '(1 para arriba, -1 para abajo)
         ' Stored as Integer, so the values are rounded to whole numbers.
         Dim CoordY As Integer = Chart1.ChartAreas(0).AxisY.PixelPositionToValue(e.Y)
         Dim CoordX As Integer = Chart1.ChartAreas(0).AxisX.PixelPositionToValue(e.X)
-        If Wheel > 0 Then
+        If Sentido > 0 Then
             contaZoom += 0.05
             ' Past the maximum of 0.8 the wheel does nothing further.
             If contaZoom > 0.8 Then
                 contaZoom = 0.8
                 Exit Sub
             End If
-        ElseIf Wheel < 0 Then
+        ElseIf Sentido < 0 Then
             contaZoom -= 0.05
             ' Wheeling back to zero or below restores the full view.
             If contaZoom <= 0 Then
@@ -1525,7 +1513,7 @@ Terminar:
     ''' despite its TipoGrafico type. Other values leave the series unchanged.
     ''' </summary>
     Public Sub CambiaTipoGrafico(ByVal serie As String, ByVal tipo As TipoGrafico)
-        Select Case CType(tipo, TipoGrafico)
+        Select Case tipo
             Case SeriesChartType.Point
                 Chart1.Series(serie).ChartType = SeriesChartType.Point
             Case SeriesChartType.Line
@@ -1546,7 +1534,7 @@ Terminar:
     ''' values leave the series unchanged.
     ''' </summary>
     Public Sub CambiaTipoLinea(ByVal serie As String, ByVal tipo As TipoLinea)
-        Select Case CType(tipo, TipoLinea)
+        Select Case tipo
             Case ChartDashStyle.Solid
                 Chart1.Series(serie).BorderDashStyle = ChartDashStyle.Solid
             Case ChartDashStyle.Dash
@@ -1565,7 +1553,7 @@ Terminar:
     ''' values leave the series unchanged.
     ''' </summary>
     Public Sub CambiaTipoPunto(ByVal serie As String, ByVal tipo As TipoPuntos)
-        Select Case CType(tipo, TipoPuntos)
+        Select Case tipo
             Case MarkerStyle.Circle
                 Chart1.Series(serie).MarkerStyle = MarkerStyle.Circle
             Case MarkerStyle.Cross
@@ -2006,15 +1994,15 @@ Terminar:
                 ' An empty slot 0 means nothing is selected yet, so this series takes it. MouseUp
                 ' then saves its marker and highlights it.
                 If SerieSeleccionada(0) = "" Then
-                    SerieSeleccionada(0) = result.Series.Name.ToString
+                    SerieSeleccionada(0) = result.Series.Name
                 Else
                     ' Clicking a series that is already selected restores its saved marker and
                     ' colour and removes it from both arrays, which stay the same length.
-                    If CompruebaSeleccion(result.Series.Name.ToString) > -1 Then
-                        Chart1.Series(result.Series.Name.ToString).MarkerBorderColor = Chart1.Series(result.Series.Name.ToString).Color
-                        Chart1.Series(result.Series.Name.ToString).MarkerStyle = PuntoSSeleccionada(CompruebaSeleccion(result.Series.Name.ToString))
+                    If CompruebaSeleccion(result.Series.Name) > -1 Then
+                        Chart1.Series(result.Series.Name).MarkerBorderColor = Chart1.Series(result.Series.Name).Color
+                        Chart1.Series(result.Series.Name).MarkerStyle = PuntoSSeleccionada(CompruebaSeleccion(result.Series.Name))
 
-                        For i = CompruebaSeleccion(result.Series.Name.ToString) To SerieSeleccionada.Length - 2
+                        For i = CompruebaSeleccion(result.Series.Name) To SerieSeleccionada.Length - 2
                             SerieSeleccionada(i) = SerieSeleccionada(i + 1)
                             PuntoSSeleccionada(i) = PuntoSSeleccionada(i + 1)
 
@@ -2032,7 +2020,7 @@ Terminar:
                         ReDim Preserve SerieSeleccionada(SerieSeleccionada.Length)
                         ReDim Preserve PuntoSSeleccionada(PuntoSSeleccionada.Length)
 
-                        SerieSeleccionada(SerieSeleccionada.Length - 1) = result.Series.Name.ToString
+                        SerieSeleccionada(SerieSeleccionada.Length - 1) = result.Series.Name
                     End If
                 End If
             Else
@@ -2106,8 +2094,7 @@ Terminar:
                 Dim i As Integer = e.HitTestResult.PointIndex
                 Dim dp As DataVisualization.Charting.DataPoint = e.HitTestResult.Series.Points(i)
 
-                Dim DiaOmes As Integer = 0
-                DiaOmes = LectorDatos.CodFecha
+                Dim DiaOmes As Integer = LectorDatos.CodFecha
                 ' A negative CodFecha means X holds OLE date numbers and is shown as a date. For
                 ' -14, an X of fewer than four characters is shown as the raw number. Other codes
                 ' use the point's axis label.
@@ -2116,15 +2103,15 @@ Terminar:
 
                         If DiaOmes = -14 Then
                             If dp.XValue.ToString().Length < 4 Then
-                                e.Text = e.HitTestResult.Series.Name.ToString() & ": " & dp.XValue & " - " & dp.YValues(0).ToString()
+                                e.Text = e.HitTestResult.Series.Name & ": " & dp.XValue & " - " & dp.YValues(0).ToString()
                             Else
-                                e.Text = e.HitTestResult.Series.Name.ToString() & ": " & DateTime.FromOADate(dp.XValue) & " - " & dp.YValues(0).ToString()
+                                e.Text = e.HitTestResult.Series.Name & ": " & DateTime.FromOADate(dp.XValue) & " - " & dp.YValues(0).ToString()
                             End If
                         Else
-                            e.Text = e.HitTestResult.Series.Name.ToString() & ": " & DateTime.FromOADate(dp.XValue) & " - " & dp.YValues(0).ToString()
+                            e.Text = e.HitTestResult.Series.Name & ": " & DateTime.FromOADate(dp.XValue) & " - " & dp.YValues(0).ToString()
                         End If
                     Case Else
-                        e.Text = e.HitTestResult.Series.Name.ToString() & ": " & dp.AxisLabel & " - " & dp.YValues(0).ToString()
+                        e.Text = e.HitTestResult.Series.Name & ": " & dp.AxisLabel & " - " & dp.YValues(0).ToString()
                 End Select
 
 
@@ -2143,9 +2130,9 @@ Terminar:
         End Try
 
         ' result comes from the last hit test in MouseDown or MouseMove.
-        BorrarSerie(Chart1.Series.IndexOf(result.Series.Name.ToString))
+        BorrarSerie(Chart1.Series.IndexOf(result.Series.Name))
         ' A hidden series also has a custom legend entry, which goes with it.
-        Dim buscoculto As Integer = buscanomoculto(result.Series.Name.ToString)
+        Dim buscoculto As Integer = buscanomoculto(result.Series.Name)
 
         If buscoculto > -1 Then
             Chart1.Legends(0).CustomItems.RemoveAt(buscoculto)
@@ -2162,21 +2149,21 @@ Terminar:
     ''' so it can still be right-clicked in the legend. Showing removes that item by name.
     ''' </summary>
     Private Sub OcultarMostrarToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OcultarMostrarToolStripMenuItem.Click
-        If Chart1.Series(result.Series.Name.ToString).Enabled = True Then
-            Chart1.Series(result.Series.Name.ToString).Enabled = False
+        If Chart1.Series(result.Series.Name).Enabled = True Then
+            Chart1.Series(result.Series.Name).Enabled = False
             Dim objleyenda2 As New LegendItem
-            objleyenda2.Name = result.Series.Name.ToString
+            objleyenda2.Name = result.Series.Name
             objleyenda2.ImageStyle = LegendImageStyle.Rectangle
             objleyenda2.ShadowOffset = 1
             objleyenda2.Color = System.Drawing.Color.Transparent
             objleyenda2.MarkerStyle = MarkerStyle.None
             Chart1.Legends(0).CustomItems.Add(objleyenda2)
             oculto = Chart1.Legends(0).CustomItems.Count - 1
-            Chart1.Legends(0).CustomItems.Item(oculto).SeriesName = result.Series.Name.ToString
+            Chart1.Legends(0).CustomItems.Item(oculto).SeriesName = result.Series.Name
         Else
-            Dim buscoculto As Integer = buscanomoculto(result.Series.Name.ToString)
+            Dim buscoculto As Integer = buscanomoculto(result.Series.Name)
             Chart1.Legends(0).CustomItems.RemoveAt(buscoculto)
-            Chart1.Series(result.Series.Name.ToString).Enabled = True
+            Chart1.Series(result.Series.Name).Enabled = True
         End If
     End Sub
 
@@ -2185,7 +2172,7 @@ Terminar:
             Dim Cpage As TabPage = ModuleEdicion.Parent
             Dim Ctab As TabControl = Cpage.Parent
             Ctab.SelectedTab = Cpage
-            ModuleEdicion.CB_Series.SelectedIndex = Chart1.Series.IndexOf(result.Series.Name.ToString)
+            ModuleEdicion.CB_Series.SelectedIndex = Chart1.Series.IndexOf(result.Series.Name)
 
         Catch ex As Exception
             MsgBox(My.Resources.MostrarEdicionDesdeVer)
@@ -2198,11 +2185,11 @@ Terminar:
         Dim copiardata As String = ""
 
 
-        copiardata = copiardata & "Fechas" & vbTab & result.Series.Name.ToString
+        copiardata = copiardata & "Fechas" & vbTab & result.Series.Name
         copiardata = copiardata & vbCrLf
 
-        For i = 0 To datos.Tables(Chart1.Series.IndexOf(result.Series.Name.ToString)).Rows.Count - 1
-            copiardata = copiardata & datos.Tables(Chart1.Series.IndexOf(result.Series.Name.ToString)).Rows(i).Item(0).ToString() & vbTab & datos.Tables(Chart1.Series.IndexOf(result.Series.Name.ToString)).Rows(i).Item(1).ToString()
+        For i = 0 To datos.Tables(Chart1.Series.IndexOf(result.Series.Name)).Rows.Count - 1
+            copiardata = copiardata & datos.Tables(Chart1.Series.IndexOf(result.Series.Name)).Rows(i).Item(0).ToString() & vbTab & datos.Tables(Chart1.Series.IndexOf(result.Series.Name)).Rows(i).Item(1).ToString()
             copiardata = copiardata & vbCrLf
         Next
 

@@ -4,16 +4,16 @@ Friend Class FuncionesEspeciales
     Public Function PegarTablaDePortapapeles(ByRef xTabla As DataGridView, ByRef dtOrig As DataTable)
         Try
             With xTabla
-                Dim icolang, iFila As Integer
+                Dim primeraColumna, iFila As Integer
 
 
                 iFila = 0
                 ' Pasted values start at column 1, so column 0 is never overwritten.
-                icolang = 1
+                primeraColumna = 1
 
                 If My.Computer.Clipboard.ContainsText Then
                     Dim strClip, strArray() As String, aSelArray() As String
-                    Dim nextline As String, aRowVals As String, avalue As String
+                    Dim nextline As String, avalue As String
                     Dim i As Integer, iRowCount As Integer, iColCurrent As Integer
 
                     strClip = My.Computer.Clipboard.GetText
@@ -35,17 +35,15 @@ Friend Class FuncionesEspeciales
                     For Each nextline In strArray
                         ' Blank lines are skipped without advancing the grid row.
                         If nextline <> "" Then
-                            iColCurrent = icolang
+                            iColCurrent = primeraColumna
                             Dim row As DataGridViewRow = .Rows(iFila)
-                            aRowVals = nextline
-                            aSelArray = Split(aRowVals, vbTab)
+                            aSelArray = Split(nextline, vbTab)
                             For Each avalue In aSelArray
                                 row.Cells(iColCurrent).Value = avalue
                                 iColCurrent = iColCurrent + 1
                                 ' Values beyond the last column are dropped.
                                 If iColCurrent >= row.Cells.Count Then Exit For
                             Next
-                            row = Nothing
                             iFila = iFila + 1
                             If iFila >= .Rows.Count Then Exit For
                         End If

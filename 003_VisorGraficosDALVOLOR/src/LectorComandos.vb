@@ -1,5 +1,5 @@
 Friend Class LectorComandos
-    Private mXMLDoc = New System.Xml.XmlDocument With {.XmlResolver = Nothing}
+    Private mXMLDoc As New System.Xml.XmlDocument With {.XmlResolver = Nothing}
 
     Public Function Lee(ByVal lsComando As String) As Boolean
         Lee = False
