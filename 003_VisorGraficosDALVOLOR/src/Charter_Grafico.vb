@@ -4,7 +4,7 @@ Imports System.Windows.Forms.DataVisualization.Charting
 
 Public Class Charter_Grafico
 
-    Private myform1 As Form1
+    Private VentanaPrincipal As Form1
 
     ''' <summary>
     ''' Matches the LectorDatos.TipoSerie codes tested in AnyadirSerie and AjustarDisenyo.
@@ -49,13 +49,13 @@ Public Class Charter_Grafico
     ''' True while the view is unzoomed. ZoomIn sets it to False; ZoomOut and ZoomToExtend set it
     ''' back.
     ''' </summary>
-    Private inicio As Boolean = True
-    Private secondChart As Integer = 0
+    Private SinZoom As Boolean = True
+    Private NumCopias As Integer = 0
 
-    Private XML1 As GestorDeDatos.LectorXML
+    Private LectorPlantilla As GestorDeDatos.LectorXML
     Public Arch1 As String
     Public Arch2 As String
-    Private NameSerie As Integer = 1
+    Private ContadorRepetidas As Integer = 1
     Private TipoDeSerie As Integer
     Private mSinPuntos As Boolean = False
     ''' <summary>
@@ -70,14 +70,14 @@ Public Class Charter_Grafico
     Public Serie_Resultado() As Integer
 
     ''' <summary>
-    ''' Names of the selected series; a single "" entry means none. PuntoSSeleccionada holds each
+    ''' Names of the selected series; a single "" entry means none. MarcadorSeleccionada holds each
     ''' one's marker before highlighting, at the same index.
     ''' </summary>
     Private SerieSeleccionada() As String
-    Private desseleccionad As Boolean = False
+    Private Deseleccionado As Boolean = False
 
-    Private result As HitTestResult
-    Private oculto As Integer
+    Private UltimoHitTest As HitTestResult
+    Private IndiceOculto As Integer
 
     Private msLeyendaX() As String
     Private mdValoresY(,) As Double
@@ -169,7 +169,7 @@ Public Class Charter_Grafico
     End Property
 
     Private SplitCollapsed As Boolean = True
-    Private SplitWith As Integer = 260
+    Private AnchoPanel As Integer = 260
     Private Zoomable As Boolean = True
 
     Public WriteOnly Property SplitCollap() As Boolean
@@ -178,9 +178,9 @@ Public Class Charter_Grafico
         End Set
     End Property
 
-    Public WriteOnly Property SplitWittth() As Integer
+    Public WriteOnly Property SplitWidth() As Integer
         Set(ByVal value As Integer)
-            SplitWith = value
+            AnchoPanel = value
         End Set
     End Property
 
@@ -207,7 +207,7 @@ Public Class Charter_Grafico
 
     Public WriteOnly Property MiFormulario() As Form1
         Set(ByVal value As Form1)
-            myform1 = value
+            VentanaPrincipal = value
         End Set
     End Property
 
@@ -237,8 +237,8 @@ Public Class Charter_Grafico
             Chart1.Series.Add(nameSer)
         Catch ex As Exception
             Try
-                nameSer = nameSer & "(" & NameSerie & ")"
-                NameSerie += 1
+                nameSer = nameSer & "(" & ContadorRepetidas & ")"
+                ContadorRepetidas += 1
                 Chart1.Series.Add(nameSer)
             Catch ex1 As Exception
 
@@ -352,7 +352,7 @@ Public Class Charter_Grafico
     ''' marker style, Y axis and colour. TipoGraf and TipoLinPunt take SeriesChartType,
     ''' ChartDashStyle and MarkerStyle numbers, not the enums of this class.
     ''' </summary>
-    Public Sub EditarSerie(ByVal nomSerie As String, ByVal TipoGraf As Integer, ByVal Eje As Integer, ByVal collor As Color, _
+    Public Sub EditarSerie(ByVal nomSerie As String, ByVal TipoGraf As Integer, ByVal Eje As Integer, ByVal colorSerie As Color, _
                            Optional ByVal TipoLinPunt As Integer = 0, Optional ByVal NumSerMod As Integer = -1)
 
         If NumSerMod = -1 Then
@@ -375,7 +375,7 @@ Public Class Charter_Grafico
         Chart1.Series(nomSerie).YAxisType = Eje
         ' Recalculated after YAxisType changes so a series moved to the other Y axis is scaled.
         Chart1.ChartAreas(0).RecalculateAxesScale()
-        Chart1.Series(nomSerie).Color = collor
+        Chart1.Series(nomSerie).Color = colorSerie
     End Sub
 
     Public Sub BorrarSerie(ByVal indice As Integer)
@@ -437,15 +437,15 @@ Public Class Charter_Grafico
     End Sub
 
     ''' <summary>
-    ''' Refreshes the editing module's series list and selects namese. With CodFecha -14 no series
-    ''' is selected and the fields are blanked. Errors are swallowed, so this also runs before
-    ''' ModuleEdicion is assigned.
+    ''' Refreshes the editing module's series list and selects nombreSerie. With CodFecha -14 no
+    ''' series is selected and the fields are blanked. Errors are swallowed, so this also runs
+    ''' before ModuleEdicion is assigned.
     ''' </summary>
-    Public Sub CargarSeriesEdicion(ByVal namese As String)
+    Public Sub CargarSeriesEdicion(ByVal nombreSerie As String)
         Try
             ModuleEdicion.CargaCBSeries()
             If LectorDatos.CodFecha <> -14 Then
-                ModuleEdicion.CB_Series.SelectedIndex = Chart1.Series.IndexOf(namese)
+                ModuleEdicion.CB_Series.SelectedIndex = Chart1.Series.IndexOf(nombreSerie)
             Else
                 ModuleEdicion.CB_Series.SelectedIndex = -1
                 ModuleEdicion.PuestaEnBlanco()
@@ -459,28 +459,28 @@ Public Class Charter_Grafico
 
     ''' <summary>
     ''' Rebuilds the points of every series from LectorDatos. It sums them (Agrupacion 0) or
-    ''' averages them (Agrupacion 1) over the period picked by aTipoG, which is the row of the
+    ''' averages them (Agrupacion 1) over the period picked by Periodo, which is the row of the
     ''' DameLeySeparX table used as the grouping key. Any other Agrupacion keeps the title only.
     ''' </summary>
-    Public Sub CrearNuevoGraf(ByVal aTipoG As Integer, ByVal Agrupacion As Integer, Optional ByVal mesIni As Integer = 0)
+    Public Sub CrearNuevoGraf(ByVal Periodo As Integer, ByVal Agrupacion As Integer, Optional ByVal mesIni As Integer = 0)
 
-        Dim LeyendaAcum As String = ""
+        Dim TituloVentana As String = ""
         ' A file of code 0 has no period titles; the table of values still rebuilds its series.
         If Agrupacion = 0 Then
-            LeyendaAcum = TituloParentForm & "- Series acumuladas por " & LectorDatos.DameTitulosAcumula.ElementAtOrDefault(aTipoG)
+            TituloVentana = TituloParentForm & "- Series acumuladas por " & LectorDatos.DameTitulosAcumula.ElementAtOrDefault(Periodo)
         ElseIf Agrupacion = 1 Then
-            LeyendaAcum = TituloParentForm & "- " & LectorDatos.DameTitulosAcumula.ElementAtOrDefault(aTipoG) & " promedio"
+            TituloVentana = TituloParentForm & "- " & LectorDatos.DameTitulosAcumula.ElementAtOrDefault(Periodo) & " promedio"
         Else
-            LeyendaAcum = TituloParentForm
+            TituloVentana = TituloParentForm
         End If
 
         ' Stored before the loop so that a later AnyadirSerie or BT_Table redoes the same
         ' grouping. CodFecha -14 resets both to 0 and returns with the points untouched.
         TipoAcum = Agrupacion
-        PeriodAcum = aTipoG
+        PeriodAcum = Periodo
         MesHidrol = mesIni
 
-        Me.ParentForm.Text = LeyendaAcum
+        Me.ParentForm.Text = TituloVentana
 
         ' Serie_Resultado runs parallel to Chart1.Series, so k is both the position of the result
         ' index and the series being rebuilt.
@@ -490,25 +490,25 @@ Public Class Charter_Grafico
 
             Dim Serie As String() = LectorDatos.DameSerie(Result)
 
-            Dim DiaOmes As Integer = LectorDatos.CodFecha
+            Dim CodFecha As Integer = LectorDatos.CodFecha
             '---------------------------------------------------------------------------------------------
             '-----------------------Serie Acumulada------------------------
             '------------------------------------------------------
 
             Dim ValoresY() As Double, ValoresX As Object
-            Dim ValoresX2() As String
+            Dim EtiquetasX() As String
 
             If Agrupacion = 0 Then
                 ' Period 0 with summing copies the series unchanged and only restores the axis
                 ' format for the original series type.
-                If aTipoG = 0 Then
+                If Periodo = 0 Then
                     For kk = 0 To Serie.Length - 1
                         ReDim Preserve ValoresY(kk)
                         ValoresY(kk) = CDbl(Serie(kk))
                         ReDim Preserve ValoresX(kk)
                         ValoresX(kk) = LectorDatos.DameLeyendaX(Result)(kk)
-                        ReDim Preserve ValoresX2(kk)
-                        ValoresX2(kk) = LectorDatos.DameLeyendaX(Result)(kk)
+                        ReDim Preserve EtiquetasX(kk)
+                        EtiquetasX(kk) = LectorDatos.DameLeyendaX(Result)(kk)
                     Next
                     TipoDeSerie = LectorDatos.TipoSerie
                     Select Case TipoDeSerie
@@ -530,23 +530,23 @@ Public Class Charter_Grafico
                     ' bucket. Example: keys 1,1,2,2,2 with values 3,4,5,5,5 give buckets 7 and 15.
                     ' A bucket closes at the first differing key, so a key that returns later
                     ' starts a new bucket.
-                    Dim i As Double = 0
+                    Dim i As Integer = 0
                     Dim j As Integer = 0
                     Dim fin As Boolean = False
-                    Dim ValorNew As String = ValoresSeparador(aTipoG, i)
+                    Dim ValorNew As String = ValoresSeparador(Periodo, i)
                     While i < Serie.Length - 1 Or fin
                         fin = False
                         ReDim Preserve ValoresY(j)
                         ReDim Preserve ValoresX(j)
-                        ReDim Preserve ValoresX2(j)
+                        ReDim Preserve EtiquetasX(j)
                         ValoresY(j) = CDbl(Serie(i))
                         ' For date codes the bucket's X is rebuilt as a date from its first
                         ' sample: month buckets get the 1st of the month, year buckets get 1
                         ' January. Convert.ToDateTime parses these strings with the current
                         ' culture.
-                        Select Case DiaOmes
+                        Select Case CodFecha
                             Case -3
-                                Select Case aTipoG
+                                Select Case Periodo
                                     Case 1
                                         ValoresX(j) = Convert.ToDateTime(ValoresSeparador(1, i) & "-" & ValoresSeparador(2, i))
                                         Chart1.ChartAreas(0).AxisX.LabelStyle.Format = "MMMM yyyy"
@@ -558,7 +558,7 @@ Public Class Charter_Grafico
                                 End Select
 
                             Case -2
-                                Select Case aTipoG
+                                Select Case Periodo
                                     Case 1
                                         ValoresX(j) = Convert.ToDateTime("1-1-" & ValoresSeparador(1, i))
                                         Chart1.ChartAreas(0).AxisX.LabelStyle.Format = "yyyy"
@@ -566,7 +566,7 @@ Public Class Charter_Grafico
                                 End Select
 
                             Case -15, -12, -11
-                                Select Case aTipoG
+                                Select Case Periodo
                                     Case 1
                                         ValoresX(j) = Convert.ToDateTime("1-1-" & ValoresSeparador(1, i))
                                         Chart1.ChartAreas(0).AxisX.LabelStyle.Format = "yyyy"
@@ -578,20 +578,20 @@ Public Class Charter_Grafico
                                 PeriodAcum = 0
                                 Exit Sub
 
-                            ' Positive codes keep a text label in ValoresX2 instead of a date. The
-                            ' drawing step below uses ValoresX2 when CodFecha is above zero.
+                            ' Positive codes keep a text label in EtiquetasX instead of a date. The
+                            ' drawing step below uses EtiquetasX when CodFecha is above zero.
                             Case Else
-                                ValoresX2(j) = ValoresSeparador(aTipoG, i)
+                                EtiquetasX(j) = ValoresSeparador(Periodo, i)
                         End Select
 
                         ' Advances i until the key changes; ValorNew then holds the key of the
                         ' next bucket.
                         While fin = False And i <= Serie.Length - 2
                             i += 1
-                            If ValoresSeparador(aTipoG, i) = ValorNew Then
+                            If ValoresSeparador(Periodo, i) = ValorNew Then
                                 ValoresY(j) += CDbl(Serie(i))
                             Else
-                                ValorNew = ValoresSeparador(aTipoG, i)
+                                ValorNew = ValoresSeparador(Periodo, i)
                                 j += 1
                                 fin = True
                             End If
@@ -608,23 +608,22 @@ Public Class Charter_Grafico
                 ' gives 60 / 3 = 20. With daily data this yields the mean period total, not the
                 ' mean daily value.
                 Dim j As Integer = 0
-                Dim reg As Boolean = False
+                Dim Terminado As Boolean = False
                 Dim trozo As Boolean = True
-                ' i and inicio are Strings holding indices, and CInt converts them wherever they
-                ' index arrays. inicio is set to the first position of the next different key met
-                ' in the pass.
-                Dim i As String = 0
-                Dim inicio As String = 0
+                ' InicioSiguiente is set to the first position of the next different key met in
+                ' the pass.
+                Dim InicioActual As Integer = 0
+                Dim InicioSiguiente As Integer = 0
                 Dim muestreoVeces As Double = 0
-                Dim ValorNew As String = ValoresSeparador(aTipoG, 0)
+                Dim ValorNew As String = ValoresSeparador(Periodo, 0)
                 Dim ValorIni As String = ValorNew
-                While reg = False
+                While Terminado = False
                     ReDim Preserve ValoresY(j)
                     ReDim Preserve ValoresX(j)
-                    ReDim Preserve ValoresX2(j)
+                    ReDim Preserve EtiquetasX(j)
                     trozo = True
 
-                    Select Case DiaOmes
+                    Select Case CodFecha
                         Case 0
                             TipoDeSerie = TipoSeries.SerieString
                         Case -1
@@ -634,11 +633,11 @@ Public Class Charter_Grafico
                             TipoDeSerie = TipoSeries.SerieString
 
                         Case -2
-                            Select Case aTipoG
+                            Select Case Periodo
                                 Case 0
                                     ' Averaged buckets are placed in the fixed year 2000 so that
                                     ' every year lands on one common axis.
-                                    ValoresX(j) = Convert.ToDateTime(ValoresSeparador(0, CInt(inicio)) & "-2000")
+                                    ValoresX(j) = Convert.ToDateTime(ValoresSeparador(0, InicioSiguiente) & "-2000")
                                     Chart1.ChartAreas(0).AxisX.LabelStyle.Format = "MMMM"
                                     TipoDeSerie = TipoSeries.SerieMensual
                                 Case 1
@@ -647,13 +646,13 @@ Public Class Charter_Grafico
                             End Select
 
                         Case -3
-                            Select Case aTipoG
+                            Select Case Periodo
                                 Case 0
-                                    ValoresX(j) = Convert.ToDateTime(ValoresSeparador(0, CInt(inicio)) & "-1-2000")
+                                    ValoresX(j) = Convert.ToDateTime(ValoresSeparador(0, InicioSiguiente) & "-1-2000")
                                     Chart1.ChartAreas(0).AxisX.LabelStyle.Format = "dd"
                                     TipoDeSerie = TipoSeries.SerieMensual
                                 Case 1
-                                    ValoresX(j) = Convert.ToDateTime(ValoresSeparador(1, CInt(inicio)) & "-2000")
+                                    ValoresX(j) = Convert.ToDateTime(ValoresSeparador(1, InicioSiguiente) & "-2000")
                                     Chart1.ChartAreas(0).AxisX.LabelStyle.Format = "MMMM"
                                     TipoDeSerie = TipoSeries.SerieMensual
                                 Case 2
@@ -666,17 +665,17 @@ Public Class Charter_Grafico
                         Case -5
 
                         Case -8
-                            Select Case aTipoG
+                            Select Case Periodo
                                 Case 0
-                                    ValoresX(j) = Convert.ToDateTime(ValoresSeparador(0, CInt(inicio)) & ":00")
+                                    ValoresX(j) = Convert.ToDateTime(ValoresSeparador(0, InicioSiguiente) & ":00")
                                     Chart1.ChartAreas(0).AxisX.LabelStyle.Format = "hh:mm"
                                     TipoDeSerie = TipoSeries.SerieHoraria
                                 Case 1
-                                    ValoresX(j) = Convert.ToDateTime(ValoresSeparador(1, CInt(inicio)) & "-1-2000")
+                                    ValoresX(j) = Convert.ToDateTime(ValoresSeparador(1, InicioSiguiente) & "-1-2000")
                                     Chart1.ChartAreas(0).AxisX.LabelStyle.Format = "dd"
                                     TipoDeSerie = TipoSeries.SerieMensual
                                 Case 2
-                                    ValoresX(j) = Convert.ToDateTime(ValoresSeparador(2, CInt(inicio)) & "-2000")
+                                    ValoresX(j) = Convert.ToDateTime(ValoresSeparador(2, InicioSiguiente) & "-2000")
                                     Chart1.ChartAreas(0).AxisX.LabelStyle.Format = "MMMM"
                                     TipoDeSerie = TipoSeries.SerieMensual
                                 Case 3
@@ -687,9 +686,9 @@ Public Class Charter_Grafico
                         Case -9
 
                         Case -15, -12, -11
-                            Select Case aTipoG
+                            Select Case Periodo
                                 Case 0
-                                    ValoresX(j) = Convert.ToDateTime(ValoresSeparador(0, CInt(inicio)) & "-2000")
+                                    ValoresX(j) = Convert.ToDateTime(ValoresSeparador(0, InicioSiguiente) & "-2000")
                                     Chart1.ChartAreas(0).AxisX.LabelStyle.Format = "MMMM"
                                     TipoDeSerie = TipoSeries.SerieMensual
                                 Case 1
@@ -705,17 +704,17 @@ Public Class Charter_Grafico
                         Case -13
 
                         Case Else
-                            ValoresX2(j) = ValoresSeparador(aTipoG, CInt(inicio))
+                            EtiquetasX(j) = ValoresSeparador(Periodo, InicioSiguiente)
 
                     End Select
 
                     ' The last grouping title is the whole-series case: every sample is summed
                     ' once and divided by the number of key changes plus one. Example: two years
                     ' with totals 100 and 140 give 240 / 2 = 120.
-                    If (LectorDatos.DameTitulosAcumula.Length - 1 <> aTipoG) Then
+                    If (LectorDatos.DameTitulosAcumula.Length - 1 <> Periodo) Then
 
-                        For ii = CInt(inicio) To Serie.Length - 1
-                            If ValoresSeparador(aTipoG, ii) = ValorNew Then
+                        For ii = InicioSiguiente To Serie.Length - 1
+                            If ValoresSeparador(Periodo, ii) = ValorNew Then
                                 ValoresY(j) += CDbl(Serie(ii))
                                 ' A run that reaches the end of the series is counted here because
                                 ' no mismatch follows it.
@@ -728,9 +727,9 @@ Public Class Charter_Grafico
                                 ' mismatches only count the end of another run of the current key.
                                 If trozo Then
                                     muestreoVeces += 1
-                                    inicio = ii
+                                    InicioSiguiente = ii
                                     trozo = False
-                                ElseIf ValoresSeparador(aTipoG, ii - 1) = ValorNew Then
+                                ElseIf ValoresSeparador(Periodo, ii - 1) = ValorNew Then
                                     muestreoVeces += 1
                                 End If
                             End If
@@ -739,7 +738,7 @@ Public Class Charter_Grafico
                     Else
                         ValoresY(j) += CDbl(Serie(0))
                         For ii = 1 To Serie.Length - 1
-                            If ValoresSeparador(aTipoG, ii) = ValoresSeparador(aTipoG, ii - 1) Then
+                            If ValoresSeparador(Periodo, ii) = ValoresSeparador(Periodo, ii - 1) Then
                                 '----------Están en el mismo año---------------
                                 ValoresY(j) += CDbl(Serie(ii))
                             Else
@@ -757,13 +756,14 @@ Public Class Charter_Grafico
 
                     j += 1
                     muestreoVeces = 0
-                    ValorNew = ValoresSeparador(aTipoG, CInt(inicio))
+                    ValorNew = ValoresSeparador(Periodo, InicioSiguiente)
                     ' Stops once the next key wraps back to the first one, or when no new start
-                    ' was found; i keeps the previous start so the latter can be detected.
-                    If ValorNew = ValorIni Or inicio = i Then
-                        reg = True
+                    ' was found; InicioActual keeps the previous start so the latter can be
+                    ' detected.
+                    If ValorNew = ValorIni Or InicioSiguiente = InicioActual Then
+                        Terminado = True
                     End If
-                    i = inicio
+                    InicioActual = InicioSiguiente
 
                 End While
 
@@ -771,61 +771,61 @@ Public Class Charter_Grafico
             End If
 
             '----------Reordenar las series en caso de tener alguna mas moderna que otra-----
-            Dim ValorYY() As Double = New Double(ValoresY.Length - 1) {}
+            Dim CopiaY() As Double = New Double(ValoresY.Length - 1) {}
             ' Converting to DateTime fails for text labels. In that case the reordering is skipped
             ' and the points are drawn as built.
-            Dim ValorXX() As DateTime = New DateTime(ValoresX.Length - 1) {}
+            Dim FechasX() As DateTime = New DateTime(ValoresX.Length - 1) {}
 
-            ValoresY.CopyTo(ValorYY, 0)
+            ValoresY.CopyTo(CopiaY, 0)
 
             Try
-                ValoresX.CopyTo(ValorXX, 0)
+                ValoresX.CopyTo(FechasX, 0)
             Catch ex As Exception
                 GoTo Terminar
             End Try
 
             ' Rotates both arrays so the earliest date comes first. Example: averaged months built
-            ' from an October start, Oct..Dec then Jan..Sep, all in 2000, give posi 3 and come out
-            ' as Jan..Dec.
-            Dim FechaFin As DateTime = ValorXX(0)
-            Dim posi As Integer = 0
-            For i = 1 To ValorXX.Length - 1
-                If DateTime.Compare(ValorXX(i), FechaFin) < 0 Then
-                    FechaFin = ValorXX(i)
-                    posi = i
+            ' from an October start, Oct..Dec then Jan..Sep, all in 2000, give PosPrimera 3 and come
+            ' out as Jan..Dec.
+            Dim FechaMinima As DateTime = FechasX(0)
+            Dim PosPrimera As Integer = 0
+            For i = 1 To FechasX.Length - 1
+                If DateTime.Compare(FechasX(i), FechaMinima) < 0 Then
+                    FechaMinima = FechasX(i)
+                    PosPrimera = i
                 End If
             Next
 
-            For i = 0 To ValorXX.Length - 1
-                If i < (ValorXX.Length - posi) Then
-                    ValoresY(i) = ValorYY(posi + i)
-                    ValoresX(i) = ValorXX(posi + i)
+            For i = 0 To FechasX.Length - 1
+                If i < (FechasX.Length - PosPrimera) Then
+                    ValoresY(i) = CopiaY(PosPrimera + i)
+                    ValoresX(i) = FechasX(PosPrimera + i)
                 Else
-                    ValoresY(i) = ValorYY(i - (ValorXX.Length - posi))
-                    ValoresX(i) = ValorXX(i - (ValorXX.Length - posi))
+                    ValoresY(i) = CopiaY(i - (FechasX.Length - PosPrimera))
+                    ValoresX(i) = FechasX(i - (FechasX.Length - PosPrimera))
                 End If
 
             Next
-            ValorYY = Nothing
-            ValorXX = Nothing
+            CopiaY = Nothing
+            FechasX = Nothing
             '----------Colocar según año hidrológico si es necesario---------------
             If Agrupacion = 1 And MesHidrol > 0 Then
-                ReDim ValorYY(ValoresY.Length - 1)
-                ReDim ValorXX(ValoresX.Length - 1)
+                ReDim CopiaY(ValoresY.Length - 1)
+                ReDim FechasX(ValoresX.Length - 1)
 
-                ValoresY.CopyTo(ValorYY, 0)
+                ValoresY.CopyTo(CopiaY, 0)
                 Try
-                    ValoresX.CopyTo(ValorXX, 0)
+                    ValoresX.CopyTo(FechasX, 0)
                 Catch ex As Exception
 
                 End Try
-                For i = 0 To ValorXX.Length - 1
+                For i = 0 To FechasX.Length - 1
                     If i < (12 - (MesHidrol - 1)) Then
-                        ValoresY(i) = ValorYY(MesHidrol - 1 + i)
-                        ValoresX(i) = ValorXX(MesHidrol - 1 + i)
+                        ValoresY(i) = CopiaY(MesHidrol - 1 + i)
+                        ValoresX(i) = FechasX(MesHidrol - 1 + i)
                     Else
-                        ValoresY(i) = ValorYY(i - (12 - (MesHidrol - 1)))
-                        ValoresX(i) = ValorXX(i - (12 - (MesHidrol - 1))).AddYears(1)
+                        ValoresY(i) = CopiaY(i - (12 - (MesHidrol - 1)))
+                        ValoresX(i) = FechasX(i - (12 - (MesHidrol - 1))).AddYears(1)
                     End If
                 Next
 
@@ -836,13 +836,13 @@ Terminar:
             ' The drawing branch follows CodFecha: 0 gives a single category label, positive codes
             ' give text labels, and negative codes give date X values.
             Chart1.Series(k).Points.Clear()
-            If DiaOmes = 0 Then
+            If CodFecha = 0 Then
                 For j = 0 To ValoresY.Length - 1
                     Chart1.Series(k).Points.AddXY("Valor Promedio", New Object() {ValoresY(j)})
                 Next
-            ElseIf DiaOmes > 0 Then
+            ElseIf CodFecha > 0 Then
                 For j = 0 To ValoresY.Length - 1
-                    Chart1.Series(k).Points.AddXY(ValoresX2(j), New Object() {ValoresY(j)})
+                    Chart1.Series(k).Points.AddXY(EtiquetasX(j), New Object() {ValoresY(j)})
                 Next
             Else
                 For j = 0 To ValoresY.Length - 1
@@ -873,22 +873,22 @@ Terminar:
     ''' Writes the chart as a tag file that CargaTemp and the template loader read back. Errors are
     ''' shown in a message box and not rethrown.
     ''' </summary>
-    Public Sub GuardaTemp(ByVal rutaArchEscr As String)
+    Public Sub GuardaTemp(ByVal rutaArchivo As String)
         Dim linea As String = ""
         Try
             ' Restores the marker each selected series had before highlighting, so the selection
             ' square is not saved as its marker; the selection is then cleared.
             For j = 0 To SerieSeleccionada.Length - 1
-                Chart1.Series.Item(SerieSeleccionada(j)).MarkerStyle = PuntoSSeleccionada(j)
+                Chart1.Series.Item(SerieSeleccionada(j)).MarkerStyle = MarcadorSeleccionada(j)
             Next
             ReDim SerieSeleccionada(0)
-            ReDim PuntoSSeleccionada(0)
+            ReDim MarcadorSeleccionada(0)
         Catch ex As Exception
 
         End Try
 
         Try
-            Using sw As New System.IO.StreamWriter(rutaArchEscr, False)
+            Using sw As New System.IO.StreamWriter(rutaArchivo, False)
                 sw.WriteLine("<EGRAF>")
                 linea = "<ARCHIVO>" & Arch1 & "</ARCHIVO>"
                 sw.WriteLine(linea)
@@ -971,24 +971,24 @@ Terminar:
     ''' unreadable file or an empty ARCHIVO returns False and leaves the modules enabled. A failed
     ''' result read or any exception disables them.
     ''' </summary>
-    Public Function CargaTemp(ByVal St_rutaArchEscr As String) As Boolean
+    Public Function CargaTemp(ByVal rutaArchivo As String) As Boolean
         Dim linea As String = ""
         Dim Numserie As Integer
-        Dim Color As Color
-        Dim cont As Integer = 0
-        Dim cont2 As Integer = 0
-        Dim tsElec As Boolean = False
+        Dim ColorSerie As Color
+        Dim ContLineas As Integer = 0
+        Dim ContPuntos As Integer = 0
+        Dim LecturaOk As Boolean = False
 
         Serie_Resultado = Nothing
 
         Try
 
-            XML1 = New GestorDeDatos.LectorXML
-            If XML1.Lee(St_rutaArchEscr) = False Then
+            LectorPlantilla = New GestorDeDatos.LectorXML
+            If LectorPlantilla.Lee(rutaArchivo) = False Then
                 Return False
             End If
 
-            linea = XML1.DameValor("ARCHIVO", 0)
+            linea = LectorPlantilla.DameValor("ARCHIVO", 0)
             Arch1 = linea
 
             ' Both an empty value and "False" are treated as a missing path.
@@ -1000,19 +1000,19 @@ Terminar:
             ' modules.
             LectorDatos.RutaArchivResult(0) = Arch1
 
-            tsElec = LectorDatos.LecturaCorrecta
-            If tsElec = False Then
+            LecturaOk = LectorDatos.LecturaCorrecta
+            If LecturaOk = False Then
                 DeshabilitarModulos()
                 Return False
             End If
 
-            linea = XML1.DameValor("ARCHIVO2", 0)
+            linea = LectorPlantilla.DameValor("ARCHIVO2", 0)
             Arch2 = linea
 
             If Arch2 <> "" And Arch2 <> "False" Then
                 LectorDatos.RutaArchivResult(1) = Arch2
-                tsElec = LectorDatos.LecturaCorrecta
-                If tsElec = False Then
+                LecturaOk = LectorDatos.LecturaCorrecta
+                If LecturaOk = False Then
                     MsgBox(My.Resources.ObserIncorr2, , My.Resources.Atencion)
                     DeshabilitarModulos()
                     Return False
@@ -1023,13 +1023,13 @@ Terminar:
 
             AjustarDisenyo(LectorDatos.TipoSerie)
 
-            linea = XML1.DameValor("NUMERO", 0)
+            linea = LectorPlantilla.DameValor("NUMERO", 0)
             Numserie = Convert.ToInt32(linea)
 
             For i = 0 To Numserie - 1
-                linea = XML1.DameValor("NOMBRE", i)
+                linea = LectorPlantilla.DameValor("NOMBRE", i)
                 Chart1.Series.Add(linea)
-                linea = XML1.DameValor("RESULTADO", i)
+                linea = LectorPlantilla.DameValor("RESULTADO", i)
                 Dim Lsize As Integer
                 Try
                     Lsize = Serie_Resultado.Length
@@ -1049,76 +1049,76 @@ Terminar:
                 Chart1.Series.Item(i).BorderWidth = 2
                 Chart1.Series.Item(i).ToolTip = "#VALX - #VALY"
 
-                linea = XML1.DameValor("TIPO_GRAF", i)
+                linea = LectorPlantilla.DameValor("TIPO_GRAF", i)
                 Chart1.Series.Item(i).ChartType = Convert.ToInt32(linea)
 
 
-                ' cont and cont2 count the Line and Point series read so far, matching the order
-                ' in which GuardaTemp wrote TIPO_LIN and TIPO_PUNTO.
+                ' ContLineas and ContPuntos count the Line and Point series read so far, matching
+                ' the order in which GuardaTemp wrote TIPO_LIN and TIPO_PUNTO.
                 If Chart1.Series.Item(i).ChartType = DataVisualization.Charting.SeriesChartType.Line Then
-                    linea = XML1.DameValor("TIPO_LIN", cont)
-                    cont += 1
+                    linea = LectorPlantilla.DameValor("TIPO_LIN", ContLineas)
+                    ContLineas += 1
                     Chart1.Series.Item(i).BorderDashStyle = linea
                 ElseIf Chart1.Series.Item(i).ChartType = DataVisualization.Charting.SeriesChartType.Point Then
-                    linea = XML1.DameValor("TIPO_PUNTO", cont2)
-                    cont2 += 1
+                    linea = LectorPlantilla.DameValor("TIPO_PUNTO", ContPuntos)
+                    ContPuntos += 1
                     Chart1.Series.Item(i).MarkerStyle = linea
                 End If
 
-                linea = XML1.DameValor("EJE", i)
+                linea = LectorPlantilla.DameValor("EJE", i)
                 Chart1.Series.Item(i).YAxisType = Convert.ToInt32(linea)
 
-                linea = XML1.DameValor("COLOR", i)
-                Color = System.Drawing.Color.FromArgb(linea)
+                linea = LectorPlantilla.DameValor("COLOR", i)
+                ColorSerie = Color.FromArgb(linea)
 
-                Chart1.Series.Item(i).Color = Color
+                Chart1.Series.Item(i).Color = ColorSerie
             Next
 
-            linea = XML1.DameValor("EJE_X", 0)
+            linea = LectorPlantilla.DameValor("EJE_X", 0)
 
             If linea <> Nothing And linea <> "False" Then
 
                 Chart1.ChartAreas("ChartArea1").AxisX.Title = linea
-                Dim iFont1 As New Font("Comic Sanz MS", 8, FontStyle.Bold)
-                Chart1.ChartAreas("ChartArea1").AxisX.TitleFont = iFont1
+                Dim Fuente As New Font("Comic Sanz MS", 8, FontStyle.Bold)
+                Chart1.ChartAreas("ChartArea1").AxisX.TitleFont = Fuente
 
             End If
 
-            linea = XML1.DameValor("EJE_Y", 0)
+            linea = LectorPlantilla.DameValor("EJE_Y", 0)
 
             If linea <> Nothing And linea <> "False" Then
 
                 Chart1.ChartAreas("ChartArea1").AxisY.Title = linea
-                Dim iFont1 As New Font("Comic Sanz MS", 8, FontStyle.Bold)
-                Chart1.ChartAreas("ChartArea1").AxisY.TitleFont = iFont1
+                Dim Fuente As New Font("Comic Sanz MS", 8, FontStyle.Bold)
+                Chart1.ChartAreas("ChartArea1").AxisY.TitleFont = Fuente
                 Chart1.ChartAreas("ChartArea1").AxisY.TextOrientation = TextOrientation.Rotated270
 
             End If
 
-            linea = XML1.DameValor("TITULO", 0)
+            linea = LectorPlantilla.DameValor("TITULO", 0)
 
             If linea <> Nothing And linea <> "False" Then
                 If Chart1.Titles.Count() = 0 Then
                     Chart1.Titles.Add("Grafico")
                 End If
 
-                Dim iFont1 As New Font("Comic Sanz MS", 12, FontStyle.Bold)
-                Chart1.Titles.Item(0).Font = iFont1
+                Dim Fuente As New Font("Comic Sanz MS", 12, FontStyle.Bold)
+                Chart1.Titles.Item(0).Font = Fuente
 
                 Chart1.Titles.Item(0).Text = linea
 
             End If
 
-            ' These locals shadow the fields of the same names. The fields are set by
-            ' CrearNuevoGraf, or stay 0 from LimpiarGrafico.
-            Dim PeriodAcum As Integer = CInt(XML1.DameValor("PERIOACUM", 0))
-            Dim TipoAcum As Integer = CInt(XML1.DameValor("TIPOACUM", 0))
-            Dim MesHidrol As Integer = CInt(XML1.DameValor("MESHIDRO", 0))
+            ' The fields PeriodAcum, TipoAcum and MesHidrol are set by CrearNuevoGraf, or stay 0
+            ' from LimpiarGrafico.
+            Dim PeriodAcumLeido As Integer = CInt(LectorPlantilla.DameValor("PERIOACUM", 0))
+            Dim TipoAcumLeido As Integer = CInt(LectorPlantilla.DameValor("TIPOACUM", 0))
+            Dim MesHidrolLeido As Integer = CInt(LectorPlantilla.DameValor("MESHIDRO", 0))
 
-            If PeriodAcum = 0 And TipoAcum = 0 Then
+            If PeriodAcumLeido = 0 And TipoAcumLeido = 0 Then
                 Me.ParentForm.Text = TituloParentForm
             Else
-                CrearNuevoGraf(PeriodAcum, TipoAcum, MesHidrol)
+                CrearNuevoGraf(PeriodAcumLeido, TipoAcumLeido, MesHidrolLeido)
             End If
 
             '-----------------------------------------------------------------------
@@ -1126,7 +1126,7 @@ Terminar:
             Chart1.ChartAreas(0).CursorY.IsUserSelectionEnabled = True
 
 
-        Catch Obj As Exception
+        Catch ex As Exception
             DeshabilitarModulos()
             Return False
         End Try
@@ -1236,12 +1236,12 @@ Terminar:
         PeriodAcum = 0
         TipoAcum = 0
         Serie_Resultado = Nothing
-        NameSerie = 1
+        ContadorRepetidas = 1
 
         ' A single empty name is the "nothing selected" state that MouseDown and KeyDown test for.
         ReDim SerieSeleccionada(0)
         SerieSeleccionada(0) = ""
-        ReDim PuntoSSeleccionada(0)
+        ReDim MarcadorSeleccionada(0)
 
         ' The menus are opened by hand in Chart1_MouseDown at a computed screen position, so the
         ' automatic menu is detached.
@@ -1365,13 +1365,13 @@ Terminar:
         If Chart1.Series.Count() = 0 Then
             Exit Sub
         End If
-        If inicio = True Then
+        If SinZoom = True Then
             Chart1.ChartAreas(0).AxisX.ScaleView.Size = Chart1.ChartAreas(0).AxisX.Maximum
             Chart1.ChartAreas(0).AxisX2.ScaleView.Size = Chart1.ChartAreas(0).AxisX2.Maximum
 
             Chart1.ChartAreas(0).AxisY.ScaleView.Size = Chart1.ChartAreas(0).AxisY.Maximum
             Chart1.ChartAreas(0).AxisY2.ScaleView.Size = Chart1.ChartAreas(0).AxisY2.Maximum
-            inicio = False
+            SinZoom = False
         End If
         Dim new_size As Double
         ' Example: 100 / 1.5 = 66.67.
@@ -1396,7 +1396,7 @@ Terminar:
         If Chart1.Series.Count() = 0 Then
             Exit Sub
         End If
-        If inicio <> True Then
+        If SinZoom <> True Then
             Dim new_size As Double
             ' Grows by 1.55, not 1.5. Example: 66.67 becomes 103.33; that is past a Maximum of
             ' 100, so the reset below runs.
@@ -1416,11 +1416,11 @@ Terminar:
 
             If Chart1.ChartAreas(0).AxisX.ScaleView.Size >= Chart1.ChartAreas(0).AxisX.Maximum Then
                 Chart1.ChartAreas(0).AxisX.ScaleView.ZoomReset()
-                inicio = True
+                SinZoom = True
             End If
             If Chart1.ChartAreas(0).AxisX2.ScaleView.Size > 0 And Chart1.ChartAreas(0).AxisX2.ScaleView.Size >= Chart1.ChartAreas(0).AxisX2.Maximum Then
                 Chart1.ChartAreas(0).AxisX2.ScaleView.ZoomReset()
-                inicio = True
+                SinZoom = True
             End If
 
             If Chart1.ChartAreas(0).AxisY.ScaleView.Size >= Chart1.ChartAreas(0).AxisY.Maximum Then
@@ -1450,7 +1450,7 @@ Terminar:
         Chart1.ChartAreas(0).AxisY.ScaleView.ZoomReset(1000)
         Chart1.ChartAreas(0).AxisY2.ScaleView.ZoomReset(1000)
         ' Resets the state of ZoomIn and of the wheel so both start again from the full view.
-        inicio = True
+        SinZoom = True
         contaZoom = 0
 
     End Sub
@@ -1589,34 +1589,34 @@ Terminar:
     End Sub
 
     Private Sub ExportarImagenToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExportarImagenToolStripMenuItem.Click
-        Dim DialogoExporParamas As SaveFileDialog = New SaveFileDialog
-        Dim FileExporParamas As String
-        With DialogoExporParamas
+        Dim DialogoImagen As SaveFileDialog = New SaveFileDialog
+        Dim ArchivoImagen As String
+        With DialogoImagen
             .Title = My.Resources.NomGuardImagen
             .FileName = "Graph"
             .Filter = "JPG|*.jpg| PNG| *.png| GIF| *.gif| BMP| *.bmp"
             If .ShowDialog = DialogResult.OK Then
-                FileExporParamas = .FileName
+                ArchivoImagen = .FileName
             Else
                 Exit Sub
             End If
         End With
 
-        Dim extension As String = IO.Path.GetExtension(FileExporParamas)
+        Dim extension As String = IO.Path.GetExtension(ArchivoImagen)
 
         ' The match is case-sensitive, so ".JPG" or any unknown extension saves PNG data under the
         ' given name.
         Select Case extension
             Case ".jpg"
-                Chart1.SaveImage(FileExporParamas, Imaging.ImageFormat.Jpeg)
+                Chart1.SaveImage(ArchivoImagen, Imaging.ImageFormat.Jpeg)
             Case ".png"
-                Chart1.SaveImage(FileExporParamas, Imaging.ImageFormat.Png)
+                Chart1.SaveImage(ArchivoImagen, Imaging.ImageFormat.Png)
             Case ".gif"
-                Chart1.SaveImage(FileExporParamas, Imaging.ImageFormat.Gif)
+                Chart1.SaveImage(ArchivoImagen, Imaging.ImageFormat.Gif)
             Case ".bmp"
-                Chart1.SaveImage(FileExporParamas, Imaging.ImageFormat.Bmp)
+                Chart1.SaveImage(ArchivoImagen, Imaging.ImageFormat.Bmp)
             Case Else
-                Chart1.SaveImage(FileExporParamas, Imaging.ImageFormat.Png)
+                Chart1.SaveImage(ArchivoImagen, Imaging.ImageFormat.Png)
         End Select
     End Sub
 
@@ -1629,33 +1629,33 @@ Terminar:
         Dim datos As DataSet
         ' One table per series in series order, with X in column 0 and Y in column 1.
         datos = Chart1.DataManipulator.ExportSeriesValues()
-        Dim copiardata As String = ""
+        Dim Texto As String = ""
         For i = 0 To datos.Tables.Count - 1
-            copiardata = copiardata & datos.Tables(i).TableName & vbTab & vbTab
+            Texto = Texto & datos.Tables(i).TableName & vbTab & vbTab
         Next
-        copiardata = copiardata.TrimEnd(vbTab)
-        copiardata = copiardata & vbCrLf
+        Texto = Texto.TrimEnd(vbTab)
+        Texto = Texto & vbCrLf
 
         For i = 0 To datos.Tables.Count - 1
-            copiardata = copiardata & "Fechas" & vbTab & Chart1.Series.Item(i).Name & vbTab
+            Texto = Texto & "Fechas" & vbTab & Chart1.Series.Item(i).Name & vbTab
         Next
-        copiardata = copiardata.TrimEnd(vbTab)
-        copiardata = copiardata & vbCrLf
+        Texto = Texto.TrimEnd(vbTab)
+        Texto = Texto & vbCrLf
 
         Try
             ' The row count comes from the first series. A series with fewer rows throws, and the
             ' catch reports NoCopiado without touching the clipboard.
             For i = 0 To datos.Tables(0).Rows.Count - 1
                 For j = 0 To datos.Tables.Count - 1
-                    copiardata = copiardata & datos.Tables(j).Rows(i).Item(0).ToString() & vbTab & datos.Tables(j).Rows(i).Item(1).ToString() & vbTab
+                    Texto = Texto & datos.Tables(j).Rows(i).Item(0).ToString() & vbTab & datos.Tables(j).Rows(i).Item(1).ToString() & vbTab
                 Next
-                copiardata = copiardata.TrimEnd(vbTab)
-                copiardata = copiardata & vbCrLf
+                Texto = Texto.TrimEnd(vbTab)
+                Texto = Texto & vbCrLf
             Next
 
 
             Clipboard.Clear()
-            Clipboard.SetText(copiardata)
+            Clipboard.SetText(Texto)
         Catch ex As Exception
             CambiarMensaje = My.Resources.NoCopiado
             Exit Sub
@@ -1688,16 +1688,16 @@ Terminar:
             End If
         End With
 
-        XML1 = New GestorDeDatos.LectorXML
-        If XML1.Lee(archivo) = False Then
+        LectorPlantilla = New GestorDeDatos.LectorXML
+        If LectorPlantilla.Lee(archivo) = False Then
             Exit Sub
         End If
 
         Dim linea As String
-        linea = XML1.DameValor("NUMERO", 0)
-        Dim Color As Color
-        Dim cont As Integer = 0
-        Dim cont2 As Integer = 0
+        linea = LectorPlantilla.DameValor("NUMERO", 0)
+        Dim ColorSerie As Color
+        Dim ContLineas As Integer = 0
+        Dim ContPuntos As Integer = 0
 
         If Chart1.Series.Count > Convert.ToInt32(linea) Then
             CambiarMensaje = My.Resources.PlantIncorr
@@ -1705,25 +1705,25 @@ Terminar:
         End If
 
         For i = 0 To Chart1.Series.Count - 1
-            linea = XML1.DameValor("TIPO_GRAF", i)
+            linea = LectorPlantilla.DameValor("TIPO_GRAF", i)
             Chart1.Series.Item(i).ChartType = Convert.ToInt32(linea)
             If Chart1.Series.Item(i).ChartType = DataVisualization.Charting.SeriesChartType.Line Then
-                linea = XML1.DameValor("TIPO_LIN", cont)
-                cont += 1
+                linea = LectorPlantilla.DameValor("TIPO_LIN", ContLineas)
+                ContLineas += 1
                 Chart1.Series.Item(i).BorderDashStyle = linea
             ElseIf Chart1.Series.Item(i).ChartType = DataVisualization.Charting.SeriesChartType.Point Then
-                linea = XML1.DameValor("TIPO_PUNTO", cont2)
-                cont2 += 1
+                linea = LectorPlantilla.DameValor("TIPO_PUNTO", ContPuntos)
+                ContPuntos += 1
                 Chart1.Series.Item(i).MarkerStyle = linea
             End If
 
-            linea = XML1.DameValor("EJE", i)
+            linea = LectorPlantilla.DameValor("EJE", i)
             Chart1.Series.Item(i).YAxisType = Convert.ToInt32(linea)
 
-            linea = XML1.DameValor("COLOR", i)
-            Color = System.Drawing.Color.FromArgb(linea)
+            linea = LectorPlantilla.DameValor("COLOR", i)
+            ColorSerie = Color.FromArgb(linea)
 
-            Chart1.Series.Item(i).Color = Color
+            Chart1.Series.Item(i).Color = ColorSerie
 
         Next
 
@@ -1755,24 +1755,24 @@ Terminar:
     ''' </summary>
     Public Sub Chart1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Chart1.DoubleClick
 
-        Dim tmpForm As Form = Me.ParentForm
+        Dim Formulario As Form = Me.ParentForm
 
-        If tmpForm Is Application.OpenForms.Item(0) Then
+        If Formulario Is Application.OpenForms.Item(0) Then
 
-            secondChart += 1
-            Dim formSecond As New Form
+            NumCopias += 1
+            Dim VentanaCopia As New Form
 
-            Dim tmpChart As New Charter_Grafico
+            Dim GraficoCopia As New Charter_Grafico
 
-            tmpChart.Parent = formSecond
-            tmpChart.Dock = DockStyle.Fill
-            tmpChart.AsignarDatos = LectorDatos
-            CopiarSeries = tmpChart
-            formSecond.Text = "Second_eGraf " & secondChart
-            formSecond.Icon = Me.ParentForm.Icon
-            formSecond.Height = 565
-            formSecond.Width = 700
-            formSecond.Show()
+            GraficoCopia.Parent = VentanaCopia
+            GraficoCopia.Dock = DockStyle.Fill
+            GraficoCopia.AsignarDatos = LectorDatos
+            CopiarSeries = GraficoCopia
+            VentanaCopia.Text = "Second_eGraf " & NumCopias
+            VentanaCopia.Icon = Me.ParentForm.Icon
+            VentanaCopia.Height = 565
+            VentanaCopia.Width = 700
+            VentanaCopia.Show()
         End If
 
     End Sub
@@ -1789,8 +1789,8 @@ Terminar:
             If Chart1.Series.Count > 0 Then
 
                 Chart1.ChartAreas("ChartArea1").AxisX.Title = value
-                Dim iFont1 As New Font("Times New Roman", 8, FontStyle.Bold)
-                Chart1.ChartAreas("ChartArea1").AxisX.TitleFont = iFont1
+                Dim Fuente As New Font("Times New Roman", 8, FontStyle.Bold)
+                Chart1.ChartAreas("ChartArea1").AxisX.TitleFont = Fuente
 
             End If
 
@@ -1811,8 +1811,8 @@ Terminar:
             If Chart1.Series.Count > 0 Then
 
                 Chart1.ChartAreas("ChartArea1").AxisY.Title = value
-                Dim iFont1 As New Font("Times New Roman", 8, FontStyle.Bold)
-                Chart1.ChartAreas("ChartArea1").AxisY.TitleFont = iFont1
+                Dim Fuente As New Font("Times New Roman", 8, FontStyle.Bold)
+                Chart1.ChartAreas("ChartArea1").AxisY.TitleFont = Fuente
                 Chart1.ChartAreas("ChartArea1").AxisY.TextOrientation = TextOrientation.Rotated270
 
             End If
@@ -1852,8 +1852,8 @@ Terminar:
                 End If
 
                 Chart1.Titles.Item(0).Text = value
-                Dim iFont1 As New Font("Times New Roman", 12, FontStyle.Bold)
-                Chart1.Titles.Item(0).Font = iFont1
+                Dim Fuente As New Font("Times New Roman", 12, FontStyle.Bold)
+                Chart1.Titles.Item(0).Font = Fuente
 
                 Try
                     ModuleDisenyo.TB_Titulo.Text = value
@@ -1879,7 +1879,7 @@ Terminar:
     End Property
 
     Private mbFondoTrans As Boolean
-    Public Property FondoTransaparent() As Boolean
+    Public Property FondoTransparente() As Boolean
         Get
             Return mbFondoTrans
         End Get
@@ -1912,7 +1912,7 @@ Terminar:
             End Try
 
             ReDim SerieSeleccionada(0)
-            ReDim PuntoSSeleccionada(0)
+            ReDim MarcadorSeleccionada(0)
 
         Else
             If e.Button = Windows.Forms.MouseButtons.Right Then
@@ -1920,17 +1920,17 @@ Terminar:
             End If
 
             Try
-                If desseleccionad = False Then
-                    PuntoSSeleccionada(SerieSeleccionada.Length - 1) = Chart1.Series(SerieSeleccionada(SerieSeleccionada.Length - 1)).MarkerStyle
+                If Deseleccionado = False Then
+                    MarcadorSeleccionada(SerieSeleccionada.Length - 1) = Chart1.Series(SerieSeleccionada(SerieSeleccionada.Length - 1)).MarkerStyle
                     Chart1.Series(SerieSeleccionada(SerieSeleccionada.Length - 1)).MarkerStyle = DataVisualization.Charting.MarkerStyle.Square
                     Chart1.Series(SerieSeleccionada(SerieSeleccionada.Length - 1)).MarkerBorderColor = Color.Black
 
                     ModuleEdicion.CB_Series.SelectedIndex = Chart1.Series.IndexOf(SerieSeleccionada(SerieSeleccionada.Length - 1))
-                    myform1.TB_Menus.SelectedTab = myform1.TB_Menus.TabPages("TP_Edition")
+                    VentanaPrincipal.TB_Menus.SelectedTab = VentanaPrincipal.TB_Menus.TabPages("TP_Edition")
                 End If
 
                 ' Cleared here so that a deselecting click affects only one MouseUp.
-                desseleccionad = False
+                Deseleccionado = False
 
             Catch ex As Exception
 
@@ -1946,21 +1946,21 @@ Terminar:
     ''' </summary>
     Private Sub Chart1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Chart1.MouseDown
 
-        result = Chart1.HitTest(e.X, e.Y)
+        UltimoHitTest = Chart1.HitTest(e.X, e.Y)
         If e.Button = Windows.Forms.MouseButtons.Right Then
-            Dim tmpForm As Form = Me.ParentForm
+            Dim Formulario As Form = Me.ParentForm
             Dim Posicion As New Point
 
-            ' The offsets are fixed pixel amounts. X adds 8, or SplitWith + 12 when SplitCollapsed
+            ' The offsets are fixed pixel amounts. X adds 8, or AnchoPanel + 12 when SplitCollapsed
             ' is False. Y adds 30, or 55 when barraSup is set. Windows other than the first open
             ' form always use 8 and 30.
-            If tmpForm Is Application.OpenForms.Item(0) Then
+            If Formulario Is Application.OpenForms.Item(0) Then
                 If barraSup = False Then
                     If SplitCollapsed Then
                         Posicion.X = Me.ParentForm.Location.X + e.X + 8
                         Posicion.Y = Me.ParentForm.Location.Y + e.Y + 30
                     Else
-                        Posicion.X = Me.ParentForm.Location.X + e.X + SplitWith + 12
+                        Posicion.X = Me.ParentForm.Location.X + e.X + AnchoPanel + 12
                         Posicion.Y = Me.ParentForm.Location.Y + e.Y + 30
                     End If
 
@@ -1970,7 +1970,7 @@ Terminar:
                         Posicion.X = Me.ParentForm.Location.X + e.X + 8
                         Posicion.Y = Me.ParentForm.Location.Y + e.Y + 55
                     Else
-                        Posicion.X = Me.ParentForm.Location.X + e.X + SplitWith + 12
+                        Posicion.X = Me.ParentForm.Location.X + e.X + AnchoPanel + 12
                         Posicion.Y = Me.ParentForm.Location.Y + e.Y + 55
                     End If
                 End If
@@ -1979,9 +1979,9 @@ Terminar:
                 Posicion.Y = Me.ParentForm.Location.Y + e.Y + 30
             End If
 
-            If result.ChartElementType = ChartElementType.LegendItem Then
+            If UltimoHitTest.ChartElementType = ChartElementType.LegendItem Then
                 ' Tells MouseUp not to treat this click as a selection.
-                desseleccionad = True
+                Deseleccionado = True
                 CMS_Leyenda.Show(Posicion)
             Else
                 If Chart1.Series.Count > 0 Then
@@ -1990,47 +1990,47 @@ Terminar:
             End If
 
         Else
-            If result.ChartElementType = ChartElementType.DataPoint Or result.ChartElementType = ChartElementType.LegendItem Then
+            If UltimoHitTest.ChartElementType = ChartElementType.DataPoint Or UltimoHitTest.ChartElementType = ChartElementType.LegendItem Then
                 ' An empty slot 0 means nothing is selected yet, so this series takes it. MouseUp
                 ' then saves its marker and highlights it.
                 If SerieSeleccionada(0) = "" Then
-                    SerieSeleccionada(0) = result.Series.Name
+                    SerieSeleccionada(0) = UltimoHitTest.Series.Name
                 Else
                     ' Clicking a series that is already selected restores its saved marker and
                     ' colour and removes it from both arrays, which stay the same length.
-                    If CompruebaSeleccion(result.Series.Name) > -1 Then
-                        Chart1.Series(result.Series.Name).MarkerBorderColor = Chart1.Series(result.Series.Name).Color
-                        Chart1.Series(result.Series.Name).MarkerStyle = PuntoSSeleccionada(CompruebaSeleccion(result.Series.Name))
+                    If CompruebaSeleccion(UltimoHitTest.Series.Name) > -1 Then
+                        Chart1.Series(UltimoHitTest.Series.Name).MarkerBorderColor = Chart1.Series(UltimoHitTest.Series.Name).Color
+                        Chart1.Series(UltimoHitTest.Series.Name).MarkerStyle = MarcadorSeleccionada(CompruebaSeleccion(UltimoHitTest.Series.Name))
 
-                        For i = CompruebaSeleccion(result.Series.Name) To SerieSeleccionada.Length - 2
+                        For i = CompruebaSeleccion(UltimoHitTest.Series.Name) To SerieSeleccionada.Length - 2
                             SerieSeleccionada(i) = SerieSeleccionada(i + 1)
-                            PuntoSSeleccionada(i) = PuntoSSeleccionada(i + 1)
+                            MarcadorSeleccionada(i) = MarcadorSeleccionada(i + 1)
 
                         Next
                         If SerieSeleccionada.Length = 1 Then
                             ReDim SerieSeleccionada(0)
-                            ReDim PuntoSSeleccionada(0)
+                            ReDim MarcadorSeleccionada(0)
                         Else
                             ReDim Preserve SerieSeleccionada(SerieSeleccionada.Length - 2)
-                            ReDim Preserve PuntoSSeleccionada(PuntoSSeleccionada.Length - 2)
+                            ReDim Preserve MarcadorSeleccionada(MarcadorSeleccionada.Length - 2)
                         End If
-                        desseleccionad = True
+                        Deseleccionado = True
                     Else
                         ' Grows both arrays; MouseUp fills the new marker slot.
                         ReDim Preserve SerieSeleccionada(SerieSeleccionada.Length)
-                        ReDim Preserve PuntoSSeleccionada(PuntoSSeleccionada.Length)
+                        ReDim Preserve MarcadorSeleccionada(MarcadorSeleccionada.Length)
 
-                        SerieSeleccionada(SerieSeleccionada.Length - 1) = result.Series.Name
+                        SerieSeleccionada(SerieSeleccionada.Length - 1) = UltimoHitTest.Series.Name
                     End If
                 End If
             Else
                 Try
                     For i = 0 To SerieSeleccionada.Length - 1
                         Chart1.Series(SerieSeleccionada(i)).MarkerBorderColor = Chart1.Series(SerieSeleccionada(i)).Color
-                        Chart1.Series(SerieSeleccionada(i)).MarkerStyle = PuntoSSeleccionada(i)
+                        Chart1.Series(SerieSeleccionada(i)).MarkerStyle = MarcadorSeleccionada(i)
                     Next
                     ReDim SerieSeleccionada(0)
-                    ReDim PuntoSSeleccionada(0)
+                    ReDim MarcadorSeleccionada(0)
                 Catch ex As Exception
 
                 End Try
@@ -2038,13 +2038,13 @@ Terminar:
         End If
 
     End Sub
-    Private PuntoSSeleccionada As Integer()
+    Private MarcadorSeleccionada As Integer()
     ''' <summary>
-    ''' Position of seri in the selection, or -1.
+    ''' Position of nombreSerie in the selection, or -1.
     ''' </summary>
-    Public Function CompruebaSeleccion(ByVal seri As String) As Integer
+    Public Function CompruebaSeleccion(ByVal nombreSerie As String) As Integer
         For i = 0 To SerieSeleccionada.Length - 1
-            If SerieSeleccionada(i) = seri Then
+            If SerieSeleccionada(i) = nombreSerie Then
                 Return i
             End If
         Next
@@ -2052,8 +2052,8 @@ Terminar:
     End Function
 
     Private Sub Chart1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Chart1.MouseMove
-        result = Chart1.HitTest(e.X, e.Y)
-        If result.ChartElementType = ChartElementType.DataPoint Or result.ChartElementType = ChartElementType.LegendItem Then
+        UltimoHitTest = Chart1.HitTest(e.X, e.Y)
+        If UltimoHitTest.ChartElementType = ChartElementType.DataPoint Or UltimoHitTest.ChartElementType = ChartElementType.LegendItem Then
             Me.Cursor = Cursors.Hand
         Else
             Me.Cursor = Cursors.Default
@@ -2063,24 +2063,24 @@ Terminar:
     Private Sub Chart1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Chart1.KeyDown
         If e.KeyCode = Keys.Delete Then
             If SerieSeleccionada(0) <> "" Then
-                Dim cBorrar As Integer
+                Dim Respuesta As Integer
                 If SerieSeleccionada.Length = 1 Then
-                    cBorrar = MsgBox(My.Resources.BorrarSerie, MsgBoxStyle.YesNo, My.Resources.Atencion)
-                    If cBorrar = MsgBoxResult.Yes Then
+                    Respuesta = MsgBox(My.Resources.BorrarSerie, MsgBoxStyle.YesNo, My.Resources.Atencion)
+                    If Respuesta = MsgBoxResult.Yes Then
                         BorrarSerie(Chart1.Series.IndexOf(SerieSeleccionada(0)))
                         ReDim SerieSeleccionada(0)
-                        ReDim PuntoSSeleccionada(0)
+                        ReDim MarcadorSeleccionada(0)
                     End If
                 Else
-                    cBorrar = MsgBox(My.Resources.DeseaBorrar & SerieSeleccionada.Length & My.Resources.DeseaBorrar2, MsgBoxStyle.YesNo, My.Resources.Atencion)
-                    If cBorrar = MsgBoxResult.Yes Then
+                    Respuesta = MsgBox(My.Resources.DeseaBorrar & SerieSeleccionada.Length & My.Resources.DeseaBorrar2, MsgBoxStyle.YesNo, My.Resources.Atencion)
+                    If Respuesta = MsgBoxResult.Yes Then
                         For i = 0 To SerieSeleccionada.Length - 1
                             ' Looks each series up by name again, since every removal shifts the
                             ' positions of the rest.
                             BorrarSerie(Chart1.Series.IndexOf(SerieSeleccionada(i)))
                         Next
                         ReDim SerieSeleccionada(0)
-                        ReDim PuntoSSeleccionada(0)
+                        ReDim MarcadorSeleccionada(0)
                     End If
                 End If
             End If
@@ -2094,14 +2094,14 @@ Terminar:
                 Dim i As Integer = e.HitTestResult.PointIndex
                 Dim dp As DataVisualization.Charting.DataPoint = e.HitTestResult.Series.Points(i)
 
-                Dim DiaOmes As Integer = LectorDatos.CodFecha
+                Dim CodFecha As Integer = LectorDatos.CodFecha
                 ' A negative CodFecha means X holds OLE date numbers and is shown as a date. For
                 ' -14, an X of fewer than four characters is shown as the raw number. Other codes
                 ' use the point's axis label.
-                Select Case DiaOmes
+                Select Case CodFecha
                     Case Is < 0
 
-                        If DiaOmes = -14 Then
+                        If CodFecha = -14 Then
                             If dp.XValue.ToString().Length < 4 Then
                                 e.Text = e.HitTestResult.Series.Name & ": " & dp.XValue & " - " & dp.YValues(0).ToString()
                             Else
@@ -2123,24 +2123,24 @@ Terminar:
         Try
             For i = 0 To SerieSeleccionada.Length - 1
                 Chart1.Series(SerieSeleccionada(i)).MarkerBorderColor = Chart1.Series(SerieSeleccionada(i)).Color
-                Chart1.Series(SerieSeleccionada(i)).MarkerStyle = PuntoSSeleccionada(i)
+                Chart1.Series(SerieSeleccionada(i)).MarkerStyle = MarcadorSeleccionada(i)
             Next
         Catch ex As Exception
 
         End Try
 
-        ' result comes from the last hit test in MouseDown or MouseMove.
-        BorrarSerie(Chart1.Series.IndexOf(result.Series.Name))
+        ' UltimoHitTest comes from the last hit test in MouseDown or MouseMove.
+        BorrarSerie(Chart1.Series.IndexOf(UltimoHitTest.Series.Name))
         ' A hidden series also has a custom legend entry, which goes with it.
-        Dim buscoculto As Integer = buscanomoculto(result.Series.Name)
+        Dim IndiceLeyenda As Integer = IndiceLeyendaOculta(UltimoHitTest.Series.Name)
 
-        If buscoculto > -1 Then
-            Chart1.Legends(0).CustomItems.RemoveAt(buscoculto)
+        If IndiceLeyenda > -1 Then
+            Chart1.Legends(0).CustomItems.RemoveAt(IndiceLeyenda)
 
         End If
 
         ReDim SerieSeleccionada(0)
-        ReDim PuntoSSeleccionada(0)
+        ReDim MarcadorSeleccionada(0)
 
     End Sub
 
@@ -2149,30 +2149,30 @@ Terminar:
     ''' so it can still be right-clicked in the legend. Showing removes that item by name.
     ''' </summary>
     Private Sub OcultarMostrarToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OcultarMostrarToolStripMenuItem.Click
-        If Chart1.Series(result.Series.Name).Enabled = True Then
-            Chart1.Series(result.Series.Name).Enabled = False
-            Dim objleyenda2 As New LegendItem
-            objleyenda2.Name = result.Series.Name
-            objleyenda2.ImageStyle = LegendImageStyle.Rectangle
-            objleyenda2.ShadowOffset = 1
-            objleyenda2.Color = System.Drawing.Color.Transparent
-            objleyenda2.MarkerStyle = MarkerStyle.None
-            Chart1.Legends(0).CustomItems.Add(objleyenda2)
-            oculto = Chart1.Legends(0).CustomItems.Count - 1
-            Chart1.Legends(0).CustomItems.Item(oculto).SeriesName = result.Series.Name
+        If Chart1.Series(UltimoHitTest.Series.Name).Enabled = True Then
+            Chart1.Series(UltimoHitTest.Series.Name).Enabled = False
+            Dim LeyendaOculta As New LegendItem
+            LeyendaOculta.Name = UltimoHitTest.Series.Name
+            LeyendaOculta.ImageStyle = LegendImageStyle.Rectangle
+            LeyendaOculta.ShadowOffset = 1
+            LeyendaOculta.Color = System.Drawing.Color.Transparent
+            LeyendaOculta.MarkerStyle = MarkerStyle.None
+            Chart1.Legends(0).CustomItems.Add(LeyendaOculta)
+            IndiceOculto = Chart1.Legends(0).CustomItems.Count - 1
+            Chart1.Legends(0).CustomItems.Item(IndiceOculto).SeriesName = UltimoHitTest.Series.Name
         Else
-            Dim buscoculto As Integer = buscanomoculto(result.Series.Name)
-            Chart1.Legends(0).CustomItems.RemoveAt(buscoculto)
-            Chart1.Series(result.Series.Name).Enabled = True
+            Dim IndiceLeyenda As Integer = IndiceLeyendaOculta(UltimoHitTest.Series.Name)
+            Chart1.Legends(0).CustomItems.RemoveAt(IndiceLeyenda)
+            Chart1.Series(UltimoHitTest.Series.Name).Enabled = True
         End If
     End Sub
 
     Private Sub EditarToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EditarToolStripMenuItem.Click
         Try
-            Dim Cpage As TabPage = ModuleEdicion.Parent
-            Dim Ctab As TabControl = Cpage.Parent
-            Ctab.SelectedTab = Cpage
-            ModuleEdicion.CB_Series.SelectedIndex = Chart1.Series.IndexOf(result.Series.Name)
+            Dim PaginaEdicion As TabPage = ModuleEdicion.Parent
+            Dim Pestanyas As TabControl = PaginaEdicion.Parent
+            Pestanyas.SelectedTab = PaginaEdicion
+            ModuleEdicion.CB_Series.SelectedIndex = Chart1.Series.IndexOf(UltimoHitTest.Series.Name)
 
         Catch ex As Exception
             MsgBox(My.Resources.MostrarEdicionDesdeVer)
@@ -2182,28 +2182,28 @@ Terminar:
 
         Dim datos As DataSet
         datos = Chart1.DataManipulator.ExportSeriesValues()
-        Dim copiardata As String = ""
+        Dim Texto As String = ""
 
 
-        copiardata = copiardata & "Fechas" & vbTab & result.Series.Name
-        copiardata = copiardata & vbCrLf
+        Texto = Texto & "Fechas" & vbTab & UltimoHitTest.Series.Name
+        Texto = Texto & vbCrLf
 
-        For i = 0 To datos.Tables(Chart1.Series.IndexOf(result.Series.Name)).Rows.Count - 1
-            copiardata = copiardata & datos.Tables(Chart1.Series.IndexOf(result.Series.Name)).Rows(i).Item(0).ToString() & vbTab & datos.Tables(Chart1.Series.IndexOf(result.Series.Name)).Rows(i).Item(1).ToString()
-            copiardata = copiardata & vbCrLf
+        For i = 0 To datos.Tables(Chart1.Series.IndexOf(UltimoHitTest.Series.Name)).Rows.Count - 1
+            Texto = Texto & datos.Tables(Chart1.Series.IndexOf(UltimoHitTest.Series.Name)).Rows(i).Item(0).ToString() & vbTab & datos.Tables(Chart1.Series.IndexOf(UltimoHitTest.Series.Name)).Rows(i).Item(1).ToString()
+            Texto = Texto & vbCrLf
         Next
 
         Clipboard.Clear()
-        Clipboard.SetText(copiardata)
+        Clipboard.SetText(Texto)
 
     End Sub
 
     ''' <summary>
     ''' Index of the custom legend item of a hidden series, or -1.
     ''' </summary>
-    Public Function buscanomoculto(ByVal nombreoculto As String) As Integer
+    Public Function IndiceLeyendaOculta(ByVal nombreSerie As String) As Integer
         For i = 0 To Chart1.Legends(0).CustomItems.Count - 1
-            If Chart1.Legends(0).CustomItems.Item(i).Name = nombreoculto Then
+            If Chart1.Legends(0).CustomItems.Item(i).Name = nombreSerie Then
                 Return i
             End If
         Next

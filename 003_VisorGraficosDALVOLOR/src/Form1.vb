@@ -25,7 +25,7 @@ Public Class Form1
         Grafico.AsignarDatos = LectorDatos
         Grafico.MiFormulario = Me
         Grafico.SplitCollap = False
-        Grafico.SplitWittth = SplitContainer1.SplitterDistance
+        Grafico.SplitWidth = SplitContainer1.SplitterDistance
         Grafico.BarraSuperior = 0
         Grafico.PermitirZoom = True
         Add.AsignarGrafico = Grafico
