@@ -45,13 +45,13 @@ Public Class Charter_Add
     ''' Setting this fills the lookup vectors at once, so Tipo must lie in 0..150. It must be set
     ''' before Charter_Add_Load, which reads FromDALVOLOR to sort and preselect.
     ''' </summary>
-    WriteOnly Property FromAquatool(ByVal Tipo As Integer, ByVal nom As String, ByVal codig As String, ByVal model As String) As Boolean
+    WriteOnly Property FromAquatool(ByVal Tipo As Integer, ByVal NombreElemento As String, ByVal CodigoElemento As String, ByVal NombreModelo As String) As Boolean
         Set(ByVal value As Boolean)
             FromDALVOLOR = value
             TipoElement = Tipo
-            NomElement = nom
-            CodDALVOLOR = codig
-            Modelo = model
+            NomElement = NombreElemento
+            CodDALVOLOR = CodigoElemento
+            Modelo = NombreModelo
             CreaVectorAquaTool()
         End Set
     End Property
@@ -80,21 +80,21 @@ Public Class Charter_Add
                 DirectCast(ctr, ComboBox).DataSource = Nothing
             End If
         Next
-        Dim vtEtiqueta() As String = LectorDatos.DameEtiquetasDespleg
-        Dim vtredim As Integer = vtEtiqueta.Length
+        Dim Etiquetas() As String = LectorDatos.DameEtiquetasDespleg
+        Dim NumNiveles As Integer = Etiquetas.Length
         Dim i1 As Integer = 1
         Dim i2 As Integer = 1
         ' Levels map to controls by their order in GroupBox1.Controls, which follows the Add calls
         ' in the designer: CB_S8 first, down to CB_S1, then CB_SR_Meses. Changing that order
         ' reassigns the levels. Eight labels exist, so at most eight levels can be shown.
         For Each ctr As Control In GroupBox1.Controls
-            If i1 <= vtredim Then
+            If i1 <= NumNiveles Then
                 If TypeOf ctr Is ComboBox Then
                     DirectCast(ctr, ComboBox).Visible = True
                     i1 += 1
                 End If
             End If
-            If i2 <= vtredim Then
+            If i2 <= NumNiveles Then
                 If TypeOf ctr Is Label Then
                     DirectCast(ctr, Label).Visible = True
                     i2 += 1
@@ -105,10 +105,10 @@ Public Class Charter_Add
         ' Labels get their texts in the same control order, so each label names the list that
         ' follows it.
         For Each ctr As Control In GroupBox1.Controls
-            If i3 <= vtEtiqueta.Length - 1 Then
+            If i3 <= Etiquetas.Length - 1 Then
                 If TypeOf ctr Is Label Then
                     If DirectCast(ctr, Label).Visible Then
-                        DirectCast(ctr, Label).Text = vtEtiqueta(i3)
+                        DirectCast(ctr, Label).Text = Etiquetas(i3)
                         i3 += 1
                     End If
                 End If
@@ -117,29 +117,29 @@ Public Class Charter_Add
         DT_Contenido = LectorDatos.DameContenidoDespleg.Copy
         DT_Codigos = LectorDatos.DameContenidoCodigos
         ' Code columns are appended after the name columns. Lookups elsewhere read the code of
-        ' name column k at k + vtredim, so this relies on the content table holding exactly one
+        ' name column k at k + NumNiveles, so this relies on the content table holding exactly one
         ' column per label.
-        Dim t As Integer = DT_Contenido.Columns.Count
+        Dim NumColNombres As Integer = DT_Contenido.Columns.Count
         If DT_Codigos IsNot Nothing Then
             ' A DataColumn can belong to only one table, so each code column is taken from a
             ' throwaway copy and attached to DT_Contenido. Its values do not come with it and are
             ' copied row by row, matching code rows to content rows by position.
-            Dim DtCod2 As DataTable = DT_Codigos.Copy
-            Dim vtred2 As Integer = DT_Codigos.Columns.Count - 1
-            For i1 = 0 To vtred2
-                Dim columMo As DataColumn = DtCod2.Columns.Item(0)
-                DtCod2.Columns.RemoveAt(0)
-                DT_Contenido.Columns.Add(columMo)
+            Dim CopiaCodigos As DataTable = DT_Codigos.Copy
+            Dim UltimaColCodigo As Integer = DT_Codigos.Columns.Count - 1
+            For i1 = 0 To UltimaColCodigo
+                Dim ColumnaCodigo As DataColumn = CopiaCodigos.Columns.Item(0)
+                CopiaCodigos.Columns.RemoveAt(0)
+                DT_Contenido.Columns.Add(ColumnaCodigo)
                 For i2 = 0 To DT_Codigos.Rows.Count - 1
-                    DT_Contenido.Rows(i2).Item(t + i1) = DT_Codigos.Rows(i2).Item(i1)
+                    DT_Contenido.Rows(i2).Item(NumColNombres + i1) = DT_Codigos.Rows(i2).Item(i1)
                 Next
             Next
         End If
         'Columna codigo de orden
-        Dim nColumOr As New DataColumn("CodOrden", GetType(Integer))
+        Dim ColumnaOrden As New DataColumn("CodOrden", GetType(Integer))
         ' CodOrden keeps each row's position from before the sort below, which reorders rows when
         ' FromDALVOLOR is set. Series are charted by it instead of by the row index.
-        DT_Contenido.Columns.Add(nColumOr)
+        DT_Contenido.Columns.Add(ColumnaOrden)
         For i2 = 0 To DT_Codigos.Rows.Count - 1
             DT_Contenido.Rows(i2).Item("CodOrden") = i2
         Next
@@ -147,25 +147,25 @@ Public Class Charter_Add
         ' fixed names keep the sort expression independent of the label text. ToTable returns the
         ' rows in sorted order, so the lists come out ordered by type, then name.
         If FromDALVOLOR Then
-            Dim DvImport As New DataView(DT_Contenido)
-            DvImport.Table.Columns(0).ColumnName = "TipoDALVOLOR123"
-            DvImport.Table.Columns(1).ColumnName = "NomDALVOLOR123"
-            DvImport.Sort = "TipoDALVOLOR123  ASC, NomDALVOLOR123 ASC"
-            DT_Contenido = DvImport.ToTable
+            Dim Vista As New DataView(DT_Contenido)
+            Vista.Table.Columns(0).ColumnName = "TipoDALVOLOR123"
+            Vista.Table.Columns(1).ColumnName = "NomDALVOLOR123"
+            Vista.Sort = "TipoDALVOLOR123  ASC, NomDALVOLOR123 ASC"
+            DT_Contenido = Vista.ToTable
         End If
-        If 0 < vtredim Then
+        If 0 < NumNiveles Then
             CB_S8.DataSource = Nothing
-            Dim nDtTem As DataTable
+            Dim TablaNivel As DataTable
             cargaDatos = True
-            ' Top level: distinct pairs of name column 0 and code column vtredim.
-            nDtTem = DT_Contenido.Select().CopyToDataTable.DefaultView.ToTable(True, {DT_Contenido.Columns(0).ColumnName, DT_Contenido.Columns(0 + vtredim).ColumnName})
-            CB_S8.DataSource = nDtTem
-            CB_S8.DisplayMember = nDtTem.Columns(0).ColumnName
-            CB_S8.ValueMember = nDtTem.Columns(1).ColumnName
+            ' Top level: distinct pairs of name column 0 and code column NumNiveles.
+            TablaNivel = DT_Contenido.Select().CopyToDataTable.DefaultView.ToTable(True, {DT_Contenido.Columns(0).ColumnName, DT_Contenido.Columns(0 + NumNiveles).ColumnName})
+            CB_S8.DataSource = TablaNivel
+            CB_S8.DisplayMember = TablaNivel.Columns(0).ColumnName
+            CB_S8.ValueMember = TablaNivel.Columns(1).ColumnName
             cargaDatos = False
             CB_S8.SelectedIndex = -1
             ' Selecting index 0 starts the cascade that fills every lower list. With FromDALVOLOR the
-            ' selection is left to ElegirElemetosAQUATOOL.
+            ' selection is left to ElegirElementosAQUATOOL.
             If Not FromDALVOLOR Then
                 CB_S8.SelectedIndex = 0
             End If
@@ -184,7 +184,7 @@ Public Class Charter_Add
             CB_SR_Mensual.Visible = False
             CB_SR_Meses.Visible = False
         End If
-        If FromDALVOLOR Then ElegirElemetosAQUATOOL()
+        If FromDALVOLOR Then ElegirElementosAQUATOOL()
     End Sub
 
     Sub CreaVectorAquaTool()
@@ -294,15 +294,15 @@ Public Class Charter_Add
         End If
     End Sub
 
-    Sub ElegirElemetosAQUATOOL()
-        Dim Iresul As Integer
-        Dim ExisteOrden As Boolean = False
-        ' An unlisted model leaves Iresul at 0, the same row as SIMGES.
+    Sub ElegirElementosAQUATOOL()
+        Dim FilaModelo As Integer
+        Dim Encontrado As Boolean = False
+        ' An unlisted model leaves FilaModelo at 0, the same row as SIMGES.
         Select Case Modelo
-            Case "SIMGES" : Iresul = 0
-            Case "GESCAL" : Iresul = 1
-            Case "OPTIGES" : Iresul = 0
-            Case "SIMRISK" : Iresul = 3
+            Case "SIMGES" : FilaModelo = 0
+            Case "GESCAL" : FilaModelo = 1
+            Case "OPTIGES" : FilaModelo = 0
+            Case "SIMRISK" : FilaModelo = 3
         End Select
         ' Type 10 has no result series, so nothing is selected or charted.
         If TipoElement = 10 Then
@@ -313,10 +313,10 @@ Public Class Charter_Add
                 ' they are searched.
                 CB_S8.SelectedValue = TipoElement
             Else
-                CB_S8.Text = ElemTipoDALVOLOR(Iresul, TipoElement)
+                CB_S8.Text = ElemTipoDALVOLOR(FilaModelo, TipoElement)
             End If
 
-            If Iresul = 0 Then
+            If FilaModelo = 0 Then
                 If TipoElement = 40 Or TipoElement = 120 Then
                     ' For these two types the element sits on the third level. Every CB_S7 entry
                     ' is selected in turn, which refills CB_S6, and CB_S6 is scanned for the code
@@ -327,34 +327,34 @@ Public Class Charter_Add
                             CB_S6.SelectedIndex = iToma
                             If CodDALVOLOR <> -1 Then
                                 If CB_S6.SelectedValue = CodDALVOLOR Then
-                                    ExisteOrden = True
+                                    Encontrado = True
                                     ' Leaves both loops with the match still selected and charts
                                     ' it.
                                     GoTo Graficar
                                 End If
                             Else
                                 If CB_S6.Text = NomElement Then
-                                    ExisteOrden = True
+                                    Encontrado = True
                                     GoTo Graficar
                                 End If
                             End If
                         Next
                     Next
                     ' No match: CB_S7 is deselected and nothing is charted.
-                    If ExisteOrden = False Then
+                    If Encontrado = False Then
                         CB_S7.SelectedIndex = -1
                         Exit Sub
                     End If
                 Else
                     If CodDALVOLOR <> -1 Then
                         CB_S7.SelectedValue = CodDALVOLOR
-                        CB_S6.SelectedValue = CodResult(Iresul, TipoElement)
+                        CB_S6.SelectedValue = CodResult(FilaModelo, TipoElement)
                     Else
                         CB_S7.Text = NomElement
-                        CB_S6.Text = ElemResultDALVOLOR(Iresul, TipoElement)
+                        CB_S6.Text = ElemResultDALVOLOR(FilaModelo, TipoElement)
                     End If
                 End If
-            ElseIf Iresul = 1 Or Iresul = 3 Then
+            ElseIf FilaModelo = 1 Or FilaModelo = 3 Then
                 Try
                     If CodDALVOLOR <> -1 Then
                         CB_S7.SelectedValue = CodDALVOLOR
@@ -390,22 +390,22 @@ Graficar:
         CB_S5.SelectedIndex = -1 : CB_S5.DataSource = Nothing
         CB_S6.SelectedIndex = -1 : CB_S6.DataSource = Nothing
         CB_S7.DataSource = Nothing
-        Dim vtredim As Integer = LectorDatos.DameEtiquetasDespleg.Length
-        If 1 < vtredim Then
-            Dim nFiltro As String = "[" & DT_Contenido.Columns(0 + vtredim).ColumnName & "]=" & CB_S8.SelectedValue & ""
-            Dim nDtTem As DataTable
+        Dim NumNiveles As Integer = LectorDatos.DameEtiquetasDespleg.Length
+        If 1 < NumNiveles Then
+            Dim Filtro As String = "[" & DT_Contenido.Columns(0 + NumNiveles).ColumnName & "]=" & CB_S8.SelectedValue & ""
+            Dim TablaNivel As DataTable
             ' Binding a DataSource raises SelectedIndexChanged on the list being filled. The
             ' shared flag makes every handler return early, so only the explicit selection below
             ' drives the cascade. It must be cleared before that selection or the chain stops
             ' here.
             cargaDatos = True
-            ' Each level reads its names from column k and its codes from column k + vtredim,
+            ' Each level reads its names from column k and its codes from column k + NumNiveles,
             ' keeping distinct pairs. The filter uses values taken from existing rows, so it
             ' matches at least one row; CopyToDataTable throws on an empty result.
-            nDtTem = DT_Contenido.Select(nFiltro).CopyToDataTable.DefaultView.ToTable(True, {DT_Contenido.Columns(1).ColumnName, DT_Contenido.Columns(1 + vtredim).ColumnName})
-            CB_S7.DataSource = nDtTem
-            CB_S7.DisplayMember = nDtTem.Columns(0).ColumnName
-            CB_S7.ValueMember = nDtTem.Columns(1).ColumnName
+            TablaNivel = DT_Contenido.Select(Filtro).CopyToDataTable.DefaultView.ToTable(True, {DT_Contenido.Columns(1).ColumnName, DT_Contenido.Columns(1 + NumNiveles).ColumnName})
+            CB_S7.DataSource = TablaNivel
+            CB_S7.DisplayMember = TablaNivel.Columns(0).ColumnName
+            CB_S7.ValueMember = TablaNivel.Columns(1).ColumnName
             cargaDatos = False
         End If
         ' Binding usually leaves index 0 already selected. Resetting to -1 first makes the next
@@ -423,15 +423,15 @@ Graficar:
                 LB_S7.Text = "Nombre del Acuífero"
                 LB_S6.Text = "Nombre del Parámetro"
             Else
-                Dim EtiCabf() As String = LectorDatos.DameEtiquetasDespleg
-                LB_S7.Text = EtiCabf(1)
-                LB_S6.Text = EtiCabf(2)
+                Dim Etiquetas() As String = LectorDatos.DameEtiquetasDespleg
+                LB_S7.Text = Etiquetas(1)
+                LB_S6.Text = Etiquetas(2)
             End If
         End If
     End Sub
 
     Private Sub CB_S7_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CB_S7.SelectedIndexChanged
-        Dim iElem As Integer
+        Dim FilaModelo As Integer
         If cargaDatos = True Then Exit Sub
         If CB_S7.SelectedIndex = -1 Then Exit Sub
         CB_S1.SelectedIndex = -1 : CB_S1.DataSource = Nothing
@@ -440,34 +440,34 @@ Graficar:
         CB_S4.SelectedIndex = -1 : CB_S4.DataSource = Nothing
         CB_S5.SelectedIndex = -1 : CB_S5.DataSource = Nothing
         CB_S6.DataSource = Nothing
-        Dim vtredim As Integer = LectorDatos.DameEtiquetasDespleg.Length
-        If 2 < vtredim Then
-            Dim nFiltro As String = "[" & DT_Contenido.Columns(0 + vtredim).ColumnName & "]='" & CB_S8.SelectedValue & "' AND [" & DT_Contenido.Columns(1 + vtredim).ColumnName & "]='" & CB_S7.SelectedValue & "'"
-            Dim nDtTem As DataTable
+        Dim NumNiveles As Integer = LectorDatos.DameEtiquetasDespleg.Length
+        If 2 < NumNiveles Then
+            Dim Filtro As String = "[" & DT_Contenido.Columns(0 + NumNiveles).ColumnName & "]='" & CB_S8.SelectedValue & "' AND [" & DT_Contenido.Columns(1 + NumNiveles).ColumnName & "]='" & CB_S7.SelectedValue & "'"
+            Dim TablaNivel As DataTable
             cargaDatos = True
-            nDtTem = DT_Contenido.Select(nFiltro).CopyToDataTable.DefaultView.ToTable(True, {DT_Contenido.Columns(2).ColumnName, DT_Contenido.Columns(2 + vtredim).ColumnName})
-            CB_S6.DataSource = nDtTem
-            CB_S6.DisplayMember = nDtTem.Columns(0).ColumnName
-            CB_S6.ValueMember = nDtTem.Columns(1).ColumnName
+            TablaNivel = DT_Contenido.Select(Filtro).CopyToDataTable.DefaultView.ToTable(True, {DT_Contenido.Columns(2).ColumnName, DT_Contenido.Columns(2 + NumNiveles).ColumnName})
+            CB_S6.DataSource = TablaNivel
+            CB_S6.DisplayMember = TablaNivel.Columns(0).ColumnName
+            CB_S6.ValueMember = TablaNivel.Columns(1).ColumnName
             cargaDatos = False
         End If
         FindWidthForDropDown(CB_S6) : CB_S6.SelectedIndex = -1
         If CB_S6.Items.Count > 0 Then
             If FromDALVOLOR Then
                 Select Case Modelo
-                    Case "SIMGES" : iElem = 0
-                    Case "GESCAL" : iElem = 1
-                    Case "OPTIGES" : iElem = 0
-                    Case "SIMRISK" : iElem = 3
+                    Case "SIMGES" : FilaModelo = 0
+                    Case "GESCAL" : FilaModelo = 1
+                    Case "OPTIGES" : FilaModelo = 0
+                    Case "SIMRISK" : FilaModelo = 3
                 End Select
-                If iElem = 0 Then
+                If FilaModelo = 0 Then
                     ' The result is picked through CodResult for the selected element type, or by
                     ' its name in ElemResultDALVOLOR when elements are matched by name. Other
                     ' models take the first result.
                     If CodDALVOLOR <> -1 Then
-                        CB_S6.SelectedValue = CodResult(iElem, CB_S8.SelectedValue)
+                        CB_S6.SelectedValue = CodResult(FilaModelo, CB_S8.SelectedValue)
                     Else
-                        CB_S6.Text = ElemResultDALVOLOR(iElem, CB_S8.SelectedValue)
+                        CB_S6.Text = ElemResultDALVOLOR(FilaModelo, CB_S8.SelectedValue)
                     End If
                 Else
                     CB_S6.SelectedIndex = 0
@@ -487,15 +487,15 @@ Graficar:
         CB_S3.SelectedIndex = -1 : CB_S3.DataSource = Nothing
         CB_S4.SelectedIndex = -1 : CB_S4.DataSource = Nothing
         CB_S5.DataSource = Nothing
-        Dim vtredim As Integer = LectorDatos.DameEtiquetasDespleg.Length
-        If 3 < vtredim Then
-            Dim nFiltro As String = "[" & DT_Contenido.Columns(0 + vtredim).ColumnName & "]='" & CB_S8.SelectedValue & "' AND [" & DT_Contenido.Columns(1 + vtredim).ColumnName & "]='" & CB_S7.SelectedValue & "' AND [" & DT_Contenido.Columns(2 + vtredim).ColumnName & "]='" & CB_S6.SelectedValue & "'"
-            Dim nDtTem As DataTable
+        Dim NumNiveles As Integer = LectorDatos.DameEtiquetasDespleg.Length
+        If 3 < NumNiveles Then
+            Dim Filtro As String = "[" & DT_Contenido.Columns(0 + NumNiveles).ColumnName & "]='" & CB_S8.SelectedValue & "' AND [" & DT_Contenido.Columns(1 + NumNiveles).ColumnName & "]='" & CB_S7.SelectedValue & "' AND [" & DT_Contenido.Columns(2 + NumNiveles).ColumnName & "]='" & CB_S6.SelectedValue & "'"
+            Dim TablaNivel As DataTable
             cargaDatos = True
-            nDtTem = DT_Contenido.Select(nFiltro).CopyToDataTable.DefaultView.ToTable(True, {DT_Contenido.Columns(3).ColumnName, DT_Contenido.Columns(3 + vtredim).ColumnName})
-            CB_S5.DataSource = nDtTem
-            CB_S5.DisplayMember = nDtTem.Columns(0).ColumnName
-            CB_S5.ValueMember = nDtTem.Columns(1).ColumnName
+            TablaNivel = DT_Contenido.Select(Filtro).CopyToDataTable.DefaultView.ToTable(True, {DT_Contenido.Columns(3).ColumnName, DT_Contenido.Columns(3 + NumNiveles).ColumnName})
+            CB_S5.DataSource = TablaNivel
+            CB_S5.DisplayMember = TablaNivel.Columns(0).ColumnName
+            CB_S5.ValueMember = TablaNivel.Columns(1).ColumnName
             cargaDatos = False
         End If
         FindWidthForDropDown(CB_S5) : CB_S5.SelectedIndex = -1
@@ -522,15 +522,15 @@ Graficar:
         CB_S2.SelectedIndex = -1 : CB_S2.DataSource = Nothing
         CB_S3.SelectedIndex = -1 : CB_S3.DataSource = Nothing
         CB_S4.DataSource = Nothing
-        Dim vtredim As Integer = LectorDatos.DameEtiquetasDespleg.Length
-        If 4 < vtredim Then
-            Dim nFiltro As String = "[" & DT_Contenido.Columns(0 + vtredim).ColumnName & "]='" & CB_S8.SelectedValue & "' AND [" & DT_Contenido.Columns(1 + vtredim).ColumnName & "]='" & CB_S7.SelectedValue & "' AND [" & DT_Contenido.Columns(2 + vtredim).ColumnName & "]='" & CB_S6.SelectedValue & "' AND [" & DT_Contenido.Columns(3 + vtredim).ColumnName & "]='" & CB_S5.SelectedValue & "'"
-            Dim nDtTem As DataTable
+        Dim NumNiveles As Integer = LectorDatos.DameEtiquetasDespleg.Length
+        If 4 < NumNiveles Then
+            Dim Filtro As String = "[" & DT_Contenido.Columns(0 + NumNiveles).ColumnName & "]='" & CB_S8.SelectedValue & "' AND [" & DT_Contenido.Columns(1 + NumNiveles).ColumnName & "]='" & CB_S7.SelectedValue & "' AND [" & DT_Contenido.Columns(2 + NumNiveles).ColumnName & "]='" & CB_S6.SelectedValue & "' AND [" & DT_Contenido.Columns(3 + NumNiveles).ColumnName & "]='" & CB_S5.SelectedValue & "'"
+            Dim TablaNivel As DataTable
             cargaDatos = True
-            nDtTem = DT_Contenido.Select(nFiltro).CopyToDataTable.DefaultView.ToTable(True, {DT_Contenido.Columns(4).ColumnName, DT_Contenido.Columns(4 + vtredim).ColumnName})
-            CB_S4.DataSource = nDtTem
-            CB_S4.DisplayMember = nDtTem.Columns(0).ColumnName
-            CB_S4.ValueMember = nDtTem.Columns(1).ColumnName
+            TablaNivel = DT_Contenido.Select(Filtro).CopyToDataTable.DefaultView.ToTable(True, {DT_Contenido.Columns(4).ColumnName, DT_Contenido.Columns(4 + NumNiveles).ColumnName})
+            CB_S4.DataSource = TablaNivel
+            CB_S4.DisplayMember = TablaNivel.Columns(0).ColumnName
+            CB_S4.ValueMember = TablaNivel.Columns(1).ColumnName
             cargaDatos = False
         End If
         FindWidthForDropDown(CB_S4) : CB_S4.SelectedIndex = -1
@@ -543,15 +543,15 @@ Graficar:
         CB_S1.SelectedIndex = -1 : CB_S1.DataSource = Nothing
         CB_S2.SelectedIndex = -1 : CB_S2.DataSource = Nothing
         CB_S3.DataSource = Nothing
-        Dim vtredim As Integer = LectorDatos.DameEtiquetasDespleg.Length
-        If 5 < vtredim Then
-            Dim nFiltro As String = "[" & DT_Contenido.Columns(0 + vtredim).ColumnName & "]='" & CB_S8.SelectedValue & "' AND [" & DT_Contenido.Columns(1 + vtredim).ColumnName & "]='" & CB_S7.SelectedValue & "' AND [" & DT_Contenido.Columns(2 + vtredim).ColumnName & "]='" & CB_S6.SelectedValue & "' AND [" & DT_Contenido.Columns(3 + vtredim).ColumnName & "]='" & CB_S5.SelectedValue & "' AND [" & DT_Contenido.Columns(4 + vtredim).ColumnName & "]='" & CB_S4.SelectedValue & "'"
-            Dim nDtTem As DataTable
+        Dim NumNiveles As Integer = LectorDatos.DameEtiquetasDespleg.Length
+        If 5 < NumNiveles Then
+            Dim Filtro As String = "[" & DT_Contenido.Columns(0 + NumNiveles).ColumnName & "]='" & CB_S8.SelectedValue & "' AND [" & DT_Contenido.Columns(1 + NumNiveles).ColumnName & "]='" & CB_S7.SelectedValue & "' AND [" & DT_Contenido.Columns(2 + NumNiveles).ColumnName & "]='" & CB_S6.SelectedValue & "' AND [" & DT_Contenido.Columns(3 + NumNiveles).ColumnName & "]='" & CB_S5.SelectedValue & "' AND [" & DT_Contenido.Columns(4 + NumNiveles).ColumnName & "]='" & CB_S4.SelectedValue & "'"
+            Dim TablaNivel As DataTable
             cargaDatos = True
-            nDtTem = DT_Contenido.Select(nFiltro).CopyToDataTable.DefaultView.ToTable(True, {DT_Contenido.Columns(5).ColumnName, DT_Contenido.Columns(5 + vtredim).ColumnName})
-            CB_S3.DataSource = nDtTem
-            CB_S3.DisplayMember = nDtTem.Columns(0).ColumnName
-            CB_S3.ValueMember = nDtTem.Columns(1).ColumnName
+            TablaNivel = DT_Contenido.Select(Filtro).CopyToDataTable.DefaultView.ToTable(True, {DT_Contenido.Columns(5).ColumnName, DT_Contenido.Columns(5 + NumNiveles).ColumnName})
+            CB_S3.DataSource = TablaNivel
+            CB_S3.DisplayMember = TablaNivel.Columns(0).ColumnName
+            CB_S3.ValueMember = TablaNivel.Columns(1).ColumnName
             cargaDatos = False
         End If
         FindWidthForDropDown(CB_S3) : CB_S3.SelectedIndex = -1
@@ -563,15 +563,15 @@ Graficar:
         If CB_S3.SelectedIndex = -1 Then Exit Sub
         CB_S1.SelectedIndex = -1 : CB_S1.DataSource = Nothing
         CB_S2.DataSource = Nothing
-        Dim vtredim As Integer = LectorDatos.DameEtiquetasDespleg.Length
-        If 6 < vtredim Then
-            Dim nFiltro As String = "[" & DT_Contenido.Columns(0 + vtredim).ColumnName & "]='" & CB_S8.SelectedValue & "' AND [" & DT_Contenido.Columns(1 + vtredim).ColumnName & "]='" & CB_S7.SelectedValue & "' AND [" & DT_Contenido.Columns(2 + vtredim).ColumnName & "]='" & CB_S6.SelectedValue & "' AND [" & DT_Contenido.Columns(3 + vtredim).ColumnName & "]='" & CB_S5.SelectedValue & "' AND [" & DT_Contenido.Columns(4 + vtredim).ColumnName & "]='" & CB_S4.SelectedValue & "' AND [" & DT_Contenido.Columns(5 + vtredim).ColumnName & "]='" & CB_S3.SelectedValue & "'"
-            Dim nDtTem As DataTable
+        Dim NumNiveles As Integer = LectorDatos.DameEtiquetasDespleg.Length
+        If 6 < NumNiveles Then
+            Dim Filtro As String = "[" & DT_Contenido.Columns(0 + NumNiveles).ColumnName & "]='" & CB_S8.SelectedValue & "' AND [" & DT_Contenido.Columns(1 + NumNiveles).ColumnName & "]='" & CB_S7.SelectedValue & "' AND [" & DT_Contenido.Columns(2 + NumNiveles).ColumnName & "]='" & CB_S6.SelectedValue & "' AND [" & DT_Contenido.Columns(3 + NumNiveles).ColumnName & "]='" & CB_S5.SelectedValue & "' AND [" & DT_Contenido.Columns(4 + NumNiveles).ColumnName & "]='" & CB_S4.SelectedValue & "' AND [" & DT_Contenido.Columns(5 + NumNiveles).ColumnName & "]='" & CB_S3.SelectedValue & "'"
+            Dim TablaNivel As DataTable
             cargaDatos = True
-            nDtTem = DT_Contenido.Select(nFiltro).CopyToDataTable.DefaultView.ToTable(True, {DT_Contenido.Columns(6).ColumnName, DT_Contenido.Columns(6 + vtredim).ColumnName})
-            CB_S2.DataSource = nDtTem
-            CB_S2.DisplayMember = nDtTem.Columns(0).ColumnName
-            CB_S2.ValueMember = nDtTem.Columns(1).ColumnName
+            TablaNivel = DT_Contenido.Select(Filtro).CopyToDataTable.DefaultView.ToTable(True, {DT_Contenido.Columns(6).ColumnName, DT_Contenido.Columns(6 + NumNiveles).ColumnName})
+            CB_S2.DataSource = TablaNivel
+            CB_S2.DisplayMember = TablaNivel.Columns(0).ColumnName
+            CB_S2.ValueMember = TablaNivel.Columns(1).ColumnName
             cargaDatos = False
         End If
         FindWidthForDropDown(CB_S2) : CB_S2.SelectedIndex = -1
@@ -582,15 +582,15 @@ Graficar:
         If cargaDatos = True Then Exit Sub
         If CB_S2.SelectedIndex = -1 Then Exit Sub
         CB_S1.DataSource = Nothing
-        Dim vtredim As Integer = LectorDatos.DameEtiquetasDespleg.Length
-        If 7 < vtredim Then
-            Dim nFiltro As String = "[" & DT_Contenido.Columns(0 + vtredim).ColumnName & "]='" & CB_S8.SelectedValue & "' AND [" & DT_Contenido.Columns(1 + vtredim).ColumnName & "]='" & CB_S7.SelectedValue & "' AND [" & DT_Contenido.Columns(2 + vtredim).ColumnName & "]='" & CB_S6.SelectedValue & "' AND [" & DT_Contenido.Columns(3 + vtredim).ColumnName & "]='" & CB_S5.SelectedValue & "' AND [" & DT_Contenido.Columns(4 + vtredim).ColumnName & "]='" & CB_S4.SelectedValue & "' AND [" & DT_Contenido.Columns(5 + vtredim).ColumnName & "]='" & CB_S3.SelectedValue & "' AND [" & DT_Contenido.Columns(6 + vtredim).ColumnName & "]='" & CB_S2.SelectedValue & "'"
-            Dim nDtTem As DataTable
+        Dim NumNiveles As Integer = LectorDatos.DameEtiquetasDespleg.Length
+        If 7 < NumNiveles Then
+            Dim Filtro As String = "[" & DT_Contenido.Columns(0 + NumNiveles).ColumnName & "]='" & CB_S8.SelectedValue & "' AND [" & DT_Contenido.Columns(1 + NumNiveles).ColumnName & "]='" & CB_S7.SelectedValue & "' AND [" & DT_Contenido.Columns(2 + NumNiveles).ColumnName & "]='" & CB_S6.SelectedValue & "' AND [" & DT_Contenido.Columns(3 + NumNiveles).ColumnName & "]='" & CB_S5.SelectedValue & "' AND [" & DT_Contenido.Columns(4 + NumNiveles).ColumnName & "]='" & CB_S4.SelectedValue & "' AND [" & DT_Contenido.Columns(5 + NumNiveles).ColumnName & "]='" & CB_S3.SelectedValue & "' AND [" & DT_Contenido.Columns(6 + NumNiveles).ColumnName & "]='" & CB_S2.SelectedValue & "'"
+            Dim TablaNivel As DataTable
             cargaDatos = True
-            nDtTem = DT_Contenido.Select(nFiltro).CopyToDataTable.DefaultView.ToTable(True, {DT_Contenido.Columns(7).ColumnName, DT_Contenido.Columns(7 + vtredim).ColumnName})
-            CB_S1.DataSource = nDtTem
-            CB_S1.DisplayMember = nDtTem.Columns(0).ColumnName
-            CB_S1.ValueMember = nDtTem.Columns(1).ColumnName
+            TablaNivel = DT_Contenido.Select(Filtro).CopyToDataTable.DefaultView.ToTable(True, {DT_Contenido.Columns(7).ColumnName, DT_Contenido.Columns(7 + NumNiveles).ColumnName})
+            CB_S1.DataSource = TablaNivel
+            CB_S1.DisplayMember = TablaNivel.Columns(0).ColumnName
+            CB_S1.ValueMember = TablaNivel.Columns(1).ColumnName
             cargaDatos = False
         End If
         FindWidthForDropDown(CB_S1) : CB_S1.SelectedIndex = -1
@@ -620,14 +620,14 @@ Graficar:
     End Sub
 
     Sub anyadirSerie()
-        Dim vtredim As Integer = LectorDatos.DameEtiquetasDespleg.Length
+        Dim NumNiveles As Integer = LectorDatos.DameEtiquetasDespleg.Length
         ' One name and one code per visible level, gathered in the same control order as in
         ' Charter_Add_Load.
-        Dim nombreDesp(vtredim - 1) As String
-        Dim nCodigoDesp(vtredim - 1) As Integer
-        Dim nContaCb As Integer = 0
+        Dim nombreDesp(NumNiveles - 1) As String
+        Dim nCodigoDesp(NumNiveles - 1) As Integer
+        Dim Nivel As Integer = 0
         For Each ctr As Control In GroupBox1.Controls
-            If nContaCb < vtredim Then
+            If Nivel < NumNiveles Then
                 If TypeOf ctr Is ComboBox Then
                     If DirectCast(ctr, ComboBox).Visible = True Then
                         ' Any visible level without a selection stops the add.
@@ -635,24 +635,23 @@ Graficar:
                             GrafPrincipal.CambiarMensaje = "Hay algún desplegable sin datos."
                             Exit Sub
                         End If
-                        nombreDesp(nContaCb) = DirectCast(ctr, ComboBox).Text
-                        nCodigoDesp(nContaCb) = DirectCast(ctr, ComboBox).SelectedValue
-                        nContaCb += 1
+                        nombreDesp(Nivel) = DirectCast(ctr, ComboBox).Text
+                        nCodigoDesp(Nivel) = DirectCast(ctr, ComboBox).SelectedValue
+                        Nivel += 1
                     End If
                 End If
             End If
         Next
         Dim filas As Integer = DT_Contenido.Rows.Count
-        Dim columnas As Integer = DT_Contenido.Columns.Count
         Dim existeSerie As Boolean = False
         Dim claveCodigo As Integer = -1
         Dim claveIndex As Integer = -1
         For j = 0 To filas - 1
-            For i2 = vtredim - 1 To 0 Step -1
+            For i2 = NumNiveles - 1 To 0 Step -1
                 ' Compares codes from the last level back to the first and stops at the first
                 ' mismatch. existeSerie is true after the inner loop only when every level
                 ' matched. The first matching row in table order wins.
-                If DT_Contenido.Rows(j).Item(i2 + vtredim) = nCodigoDesp(i2) Then
+                If DT_Contenido.Rows(j).Item(i2 + NumNiveles) = nCodigoDesp(i2) Then
                     existeSerie = True
                 Else
                     existeSerie = False
@@ -670,14 +669,14 @@ Graficar:
             GrafPrincipal.CambiarMensaje = "No se encuentra ninguna serie con esa combinación de resultados para graficar."
         Else
             If LectorDatos.CodFecha <> -14 Then
-                Dim NomSelect As String = ""
-                For i1 = 0 To vtredim - 1
-                    NomSelect &= "[" & DT_Contenido.Columns(i1 + vtredim).ColumnName & "] = " & nCodigoDesp(i1) & " AND "
+                Dim FiltroCodigos As String = ""
+                For i1 = 0 To NumNiveles - 1
+                    FiltroCodigos &= "[" & DT_Contenido.Columns(i1 + NumNiveles).ColumnName & "] = " & nCodigoDesp(i1) & " AND "
                 Next
                 ' Drops the last " AND ", which is five characters long.
-                NomSelect = NomSelect.Remove(NomSelect.Length - 5, 5)
+                FiltroCodigos = FiltroCodigos.Remove(FiltroCodigos.Length - 5, 5)
                 Dim DT_Consulta As DataTable
-                DT_Consulta = DT_Contenido.Select(NomSelect).CopyToDataTable.DefaultView.ToTable(False, DT_Contenido.Columns(0).ColumnName)
+                DT_Consulta = DT_Contenido.Select(FiltroCodigos).CopyToDataTable.DefaultView.ToTable(False, DT_Contenido.Columns(0).ColumnName)
                 ' Several rows share every code: the user is told, and the first row found above
                 ' is charted.
                 If DT_Consulta.Rows.Count > 1 Then
@@ -685,7 +684,7 @@ Graficar:
                 End If
             End If
             Dim TituloSerie As String = ""
-            For i1 = 0 To vtredim - 1
+            For i1 = 0 To NumNiveles - 1
                 TituloSerie &= nombreDesp(i1) & " - "
             Next
             ' Example: names a, b, c give "a - b - c - ", trimmed to "a - b - c". The trims also
@@ -721,19 +720,19 @@ Graficar:
                         GrafPrincipal.AnyadirSerie(LectorDatos.DameVetorValoresX(DT_Contenido.Rows(claveIndex + i1).Item("CodOrden")), DT_Contenido.Rows(claveIndex + i1).Item("CodOrden"))
                         GrafPrincipal.Chart1.Series(i1).Color = vtColores(i1)
                     Next
-                    Dim codGraf As Integer = 0
+                    Dim CodResultadoGraf As Integer = 0
                     ' Takes the third-level code of the first row whose first and third names
-                    ' equal the visible texts. When none matches, codGraf stays 0 and the axis
-                    ' title is left unchanged.
+                    ' equal the visible texts. When none matches, CodResultadoGraf stays 0 and the
+                    ' axis title is left unchanged.
                     For i1 = 0 To DT_Codigos.Rows.Count - 1
                         If DT_Contenido.Rows(i1).Item(0) = CB_S8.Text Then
                             If DT_Contenido.Rows(i1).Item(2) = CB_S6.Text Then
-                                codGraf = DT_Contenido.Rows(i1).Item(2 + vtredim)
+                                CodResultadoGraf = DT_Contenido.Rows(i1).Item(2 + NumNiveles)
                                 Exit For
                             End If
                         End If
                     Next
-                    Select Case codGraf
+                    Select Case CodResultadoGraf
                         Case 422, 712, 714, 716, 718 'parámetro de control
                             'cambiar a type stacked
                             For i1 = 0 To GrafPrincipal.Chart1.Series.Count - 1
@@ -749,7 +748,7 @@ Graficar:
                     End Select
                     GrafPrincipal.TítuloPrincipal = TituloSerie
                 Else
-                    Dim numeroSerie As Integer
+                    Dim IndiceSerie As Integer
                     If CB_SR_Meses.SelectedIndex = -1 Then
                         GrafPrincipal.CambiarMensaje = "No hay ningún mes seleccionado."
                         Exit Sub
@@ -762,28 +761,28 @@ Graficar:
                         GrafPrincipal.CambiarMensaje = "Ya ha añadido esta serie."
                         Exit Sub
                     End Try
-                    numeroSerie = GrafPrincipal.Chart1.Series.Count - 1
+                    IndiceSerie = GrafPrincipal.Chart1.Series.Count - 1
                     LectorDatos.TipoSerie = ControlDatosLib.TipoSeries.Series_Sin_Final
-                    GrafPrincipal.Chart1.Series(numeroSerie).XValueType = DataVisualization.Charting.ChartValueType.Auto
+                    GrafPrincipal.Chart1.Series(IndiceSerie).XValueType = DataVisualization.Charting.ChartValueType.Auto
                     GrafPrincipal.Chart1.ChartAreas(0).AxisX.LabelStyle.Format = ""
 
                     For i1 = 0 To numeroSeries
-                        Dim NuevaS As String() = LectorDatos.DameSerie(DT_Contenido.Rows(claveIndex + i1).Item("CodOrden"))
+                        Dim ValoresSerie As String() = LectorDatos.DameSerie(DT_Contenido.Rows(claveIndex + i1).Item("CodOrden"))
                         ' X is 100 minus the stored value, e.g. 10 becomes 90, giving
                         ' non-exceedance probability. Y is the entry of the chosen month, so the
                         ' month list order must match the order of each series array.
-                        GrafPrincipal.Chart1.Series(numeroSerie).Points. _
-                            AddXY((100 - CDbl(LectorDatos.DameVetorValoresX(DT_Contenido.Rows(claveIndex + i1).Item("CodOrden")))), NuevaS(CB_SR_Meses.SelectedIndex))
+                        GrafPrincipal.Chart1.Series(IndiceSerie).Points. _
+                            AddXY((100 - CDbl(LectorDatos.DameVetorValoresX(DT_Contenido.Rows(claveIndex + i1).Item("CodOrden")))), ValoresSerie(CB_SR_Meses.SelectedIndex))
                     Next
                     GrafPrincipal.CargarSeriesEdicion("")
                     GrafPrincipal.Chart1.ChartAreas(0).AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Number
                     GrafPrincipal.TítuloPrincipal = "Probabilidad de no excedencia en " & CB_S7.Text
                     GrafPrincipal.TituloEjeX = "Probabilidad"
                     GrafPrincipal.TituloEjeY = "Volumen"
-                    GrafPrincipal.Chart1.Series(numeroSerie).BorderWidth = 2
-                    GrafPrincipal.Chart1.Series(numeroSerie).ChartType = DataVisualization.Charting.SeriesChartType.Line
-                    GrafPrincipal.Chart1.Series(numeroSerie).ToolTip = "#VALX - #VALY"
-                    GrafPrincipal.Chart1.Series(numeroSerie).ChartArea = "ChartArea1"
+                    GrafPrincipal.Chart1.Series(IndiceSerie).BorderWidth = 2
+                    GrafPrincipal.Chart1.Series(IndiceSerie).ChartType = DataVisualization.Charting.SeriesChartType.Line
+                    GrafPrincipal.Chart1.Series(IndiceSerie).ToolTip = "#VALX - #VALY"
+                    GrafPrincipal.Chart1.Series(IndiceSerie).ChartArea = "ChartArea1"
                     GrafPrincipal.BT_Refresh.Enabled = False
                     GrafPrincipal.BT_Table.Enabled = False
                 End If
@@ -802,46 +801,46 @@ Graficar:
     ''' Widens the drop-down list to the widest item text, never narrower than the box. Bound items
     ''' are DataRowView and are read through DisplayMember; unbound items must be strings.
     ''' </summary>
-    Private Sub FindWidthForDropDown(ByVal ComboBox As ComboBox)
-        Dim graficos As Graphics = ComboBox.CreateGraphics
-        Dim listContainsDBItem As Boolean = ComboBox.DataSource IsNot Nothing AndAlso ComboBox.DisplayMember <> ""
-        Dim maxItemWidth As Integer = ComboBox.Width
+    Private Sub FindWidthForDropDown(ByVal Lista As ComboBox)
+        Dim graficos As Graphics = Lista.CreateGraphics
+        Dim listContainsDBItem As Boolean = Lista.DataSource IsNot Nothing AndAlso Lista.DisplayMember <> ""
+        Dim maxItemWidth As Integer = Lista.Width
         Dim itemString As String
         Dim itemWidth As Integer
-        For i As Integer = 0 To ComboBox.Items.Count - 1
+        For i As Integer = 0 To Lista.Items.Count - 1
             If listContainsDBItem Then
-                itemString = DirectCast(DirectCast(ComboBox.Items(i), _
-                          System.Data.DataRowView)(ComboBox.DisplayMember), String)
+                itemString = DirectCast(DirectCast(Lista.Items(i), _
+                          System.Data.DataRowView)(Lista.DisplayMember), String)
             Else
-                itemString = DirectCast(ComboBox.Items(i), String)
+                itemString = DirectCast(Lista.Items(i), String)
             End If
-            itemWidth = CInt(graficos.MeasureString(itemString, ComboBox.Font).Width)
+            itemWidth = CInt(graficos.MeasureString(itemString, Lista.Font).Width)
             If itemWidth > maxItemWidth Then
                 maxItemWidth = itemWidth
             End If
         Next
-        ComboBox.DropDownWidth = maxItemWidth
+        Lista.DropDownWidth = maxItemWidth
         graficos.Dispose()
     End Sub
 
-    Sub vectorColor(ByVal numSri As Integer)
-        ReDim vtColores(numSri)
-        Dim resultante As Long, proporcion As Double
-        Dim ndR, ndG, ndB As Integer
+    Sub vectorColor(ByVal UltimoIndice As Integer)
+        ReDim vtColores(UltimoIndice)
+        Dim TotalPasos As Long, proporcion As Double
+        Dim Rojo, Verde, Azul As Integer
 
-        ndR = 255
-        ndG = 0
-        ndB = 0
-        ' The first colour is always dark red and, when numSri is 0, the only one.
-        vtColores(0) = Color.FromArgb(200, ndG, ndB)
-        If numSri = 0 Then Exit Sub
+        Rojo = 255
+        Verde = 0
+        Azul = 0
+        ' The first colour is always dark red and, when UltimoIndice is 0, the only one.
+        vtColores(0) = Color.FromArgb(200, Verde, Azul)
+        If UltimoIndice = 0 Then Exit Sub
 
-        ' Spreads numSri + 1 colours over four ramps of 255 steps each (red to yellow, yellow to
-        ' green, green to cyan, cyan to blue), proporcion being the step per series. Example with
-        ' numSri = 4: proporcion = 1020 / 4 = 255, so each ramp gets one colour and the result is
-        ' (200,0,0), (255,255,0), (0,255,0), (0,255,255), (0,0,255).
-        resultante = (255 * 4)
-        proporcion = resultante / numSri
+        ' Spreads UltimoIndice + 1 colours over four ramps of 255 steps each (red to yellow, yellow
+        ' to green, green to cyan, cyan to blue), proporcion being the step per series. Example
+        ' with UltimoIndice = 4: proporcion = 1020 / 4 = 255, so each ramp gets one colour and the
+        ' result is (200,0,0), (255,255,0), (0,255,0), (0,255,255), (0,0,255).
+        TotalPasos = (255 * 4)
+        proporcion = TotalPasos / UltimoIndice
 
         ' Each Res value carries the part of a ramp left after whole steps into the next ramp, so
         ' the spacing stays even across ramp borders. The Long and Integer targets round the
@@ -856,26 +855,26 @@ Graficar:
         Dim ResAz1Rojo As Long = 255 + ResV1Azul - nAzul1 * proporcion
 
         For i1 = 1 To nRojo1
-            ndG = proporcion * i1
-            vtColores(i1) = Color.FromArgb(ndR, ndG, ndB)
+            Verde = proporcion * i1
+            vtColores(i1) = Color.FromArgb(Rojo, Verde, Azul)
         Next
-        ndG = 255
+        Verde = 255
         For i1 = 0 To nAmarillo1 - 1
-            ndR = 255 - (proporcion - ResR1amarilla) - proporcion * i1
-            vtColores(i1 + nRojo1 + 1) = Color.FromArgb(ndR, ndG, ndB)
+            Rojo = 255 - (proporcion - ResR1amarilla) - proporcion * i1
+            vtColores(i1 + nRojo1 + 1) = Color.FromArgb(Rojo, Verde, Azul)
         Next
-        ndR = 0
+        Rojo = 0
         For i1 = 0 To nVerde1 - 1
-            ndB = proporcion * i1 + proporcion - ResA1verde
-            vtColores(i1 + nRojo1 + nAmarillo1 + 1) = Color.FromArgb(ndR, ndG, ndB)
+            Azul = proporcion * i1 + proporcion - ResA1verde
+            vtColores(i1 + nRojo1 + nAmarillo1 + 1) = Color.FromArgb(Rojo, Verde, Azul)
         Next
-        ndB = 255
+        Azul = 255
         For i1 = 0 To (nAzul1 - 2)
-            ndG = 255 - proporcion * i1 - (proporcion - ResV1Azul)
-            vtColores(i1 + nRojo1 + nAmarillo1 + nVerde1 + 1) = Color.FromArgb(ndR, ndG, ndB)
+            Verde = 255 - proporcion * i1 - (proporcion - ResV1Azul)
+            vtColores(i1 + nRojo1 + nAmarillo1 + nVerde1 + 1) = Color.FromArgb(Rojo, Verde, Azul)
         Next
         ' The last colour is always pure blue, whatever the ramps filled before it.
-        vtColores(numSri) = Color.FromArgb(0, 0, 255)
+        vtColores(UltimoIndice) = Color.FromArgb(0, 0, 255)
     End Sub
 
 
@@ -886,14 +885,14 @@ Graficar:
     Sub seleccionarCB()
         If CB_S8.SelectedIndex = -1 Then Exit Sub
         BuscarRepetidos(CB_S8.SelectedItem.ToString)
-        Dim vtredim As Integer = LectorDatos.DameEtiquetasDespleg.Length
-        If 1 < vtredim Then
+        Dim NumNiveles As Integer = LectorDatos.DameEtiquetasDespleg.Length
+        If 1 < NumNiveles Then
             CB_S7.Items.Clear()
-            Dim nFiltro As String = "[" & DT_Contenido.Columns(0).ColumnName & "]='" & CB_S8.SelectedItem & "'"
-            Dim nDtTem As DataTable = DT_Contenido.Select(nFiltro).CopyToDataTable.DefaultView.ToTable(True, DT_Contenido.Columns(0).ColumnName, DT_Contenido.Columns(1).ColumnName)
+            Dim Filtro As String = "[" & DT_Contenido.Columns(0).ColumnName & "]='" & CB_S8.SelectedItem & "'"
+            Dim TablaNivel As DataTable = DT_Contenido.Select(Filtro).CopyToDataTable.DefaultView.ToTable(True, DT_Contenido.Columns(0).ColumnName, DT_Contenido.Columns(1).ColumnName)
             Dim ir2 As Integer
-            For ir2 = 0 To nDtTem.Rows.Count - 1
-                CB_S7.Items.Add(nDtTem.Rows(ir2).Item(1).ToString)
+            For ir2 = 0 To TablaNivel.Rows.Count - 1
+                CB_S7.Items.Add(TablaNivel.Rows(ir2).Item(1).ToString)
             Next
         End If
         CB_S7.SelectedIndex = -1
@@ -917,9 +916,9 @@ Graficar:
                 LB_S7.Text = "Nombre del Acuífero"
                 LB_S6.Text = "Nombre del Parámetro"
             Else
-                Dim EtiCabf() As String = LectorDatos.DameEtiquetasDespleg
-                LB_S7.Text = EtiCabf(1)
-                LB_S6.Text = EtiCabf(2)
+                Dim Etiquetas() As String = LectorDatos.DameEtiquetasDespleg
+                LB_S7.Text = Etiquetas(1)
+                LB_S6.Text = Etiquetas(2)
             End If
         End If
         If LectorDatos.CodFecha = -14 Then
@@ -933,26 +932,26 @@ Graficar:
     ''' Warns when a later row has the same first-level name and the same names on every other
     ''' level, and stops at the first such pair. No message is given when CodFecha is -14.
     ''' </summary>
-    Sub BuscarRepetidos(ByVal nam1Colum As String)
-        Dim vtredim As Integer = LectorDatos.DameEtiquetasDespleg.Length
-        Dim colRepetidas(vtredim - 2) As String
-        Dim numVecesRepe As Boolean = False
+    Sub BuscarRepetidos(ByVal NombreNivel1 As String)
+        Dim NumNiveles As Integer = LectorDatos.DameEtiquetasDespleg.Length
+        Dim colRepetidas(NumNiveles - 2) As String
+        Dim Repetida As Boolean = False
         For j = 0 To DT_Contenido.Rows.Count - 1
-            If DT_Contenido.Rows(j).Item(0).ToString = nam1Colum Then
-                For i1 = 0 To vtredim - 2
+            If DT_Contenido.Rows(j).Item(0).ToString = NombreNivel1 Then
+                For i1 = 0 To NumNiveles - 2
                     colRepetidas(i1) = DT_Contenido.Rows(j).Item(i1 + 1).ToString
                 Next
                 For k = j + 1 To DT_Contenido.Rows.Count - 1
-                    If DT_Contenido.Rows(k).Item(0).ToString = nam1Colum Then
-                        For i2 = 0 To vtredim - 2
+                    If DT_Contenido.Rows(k).Item(0).ToString = NombreNivel1 Then
+                        For i2 = 0 To NumNiveles - 2
                             If DT_Contenido.Rows(k).Item(i2 + 1).ToString = colRepetidas(i2) Then
-                                numVecesRepe = True
+                                Repetida = True
                             Else
-                                numVecesRepe = False
+                                Repetida = False
                                 Exit For
                             End If
                         Next
-                        If numVecesRepe = True Then
+                        If Repetida = True Then
                             If LectorDatos.CodFecha <> -14 Then
                                 GrafPrincipal.CambiarMensaje = "Hay almenos una combinación de resultados con el mismo nombre. Se representará la primera serie con dicha combinación."
                                 Exit Sub
