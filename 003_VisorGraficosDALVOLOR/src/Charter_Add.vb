@@ -175,7 +175,7 @@ Public Class Charter_Add
         ' combination checked in its handler.
         If LectorDatos.CodFecha = -14 Then
             CB_SR_Meses.Enabled = False
-            Dim vtMeses() As String = LectorDatos.DameVetorMeses
+            Dim vtMeses() As String = LectorDatos.DameVectorMeses
             CB_SR_Meses.Items.Clear()
             For i1 = 0 To vtMeses.Length - 1
                 CB_SR_Meses.Items.Add(vtMeses(i1))
@@ -717,7 +717,7 @@ Graficar:
                     ' One colour per series of the group, indices 0 to numeroSeries.
                     vectorColor(numeroSeries) 'crear vector de colores
                     For i1 = 0 To numeroSeries
-                        GrafPrincipal.AnyadirSerie(LectorDatos.DameVetorValoresX(DT_Contenido.Rows(claveIndex + i1).Item("CodOrden")), DT_Contenido.Rows(claveIndex + i1).Item("CodOrden"))
+                        GrafPrincipal.AnyadirSerie(LectorDatos.DameVectorValoresX(DT_Contenido.Rows(claveIndex + i1).Item("CodOrden")), DT_Contenido.Rows(claveIndex + i1).Item("CodOrden"))
                         GrafPrincipal.Chart1.Series(i1).Color = vtColores(i1)
                     Next
                     Dim CodResultadoGraf As Integer = 0
@@ -772,7 +772,7 @@ Graficar:
                         ' non-exceedance probability. Y is the entry of the chosen month, so the
                         ' month list order must match the order of each series array.
                         GrafPrincipal.Chart1.Series(IndiceSerie).Points. _
-                            AddXY((100 - CDbl(LectorDatos.DameVetorValoresX(DT_Contenido.Rows(claveIndex + i1).Item("CodOrden")))), ValoresSerie(CB_SR_Meses.SelectedIndex))
+                            AddXY((100 - CDbl(LectorDatos.DameVectorValoresX(DT_Contenido.Rows(claveIndex + i1).Item("CodOrden")))), ValoresSerie(CB_SR_Meses.SelectedIndex))
                     Next
                     GrafPrincipal.CargarSeriesEdicion("")
                     GrafPrincipal.Chart1.ChartAreas(0).AxisX.IntervalType = DataVisualization.Charting.DateTimeIntervalType.Number

@@ -135,12 +135,12 @@ Public Class ControlDatos
             Return DT_Datos_Series_Obs
         End Get
     End Property
-    Public ReadOnly Property DameVetorValoresX() As String()
+    Public ReadOnly Property DameVectorValoresX() As String()
         Get
             Return vectorvaloresX
         End Get
     End Property
-    Public ReadOnly Property DameVetorMeses() As String()
+    Public ReadOnly Property DameVectorMeses() As String()
         Get
             Return vectMeses
         End Get

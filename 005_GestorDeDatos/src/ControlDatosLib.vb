@@ -145,13 +145,13 @@ Public Class ControlDatosLib
         End Get
     End Property
 
-    ReadOnly Property DameVetorValoresX() As String()
+    ReadOnly Property DameVectorValoresX() As String()
         Get
             Return vectorvaloresX
         End Get
     End Property
 
-    ReadOnly Property DameVetorMeses() As String()
+    ReadOnly Property DameVectorMeses() As String()
         Get
             Return vectMeses
         End Get
