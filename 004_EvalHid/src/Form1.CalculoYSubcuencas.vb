@@ -41,7 +41,7 @@ Partial Public Class Form1
 
 
             If GB_Fechas.Enabled = False Then
-                MsgBox(My.Resources.FaltanArchivos, 0, My.Resources.atencion)
+                MsgBox(My.Resources.FaltanArchivos, MsgBoxStyle.OkOnly, My.Resources.atencion)
                 BT_Calcular.Text = My.Resources.Calcular
                 BT_Calcular.Enabled = True
                 Exit Sub
@@ -99,9 +99,9 @@ Partial Public Class Form1
             End If
             'Seleccion de modelos (cuencas)
 
-            Dim hola = EscribeModelo()
+            Dim escrito = EscribeModelo()
 
-            If Not hola = False Then
+            If Not escrito = False Then
                 'si se han generado aportaciones
 
                 mcBDA.AbrirBDA()
@@ -141,38 +141,37 @@ Partial Public Class Form1
                     ' model is launched.
                     File.Copy(Application.StartupPath & "\Apo_etiquetas.inp", rutadirectorio & "\Apo_etiquetas.inp", True)
                 Catch ex As Exception
-                    MsgBox(My.Resources.NoArchNeces, 0, My.Resources.atencion)
+                    MsgBox(My.Resources.NoArchNeces, MsgBoxStyle.OkOnly, My.Resources.atencion)
                     BT_Calcular.Text = My.Resources.Calcular
                     BT_Calcular.Enabled = True
                     Exit Sub
                 End Try
-                Dim TEMP1 = Directory.GetCurrentDirectory().ToString
+                Dim carpetaAnterior = Directory.GetCurrentDirectory()
                 ' The external model runs with the working folder as its current directory, and
                 ' the previous directory is restored right after. Shell waits for the program to
                 ' exit, so the form stays blocked until then.
                 Directory.SetCurrentDirectory(rutadirectorio)
                 Shell("""" & Application.StartupPath & "\APO_Dalvolor.exe" & """", vbNormalFocus, True)
-                Directory.SetCurrentDirectory(TEMP1)
+                Directory.SetCurrentDirectory(carpetaAnterior)
                 CompruebaErrores()
-                ' Jumps to the label that restores the button, so when the model reports errors
-                ' neither E2S.exe nor CargaCB_Resultados runs.
-                If erroresCalculo = True Then GoTo 124
-                If File.Exists(rutadirectorio & "\E2S.config") Then
+                ' When the model reports errors neither E2S.exe nor CargaCB_Resultados runs.
+                If erroresCalculo = False Then
+                    If File.Exists(rutadirectorio & "\E2S.config") Then
 
 
-                    Dim TEMP0 = Directory.GetCurrentDirectory().ToString
-                    Directory.SetCurrentDirectory(rutadirectorio)
-                    ' E2S.exe runs hidden and only when E2S.config exists in the working folder.
-                    ' The wait is capped at 10000000 ms, about 2.8 hours, after which the code
-                    ' continues.
-                    Shell("""" & IO.Path.Combine(Application.StartupPath, "E2S.exe") & """", vbHide, True, 10000000)
-                    Directory.SetCurrentDirectory(TEMP0)
+                        Dim carpetaAnteriorE2S = Directory.GetCurrentDirectory()
+                        Directory.SetCurrentDirectory(rutadirectorio)
+                        ' E2S.exe runs hidden and only when E2S.config exists in the working folder.
+                        ' The wait is capped at 10000000 ms, about 2.8 hours, after which the code
+                        ' continues.
+                        Shell("""" & IO.Path.Combine(Application.StartupPath, "E2S.exe") & """", vbHide, True, 10000000)
+                        Directory.SetCurrentDirectory(carpetaAnteriorE2S)
 
+                    End If
+                    CargaCB_Resultados()
                 End If
-                CargaCB_Resultados()
             End If
 
-124:
             BT_Calcular.Text = My.Resources.Calcular
             BT_Calcular.Enabled = True
         End If
@@ -226,14 +225,14 @@ Partial Public Class Form1
     ''' row of a batch, and only that row asks for confirmation.
     ''' </summary>
     Private Sub DG_Cuencas_UserDeletingRow(sender As Object, e As System.Windows.Forms.DataGridViewRowCancelEventArgs) Handles DG_Cuencas.UserDeletingRow
-        Dim Boton As Integer
+        Dim respuesta As MsgBoxResult
         If DG_Cuencas.SelectedRows.Count > 1 And inicioBorrado = True Then
             'Preguntamos si quiere borrar multiples filas
-            Boton = MsgBox(My.Resources.EliminarCuencMult, 1, My.Resources.atencion)
+            respuesta = MsgBox(My.Resources.EliminarCuencMult, MsgBoxStyle.OkCancel, My.Resources.atencion)
             inicioBorrado = False
         ElseIf DG_Cuencas.SelectedRows.Count < 2 And inicioBorrado = True Then
             'Preguntamos si quiere borrar la fila
-            Boton = MsgBox(My.Resources.EliminarCuenc, 1, My.Resources.atencion)
+            respuesta = MsgBox(My.Resources.EliminarCuenc, MsgBoxStyle.OkCancel, My.Resources.atencion)
             inicioBorrado = False
 
         ElseIf cancelado = True Then
@@ -252,7 +251,7 @@ Partial Public Class Form1
         ' Cancel: this row and the next ones in the batch are cancelled. cuentaRows counts them
         ' until it reaches the number of selected rows, and then the state resets for the next
         ' delete.
-        If Boton = 2 Then
+        If respuesta = MsgBoxResult.Cancel Then
             cancelado = True
             cuentaRows = 1 'Hay que contar la primera fila borrada por lo tanto inicia en 1
             e.Cancel = True
@@ -291,7 +290,7 @@ Partial Public Class Form1
             If DG_Cuencas.SelectedRows.Count = 1 Then
                 Try
                     ' si se trata de un error
-                    If Not DG_Cuencas.SelectedRows(0).Cells("NomElem").Value.GetType Is Type.GetType("System.DBNull") Then
+                    If Not DG_Cuencas.SelectedRows(0).Cells("NomElem").Value.GetType Is GetType(DBNull) Then
                         Exit Sub
                     End If
                 Catch ex As Exception
@@ -420,16 +419,16 @@ Partial Public Class Form1
                         If UCase(fm.Name) = UCase("FormGIS") Then
 
 
-                            Dim RC As Integer = -1
+                            Dim codGIS As Integer = -1
                             ' Busco Id de la cuenca que dibujo
                             mcBDA.AbrirBDA()
-                            Dim tablarc = mcBDA.dtConsultaBD("SELECT APO_CUENCAS.COD_GIS " & _
+                            Dim dtCodGIS = mcBDA.dtConsultaBD("SELECT APO_CUENCAS.COD_GIS " & _
                                                                        "FROM APO_CUENCAS " & _
                                                                        "WHERE (((APO_CUENCAS.CODIGO_CUENCA)=" & Dt_NomCuencas.Rows(e.RowIndex).Item("CodElemento") & "));", False)
                             mcBDA.CerrarBDA()
-                            If Not tablarc.Rows.Count = 0 Then
+                            If Not dtCodGIS.Rows.Count = 0 Then
                                 Try
-                                    RC = tablarc.Rows(0).Item(0)
+                                    codGIS = dtCodGIS.Rows(0).Item(0)
                                 Catch ex As Exception
 
                                 End Try
@@ -448,7 +447,7 @@ Partial Public Class Form1
                                     FormGIS.Gis1.ColumArea = FormGIS.C_area
                                     FormGIS.Gis1.ColumCode = FormGIS.C_code
 
-                                    FormGIS.Gis1.SeleccionarSubcuenca(RC)
+                                    FormGIS.Gis1.SeleccionarSubcuenca(codGIS)
 
                                 End If
 
@@ -475,28 +474,28 @@ Partial Public Class Form1
             ' added, which has no code yet, an empty name removes the row instead. The changes are
             ' accepted once the grid has moved on: accepting them binds Mono's grid again, and its
             ' move to the next cell (Enter) then ends the program.
-            If Not DG_Cuencas.Rows(e.RowIndex).Cells("CodElemento").Value.GetType Is Type.GetType("System.DBNull") Then
-                If DG_Cuencas.Rows(e.RowIndex).Cells("NomElem").Value.GetType Is Type.GetType("System.DBNull") Then
-                    MsgBox(My.Resources.NomNoBlanco, 0, My.Resources.atencion)
+            If Not DG_Cuencas.Rows(e.RowIndex).Cells("CodElemento").Value.GetType Is GetType(DBNull) Then
+                If DG_Cuencas.Rows(e.RowIndex).Cells("NomElem").Value.GetType Is GetType(DBNull) Then
+                    MsgBox(My.Resources.NomNoBlanco, MsgBoxStyle.OkOnly, My.Resources.atencion)
                     DG_Cuencas.Rows(e.RowIndex).Cells("NomElem").Value = nomsubcuenca
                     DG_Cuencas.Refresh()
                     'Codigo para refresccar los cambios
                     BeginInvoke(New MethodInvoker(AddressOf Dt_NomCuencas.AcceptChanges))
                 ElseIf CStr(DG_Cuencas.Rows(e.RowIndex).Cells("NomElem").Value).Length > 50 Then
-                    MsgBox(My.Resources.NomNoMas50, 0, My.Resources.atencion)
+                    MsgBox(My.Resources.NomNoMas50, MsgBoxStyle.OkOnly, My.Resources.atencion)
                     DG_Cuencas.Rows(e.RowIndex).Cells("NomElem").Value = nomsubcuenca
                     DG_Cuencas.Refresh()
                     'Codigo para refresccar los cambios
                     BeginInvoke(New MethodInvoker(AddressOf Dt_NomCuencas.AcceptChanges))
                 End If
             Else
-                If DG_Cuencas.Rows(e.RowIndex).Cells("NomElem").Value.GetType Is Type.GetType("System.DBNull") Then
+                If DG_Cuencas.Rows(e.RowIndex).Cells("NomElem").Value.GetType Is GetType(DBNull) Then
                     DG_Cuencas.Rows.RemoveAt(e.RowIndex)
                     DG_Cuencas.Refresh()
                     'Codigo para refresccar los cambios
                     BeginInvoke(New MethodInvoker(AddressOf Dt_NomCuencas.AcceptChanges))
                 ElseIf CStr(DG_Cuencas.Rows(e.RowIndex).Cells("NomElem").Value).Length > 50 Then
-                    MsgBox(My.Resources.NomNoMas50, 0, My.Resources.atencion)
+                    MsgBox(My.Resources.NomNoMas50, MsgBoxStyle.OkOnly, My.Resources.atencion)
                     DG_Cuencas.Rows(e.RowIndex).Cells("NomElem").Value = nomsubcuenca
                     DG_Cuencas.Refresh()
                     'Codigo para refresccar los cambios
@@ -515,7 +514,7 @@ Partial Public Class Form1
         ' Keeps the name before editing so CellEndEdit can restore it. An empty cell leaves the
         ' previous value in nomsubcuenca.
         If Not IsNothing(DG_Cuencas.Rows(e.RowIndex).Cells("NomElem").Value) Then
-            If Not (DG_Cuencas.Rows(e.RowIndex).Cells("NomElem").Value.GetType Is Type.GetType("System.DBNull")) Then nomsubcuenca = DG_Cuencas.Rows(e.RowIndex).Cells("NomElem").Value
+            If Not (DG_Cuencas.Rows(e.RowIndex).Cells("NomElem").Value.GetType Is GetType(DBNull)) Then nomsubcuenca = DG_Cuencas.Rows(e.RowIndex).Cells("NomElem").Value
         End If
 
     End Sub
