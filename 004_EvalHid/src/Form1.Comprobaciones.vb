@@ -200,15 +200,15 @@ Partial Public Class Form1
     ''' </summary>
     Public Sub CompruebaErrores()
         Dim reader As New StreamReader(rutadirectorio & "\Apo_errores.sal", Encoding.Default)
-        Dim text As String = ""
+        Dim linea As String = ""
         ' The first pass only counts lines, so the second pass can tell when it reaches the last
         ' one.
         Dim Lineas As Integer = 0
-        Dim LineasOK As Integer
+        Dim numLinea As Integer
 
         Try
             While reader.Peek <> -1
-                text = reader.ReadLine
+                linea = reader.ReadLine
                 Lineas = Lineas + 1
             End While
         Catch ex As Exception
@@ -221,13 +221,13 @@ Partial Public Class Form1
         erroresCalculo = False
         ' Lines before the last are read and skipped. Only line number Lineas is compared. An
         ' empty file reads nothing, so no error is reported and erroresCalculo stays False.
-        LineasOK = 1
+        numLinea = 1
         Try
             While reader.Peek <> -1
-                If LineasOK = Lineas Then
-                    text = reader.ReadLine
-                    If text <> "****Fin de simulación****" Then
-                        MsgBox(My.Resources.errorCalculo & vbCrLf & "<<" & text & ">>" & vbCrLf & vbCrLf & My.Resources.errorCalculo2, vbInformation, My.Resources.atencion)
+                If numLinea = Lineas Then
+                    linea = reader.ReadLine
+                    If linea <> "****Fin de simulación****" Then
+                        MsgBox(My.Resources.errorCalculo & vbCrLf & "<<" & linea & ">>" & vbCrLf & vbCrLf & My.Resources.errorCalculo2, vbInformation, My.Resources.atencion)
 
                         ' Results selectors are hidden so output from a failed run is not offered
                         ' for viewing.
@@ -237,8 +237,8 @@ Partial Public Class Form1
                     End If
 
                 Else
-                    text = reader.ReadLine
-                    LineasOK = LineasOK + 1
+                    linea = reader.ReadLine
+                    numLinea = numLinea + 1
                 End If
 
             End While
@@ -295,21 +295,19 @@ Partial Public Class Form1
     ''' When WriteArchE2S returns False, E2S.config is deleted, so E2S does not run on an old or
     ''' half-written one; True then means only the first three files were written.
     ''' </summary>
-    Public Function EscribeModelo() As Object
+    Public Function EscribeModelo() As Boolean
         If WriteArchModelo() = False Then
             EscribeModelo = False
             Exit Function
         End If
 
 
-        Dim flag As Boolean = WriteArchArchivos()
-        If flag = False Then
+        If WriteArchArchivos() = False Then
             EscribeModelo = False
             Exit Function
         End If
 
-        Dim flag2 As Boolean = WriteArchConfig()
-        If flag2 = False Then
+        If WriteArchConfig() = False Then
             EscribeModelo = False
             Exit Function
         End If
