@@ -36,7 +36,7 @@ Partial Public Class Form1
 
                 'Fechas
                 wrt.WriteLine("<FECHAS>")
-                Vline = "<FORMATO_FECHA>" & numSeries & "</FORMATO_FECHA>"
+                Vline = "<FORMATO_FECHA>" & numColumnasFecha & "</FORMATO_FECHA>"
                 wrt.WriteLine(Vline)
                 Vline = "<FECHA_INI>" & FechaIni & "</FECHA_INI>"
                 wrt.WriteLine(Vline)

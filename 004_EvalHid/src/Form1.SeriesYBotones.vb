@@ -6,19 +6,16 @@ Partial Public Class Form1
     Public Sub LecturaDetallada(ByVal ruta As String, ByVal tipo As Integer)
         'Lectura de los archivos para conocer las fechas iniciales de las series así como las series SubCu. 
         'El parámetro tipo indicar al tipo de archivo que se va a leer: 1=apo; 2=etp; 3=temp
-        Dim linea As String = ""
-        Dim textBuscar As String = ""
         Dim archivolink As System.IO.StreamReader
-        Dim titulo As Object = ""
+        Dim seccion As String = ""
         Dim MaxSeries As Integer
         Dim hayseries As Boolean = False 'indica que ya hemos cargado el número de series
 
-        textBuscar = "<NUMEROSERIES>"
         archivolink = New System.IO.StreamReader(ruta, System.Text.Encoding.Default)
         Dim datos As String = ""
         ' There is one flag per required section: NUMEROSERIES, TITULOS, CONFIGTABLA and SERIES.
         ' All four must end True for the file to be accepted.
-        ReDim ArchCorr1(3)
+        ReDim SeccionesCorrectas(3)
 
         Try 'preparada para los errores
 
@@ -34,21 +31,21 @@ Partial Public Class Form1
                 ' the closing </SERIES>.
                 If hayseries = False Then
                     datos = datos.Trim 'obteniendo la línea correspondiente a las columnas
-                    titulo = datos
+                    seccion = datos
                 ElseIf datos.Trim = "</SERIES>" Then
                     Exit While
                 Else
-                    titulo = "<SERIES>"
+                    seccion = "<SERIES>"
                 End If
 
-                Select Case titulo
+                Select Case seccion
 
-                    Case textBuscar
+                    Case "<NUMEROSERIES>"
                         datos = archivolink.ReadLine()
                         ' A non-numeric count throws here, and the catch below ends reading with
                         ' this flag still False.
                         MaxSeries = datos
-                        ArchCorr1(0) = True
+                        SeccionesCorrectas(0) = True
 
                     Case "<TITULOS>"
                         datos = archivolink.ReadLine()
@@ -57,29 +54,29 @@ Partial Public Class Form1
                         Dim palabras() As String
                         palabras = Split(datos, """", , CompareMethod.Binary)
                         ' Splitting on the double quote leaves the names at the odd positions. For
-                        ' "A" "B" "C" the split has 7 pieces, and 7 / 2 - 1.5 = 2, so fechas holds
+                        ' "A" "B" "C" the split has 7 pieces, and 7 / 2 - 1.5 = 2, so titulos holds
                         ' indices 0 to 2.
-                        ReDim fechas(CInt((palabras.Length / 2) - 1.5))
+                        ReDim titulos(CInt((palabras.Length / 2) - 1.5))
                         Dim cont As Double
                         For cont = 0 To ((palabras.Length / 2) - 1.5)
-                            fechas(CInt(cont)) = palabras(2 * cont + 1)
+                            titulos(CInt(cont)) = palabras(2 * cont + 1)
                         Next
-                        ArchCorr1(1) = True
+                        SeccionesCorrectas(1) = True
                     Case "<CONFIGTABLA>"
                         datos = archivolink.ReadLine()
-                        numSeries = datos
+                        numColumnasFecha = datos
                         ' If there are fewer titles than declared columns, the titles section is
                         ' marked wrong, and the file is rejected after reading.
-                        If fechas.Length < numSeries Then
-                            ArchCorr1(1) = False
+                        If titulos.Length < numColumnasFecha Then
+                            SeccionesCorrectas(1) = False
                         End If
-                        ' From here on, numSeries counts the leading columns that come before the
-                        ' series columns. With CONFIGTABLA 15 and NUMEROSERIES 2 it becomes 13:
+                        ' Until here numColumnasFecha holds the CONFIGTABLA column count; from here
+                        ' on it counts the leading columns that come before the series columns. With CONFIGTABLA 15 and NUMEROSERIES 2 it becomes 13:
                         ' titles 0 to 12 go to CB_Acumulados and titles 13 and 14 go to the series
                         ' column array below. This relies on <NUMEROSERIES> and <TITULOS>
                         ' appearing earlier in the file.
-                        numSeries = numSeries - MaxSeries
-                        ArchCorr1(2) = True
+                        numColumnasFecha = numColumnasFecha - MaxSeries
+                        SeccionesCorrectas(2) = True
                     Case "<SERIES>" 'está dentro de la sección de la cuenca que contiene las aportaciones
 
                         ' Only the precipitation file (tipo 1) reads its data rows. The other
@@ -104,12 +101,12 @@ Partial Public Class Form1
                             datos = datos.Replace(" ", vbTab)
                             longitud = datos.Length 'longitud de la primera fila
 
-                            ' Finds the tab that ends the numSeries-th field and cuts everything
-                            ' from there on. With numSeries 3, the row "1  10 2000 5.2 3.1"
+                            ' Finds the tab that ends the numColumnasFecha-th field and cuts everything
+                            ' from there on. With numColumnasFecha 3, the row "1  10 2000 5.2 3.1"
                             ' becomes "1 10 2000", so only the leading label columns reach the
                             ' combos.
                             For aux = 0 To longitud - 1
-                                If datos.IndexOf(vbTab, aux) <> -1 And cont < numSeries Then 'localiza dnd está el primer caracter tabulador. Parada para indicar que ha llegado al final del nombre de la serie
+                                If datos.IndexOf(vbTab, aux) <> -1 And cont < numColumnasFecha Then 'localiza dnd está el primer caracter tabulador. Parada para indicar que ha llegado al final del nombre de la serie
                                     pos = datos.IndexOf(vbTab, aux)                        'nos indica posición del primer tabulador presente en la fila del nombre de la serie
                                     cont = cont + 1
                                     aux = pos
@@ -124,10 +121,10 @@ Partial Public Class Form1
                             CB_FechFin.Items.Add(datos)
 
                         Else
-                            ArchCorr1(3) = True
+                            SeccionesCorrectas(3) = True
                             Exit While
                         End If
-                        ArchCorr1(3) = True
+                        SeccionesCorrectas(3) = True
                     Case Else
 
                 End Select
@@ -143,14 +140,14 @@ Partial Public Class Form1
         For i = 0 To 3
             ' Only the first missing section is reported. ArchIncorr is set and the column arrays
             ' keep their previous contents.
-            If ArchCorr1(i) = False Then
+            If SeccionesCorrectas(i) = False Then
                 Select Case tipo
                     Case 1
-                        MsgBox(My.Resources.Resources.ErrorPrec)  'formateado del archivo -link-pp-q.dat es incorrecto
+                        MsgBox(My.Resources.ErrorPrec)  'formateado del archivo -link-pp-q.dat es incorrecto
                     Case 2
-                        MsgBox(My.Resources.Resources.ErrorETP)  'formateado del archivo de evapotranspiración es incorrecto
+                        MsgBox(My.Resources.ErrorETP)  'formateado del archivo de evapotranspiración es incorrecto
                     Case 3
-                        MsgBox(My.Resources.Resources.ErrorTemp)
+                        MsgBox(My.Resources.ErrorTemp)
                 End Select
                 ArchIncorr = True
                 Exit Sub
@@ -166,27 +163,27 @@ Partial Public Class Form1
             Case 1
                 ' The leading titles are offered as accumulation choices, and the MaxSeries titles
                 ' after them are the series columns.
-                For indice = 0 To numSeries - 1
-                    CB_Acumulados.Items.Add(fechas(indice))
+                For indice = 0 To numColumnasFecha - 1
+                    CB_Acumulados.Items.Add(titulos(indice))
                 Next
                 ReDim ColumPrecip(MaxSeries - 1)
                 col = 0
-                For indice = numSeries To numSeries + MaxSeries - 1
-                    ColumPrecip(col) = CStr(fechas(indice))
+                For indice = numColumnasFecha To numColumnasFecha + MaxSeries - 1
+                    ColumPrecip(col) = titulos(indice)
                     col = col + 1
                 Next
             Case 2
                 col = 0
                 ReDim ColumETP(MaxSeries - 1)
-                For indice = numSeries To numSeries + MaxSeries - 1
-                    ColumETP(col) = CStr(fechas(indice))
+                For indice = numColumnasFecha To numColumnasFecha + MaxSeries - 1
+                    ColumETP(col) = titulos(indice)
                     col = col + 1
                 Next
             Case 3
                 col = 0
                 ReDim ColumTemp(MaxSeries - 1)
-                For indice = numSeries To numSeries + MaxSeries - 1
-                    ColumTemp(col) = CStr(fechas(indice))
+                For indice = numColumnasFecha To numColumnasFecha + MaxSeries - 1
+                    ColumTemp(col) = titulos(indice)
                     col = col + 1
                 Next
         End Select
@@ -237,34 +234,33 @@ Partial Public Class Form1
     Public Sub CargaFechas()
         'Carga en el formAporRemen los Comobox con las fechas iniciales previamente cargadas en la base de datos
         'Los valores asociados en la BDA a estos ComboBox (nº de comando por estar oculto el ComboBox) son los utilizados para guardar los nº de fechas
-        Dim Obt_fechas As DataTable
-        Dim cont As Integer
-        Dim FechaIniTXT As Integer
-        Dim FechaFinTXT As Integer
-        Dim atipicosTXT As Integer
+        Dim dtFechas As DataTable
+        Dim indiceFechaIni As Integer
+        Dim indiceFechaFin As Integer
+        Dim indiceAcumulacion As Integer
         mcBDA.AbrirBDA()
 
-        Obt_fechas = mcBDA.dtConsultaBD("SELECT APO_FECHA.* FROM APO_FECHA;", False)
+        dtFechas = mcBDA.dtConsultaBD("SELECT APO_FECHA.* FROM APO_FECHA;", False)
 
         mcBDA.CerrarBDA()
 
         ' Only the last row's values are kept. With no rows, all three indices stay 0.
-        For Each row As DataRow In Obt_fechas.Rows
+        For Each row As DataRow In dtFechas.Rows
 
-            FechaIniTXT = row.Item("FECHA_INI")
-            FechaFinTXT = row.Item("FECHA_FIN")
-            atipicosTXT = row.Item("ACUMULACION")
+            indiceFechaIni = row.Item("FECHA_INI")
+            indiceFechaFin = row.Item("FECHA_FIN")
+            indiceAcumulacion = row.Item("ACUMULACION")
         Next
         ' The stored values are combo indices. If the series files now have fewer rows, a
         ' selection throws and the message is shown. Selections made before the failing one remain
         ' in place.
         Try
 
-            CB_FechIni.SelectedIndex = FechaIniTXT
-            CB_FechFin.SelectedIndex = FechaFinTXT
-            CB_Acumulados.SelectedIndex = atipicosTXT
+            CB_FechIni.SelectedIndex = indiceFechaIni
+            CB_FechFin.SelectedIndex = indiceFechaFin
+            CB_Acumulados.SelectedIndex = indiceAcumulacion
         Catch ex As Exception
-            MsgBox(My.Resources.Resources.FechasModificadas, MsgBoxStyle.Information, My.Resources.Resources.atencion) 'las fechas se deben de haber modificado
+            MsgBox(My.Resources.FechasModificadas, MsgBoxStyle.Information, My.Resources.atencion) 'las fechas se deben de haber modificado
         End Try
     End Sub
     Public Sub LimpiaVariables()
@@ -349,9 +345,9 @@ Partial Public Class Form1
             ' A project created in this session is not asked about, and its .bak files are left as
             ' they are.
             If EsNuevo = False Then
-                Dim Valor As Integer
-                Valor = MsgBox(My.Resources.Resources.GuardarCerrar, MsgBoxStyle.YesNoCancel, My.Resources.Resources.atencion)
-                If Valor = MsgBoxResult.Yes Then
+                Dim respuesta As MsgBoxResult
+                respuesta = MsgBox(My.Resources.GuardarCerrar, MsgBoxStyle.YesNoCancel, My.Resources.atencion)
+                If respuesta = MsgBoxResult.Yes Then
                     Try
                         ' Yes keeps the current database and layers file by deleting their
                         ' backups.
@@ -360,7 +356,7 @@ Partial Public Class Form1
                     Catch ex As Exception
                         'por si acaso no está instanciado "rutadirectorio"
                     End Try
-                ElseIf Valor = MsgBoxResult.Cancel Then
+                ElseIf respuesta = MsgBoxResult.Cancel Then
                     ' Cancel keeps the form open. The saves above have already run.
                     e.Cancel = True 'no cerramos la aplicación
                 Else
@@ -400,7 +396,7 @@ Partial Public Class Form1
         GuardaCuencas() 'Guardamos los datos de las cuencas en el DataTable correspondiente
 
         If Dt_NomCuencas.Rows.Count = 0 Then
-            MsgBox(My.Resources.Resources.NoCuencas, MsgBoxStyle.OkOnly, My.Resources.Resources.atencion)
+            MsgBox(My.Resources.NoCuencas, MsgBoxStyle.OkOnly, My.Resources.atencion)
             Exit Sub
         End If
 
@@ -591,7 +587,7 @@ Partial Public Class Form1
         End If
 
         If Dt_NomCuencas.Rows.Count = 0 Then
-            MsgBox(My.Resources.Resources.NoCuencas, MsgBoxStyle.OkOnly, My.Resources.Resources.atencion)
+            MsgBox(My.Resources.NoCuencas, MsgBoxStyle.OkOnly, My.Resources.atencion)
             Exit Sub
         End If
 
@@ -636,7 +632,7 @@ Partial Public Class Form1
 
 
         If Dt_NomCuencas.Rows.Count = 0 Then
-            MsgBox(My.Resources.Resources.NoCuencas, MsgBoxStyle.OkOnly, My.Resources.Resources.atencion)
+            MsgBox(My.Resources.NoCuencas, MsgBoxStyle.OkOnly, My.Resources.atencion)
             Exit Sub
         End If
 
@@ -660,7 +656,7 @@ Partial Public Class Form1
         ' The button shows a busy text and is disabled while files are written. Each early exit
         ' below restores both.
         textoOriginal = BT_EscrArch.Text
-        BT_EscrArch.Text = My.Resources.Resources.EnProceso
+        BT_EscrArch.Text = My.Resources.EnProceso
         BT_EscrArch.Enabled = False
         index = 0
         Try
@@ -677,7 +673,7 @@ Partial Public Class Form1
 
         'Chequeamos que hay introducidas fechas a los ComboBox
         If GB_Fechas.Enabled = False Then
-            MsgBox(My.Resources.Resources.FaltanArchivos, MsgBoxStyle.OkOnly, My.Resources.Resources.atencion)
+            MsgBox(My.Resources.FaltanArchivos, MsgBoxStyle.OkOnly, My.Resources.atencion)
             BT_EscrArch.Text = textoOriginal
             BT_EscrArch.Enabled = True
             Exit Sub
@@ -721,7 +717,7 @@ Partial Public Class Form1
                 ' overwriting any earlier copy.
                 System.IO.File.Copy(System.Windows.Forms.Application.StartupPath & "\Apo_etiquetas.inp", rutadirectorio & "\Apo_etiquetas.inp", True)
             Catch ex As Exception
-                MsgBox(My.Resources.Resources.NoArchNeces, MsgBoxStyle.OkOnly, My.Resources.Resources.atencion)
+                MsgBox(My.Resources.NoArchNeces, MsgBoxStyle.OkOnly, My.Resources.atencion)
             End Try
         End If
         BT_EscrArch.Text = textoOriginal

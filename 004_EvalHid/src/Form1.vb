@@ -24,7 +24,7 @@ Partial Public Class Form1
     Public NoCargar As Boolean = False
     Public NoTemp As Boolean = False
     Public ArchIncorr As Boolean = False
-    Private ArchCorr1() As Boolean
+    Private SeccionesCorrectas() As Boolean
     Public rutaGuardaProy As String
     Private VersionIncorrecta As Boolean = False
     Private GBfechas As Boolean = True
@@ -50,7 +50,7 @@ Partial Public Class Form1
     Private CodTipoElemento As Long
     Private NumUser As Integer
     Public configE2S As Integer = 0
-    Private fechas() As String
+    Private titulos() As String
     Public ColumPrecip() As String    'Columna de la BD donde están las precipitaciones (sucede con las fichas OMM)
     Public ColumETP() As String       'Columna de la BD donde están las ETP
     Public ColumTemp() As String      'Columna de la BD donde están las Temp
@@ -59,7 +59,7 @@ Partial Public Class Form1
     Public FaltanDatos As Boolean        'No pudo crearse el ejecutable SWAT
     Private FechaIni, FechaFin As String
     Private Acumulados As Integer         'Indica el periodo de los valores acumulados a presentar en los informes. 0=Mensual, 1=Anual)
-    Private numSeries As Integer
+    Private numColumnasFecha As Integer
     Private BorradoMultiple As Boolean = False
     Private inicioBorrado As Boolean = True
     Private cancelado As Boolean = False
