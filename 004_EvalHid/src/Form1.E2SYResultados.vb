@@ -18,9 +18,9 @@ Partial Public Class Form1
         Dim Resultado As DataTable = mcBDA.dtConsultaBD("SELECT APO_ARCHIVOS_SIMULACION.* FROM(APO_ARCHIVOS_SIMULACION) WHERE(((APO_ARCHIVOS_SIMULACION.CodModelo) = 9) AND ((APO_ARCHIVOS_SIMULACION.ETIQUETA) = 'RUTA_BD_AQUATOOL')) ORDER BY APO_ARCHIVOS_SIMULACION.CodArchivo;", False)
         mcBDA.CerrarBDA()
         ' At least one RUTA_BD_AQUATOOL row must exist for model 9. This read is outside any Try.
-        Dim dbfra As String = Resultado.Rows(0)("RUTA").ToString
+        Dim rutaBDAQT As String = Resultado.Rows(0)("RUTA").ToString
 
-        If dbfra <> "" Then
+        If rutaBDAQT <> "" Then
             Try
                 ' An empty or non-numeric EXTRA gives 0, and 0 makes the user pick a scenario
                 ' below.
@@ -29,13 +29,13 @@ Partial Public Class Form1
                 Escenario = 0
             End Try
 
-            If System.IO.File.Exists(dbfra) Then
+            If System.IO.File.Exists(rutaBDAQT) Then
 
                 ' The Aquatool database object is created only once. Later calls reuse it and skip
                 ' the scenario selection, unless that selection was cancelled.
                 If mcBDA2 Is Nothing Then
                     Try
-                        mcBDA2 = New EditorBDA(dbfra, Escenario)
+                        mcBDA2 = New EditorBDA(rutaBDAQT, Escenario)
 
                         If Escenario = 0 Then
 
@@ -49,8 +49,8 @@ Partial Public Class Form1
                                 If dtEscenarios.Rows.Count > 1 Then
                                     'LLena el formulario antes de mostrarlo
                                     FormEscenario.CB_Escenario.Items.Clear()
-                                    For Each filasche As DataRow In dtEscenarios.Rows
-                                        FormEscenario.CB_Escenario.Items.Add(filasche(0).ToString)
+                                    For Each fila As DataRow In dtEscenarios.Rows
+                                        FormEscenario.CB_Escenario.Items.Add(fila(0).ToString)
                                     Next
 
                                     FormEscenario.ShowDialog()
@@ -98,54 +98,54 @@ Partial Public Class Form1
         Try
             ' False overwrites any previous E2S.config. Encoding.Default writes in the system ANSI
             ' code page. E2S splits the values on CR LF, whatever the system's line end.
-            Using dr As New System.IO.StreamWriter(configFile, False, System.Text.Encoding.Default)
-                dr.NewLine = vbCrLf
-                dr.WriteLine("<ARCHIVOCONFIGE2S>")
+            Using wrt As New System.IO.StreamWriter(configFile, False, System.Text.Encoding.Default)
+                wrt.NewLine = vbCrLf
+                wrt.WriteLine("<ARCHIVOCONFIGE2S>")
 
                 'Escribe ruta de la base de datos de Aquatool 
-                dr.WriteLine("<BDAQT>")
+                wrt.WriteLine("<BDAQT>")
                 ' Every path in this file is written between single quotes.
-                dr.WriteLine("'" & dbfra & "'")
-                dr.WriteLine("</BDAQT>")
+                wrt.WriteLine("'" & rutaBDAQT & "'")
+                wrt.WriteLine("</BDAQT>")
 
                 'Escenario de Trabajo
-                dr.WriteLine("<ESCENARIO>")
-                dr.WriteLine(Escenario)
-                dr.WriteLine("</ESCENARIO>")
+                wrt.WriteLine("<ESCENARIO>")
+                wrt.WriteLine(Escenario)
+                wrt.WriteLine("</ESCENARIO>")
 
                 ' Datos de Aportaciones al embalse del SIMGES
-                dr.WriteLine("<ARCHIVOAPORTSIMGES>")
+                wrt.WriteLine("<ARCHIVOAPORTSIMGES>")
                 mcBDA2.AbrirBDA()
                 ' The path is built as the database folder, then PathEscenario with backslashes
                 ' trimmed at both ends, then ArchAport. For example, "C:\d\a.mdb" with "\Esc1\"
                 ' and "ap.txt" gives 'C:\d\Esc1\ap.txt'.
-                CadRuta = "'" & System.IO.Path.GetDirectoryName(dbfra) & "\" & mcBDA2.sConsultaBD("select PathEscenario from Escenario where CodEscenario=" & Escenario, False).Trim("\") & "\" & mcBDA2.sConsultaBD("select ArchAport from Escenario where CodEscenario=" & Escenario, False) & "'"
-                dr.WriteLine(CadRuta)
+                CadRuta = "'" & System.IO.Path.GetDirectoryName(rutaBDAQT) & "\" & mcBDA2.sConsultaBD("select PathEscenario from Escenario where CodEscenario=" & Escenario, False).Trim("\") & "\" & mcBDA2.sConsultaBD("select ArchAport from Escenario where CodEscenario=" & Escenario, False) & "'"
+                wrt.WriteLine(CadRuta)
                 mcBDA2.CerrarBDA()
-                dr.WriteLine("</ARCHIVOAPORTSIMGES>")
+                wrt.WriteLine("</ARCHIVOAPORTSIMGES>")
 
                 'Archivo de Aportaciones EvalHid
-                dr.WriteLine("<ARCHIVOAPORTACIONESEVALHID>")
+                wrt.WriteLine("<ARCHIVOAPORTACIONESEVALHID>")
                 mcBDA.AbrirBDA()
                 Resultado = mcBDA.dtConsultaBD("SELECT APO_ARCHIVOS_SIMULACION.* FROM(APO_ARCHIVOS_SIMULACION) WHERE(((APO_ARCHIVOS_SIMULACION.CodModelo) = 9) AND ((APO_ARCHIVOS_SIMULACION.ETIQUETA) = 'RUTA_ESCENARIO')) ORDER BY APO_ARCHIVOS_SIMULACION.CodArchivo;", False)
                 Dim RutaEscenario As String = Resultado.Rows(0)("RUTA").ToString
                 Resultado = mcBDA.dtConsultaBD("SELECT APO_ARCHIVOS_SIMULACION.* FROM(APO_ARCHIVOS_SIMULACION) WHERE(((APO_ARCHIVOS_SIMULACION.CodModelo) = 9) AND ((APO_ARCHIVOS_SIMULACION.ETIQUETA) = 'ARCHIVO_RES_APORTACIONES')) ORDER BY APO_ARCHIVOS_SIMULACION.CodArchivo;", False)
                 mcBDA.CerrarBDA()
                 CadRuta = "'" & RutaEscenario & "\" & Resultado.Rows(0)("RUTA").ToString & "'"
-                dr.WriteLine(CadRuta)
-                dr.WriteLine("</ARCHIVOAPORTACIONESEVALHID>")
+                wrt.WriteLine(CadRuta)
+                wrt.WriteLine("</ARCHIVOAPORTACIONESEVALHID>")
 
                 'Archivo de Infiltraciones EvalHid
-                dr.WriteLine("<ARCHIVOESCORRRENTIASUBTEVALHID>")
+                wrt.WriteLine("<ARCHIVOESCORRRENTIASUBTEVALHID>")
                 mcBDA.AbrirBDA()
                 Resultado = mcBDA.dtConsultaBD("SELECT APO_ARCHIVOS_SIMULACION.* FROM(APO_ARCHIVOS_SIMULACION) WHERE(((APO_ARCHIVOS_SIMULACION.CodModelo) = 9) AND ((APO_ARCHIVOS_SIMULACION.ETIQUETA) = 'ARCHIVO_RES_INFILTRACIONES')) ORDER BY APO_ARCHIVOS_SIMULACION.CodArchivo;", False)
                 mcBDA.CerrarBDA()
                 CadRuta = "'" & RutaEscenario & "\" & Resultado.Rows(0)("RUTA").ToString & "'"
-                dr.WriteLine(CadRuta)
-                dr.WriteLine("</ARCHIVOESCORRRENTIASUBTEVALHID>")
+                wrt.WriteLine(CadRuta)
+                wrt.WriteLine("</ARCHIVOESCORRRENTIASUBTEVALHID>")
 
                 'Leer si el usuario requiere enlazar los elementos asosciados o sustituir datos de aportaciones e infiltraciones
-                dr.WriteLine("<SUSTITUCION>")
+                wrt.WriteLine("<SUSTITUCION>")
                 mcBDA.AbrirBDA()
                 Resultado = mcBDA.dtConsultaBD("SELECT APO_ARCHIVOS_SIMULACION.* FROM(APO_ARCHIVOS_SIMULACION) WHERE(((APO_ARCHIVOS_SIMULACION.CodModelo) = 9)) ORDER BY APO_ARCHIVOS_SIMULACION.CodArchivo;", False)
                 mcBDA.CerrarBDA()
@@ -158,11 +158,11 @@ Partial Public Class Form1
                 Catch ex As Exception
                     configE2S = 0
                 End Try
-                dr.WriteLine(configE2S)
-                dr.WriteLine("</SUSTITUCION>")
+                wrt.WriteLine(configE2S)
+                wrt.WriteLine("</SUSTITUCION>")
 
                 ' Sustitucion de datos de aportaciones
-                dr.WriteLine("<SUSTITUCIONAPORTACIONES>")
+                wrt.WriteLine("<SUSTITUCIONAPORTACIONES>")
 
                 'Lee todos los puntos de desague que se asocian al aquatool
                 mcBDA.AbrirBDA()
@@ -212,22 +212,22 @@ Partial Public Class Form1
                 Next
 
                 mcBDA2.AbrirBDA()
-                Dim esentido As DataTable = mcBDA2.dtConsultaBD("SELECT Aportacion.FuenteDatos FROM Aportacion WHERE (((Aportacion.CodEscenario)=" & Escenario & "));", False)
+                Dim dtAportacion As DataTable = mcBDA2.dtConsultaBD("SELECT Aportacion.FuenteDatos FROM Aportacion WHERE (((Aportacion.CodEscenario)=" & Escenario & "));", False)
                 mcBDA2.CerrarBDA()
 
                 ' When the scenario has no Aportacion rows, the section is left empty, with
                 ' neither the count nor the pairs. FuenteDatos is taken from the first row only.
-                If esentido.Rows.Count <> 0 Then
+                If dtAportacion.Rows.Count <> 0 Then
 
                     Dim pares As New List(Of String)
-                    Dim FuenteDatos As Integer = esentido.Rows(0)("FuenteDatos")
+                    Dim FuenteDatos As Integer = dtAportacion.Rows(0)("FuenteDatos")
                     'En este momento en las tablas de Aportaciones miradas no se tiene la base de datos
                     mcBDA2.AbrirBDA()
                     mcBDA.AbrirBDA()
                     ' The whole table is read without a filter, so positions count every outflow
                     ' point in the order returned.
                     Resultado = mcBDA.dtConsultaBD("SELECT APO_PUNTOS_DESAGUE.* FROM APO_PUNTOS_DESAGUE;", False) ' Se aumento solo para que no volviera a repetir (28/11/2014)
-                    esentido = mcBDA2.dtConsultaBD("SELECT TAuxEscElem.CodEscenario, TAuxEscElem.CodElemento, TAuxEscElem.NomElem, TauxArchivos.TipoDato, TauxArchivos.Columna FROM TauxArchivos INNER JOIN TAuxEscElem ON (TauxArchivos.CodEscenario = TAuxEscElem.CodEscenario) AND (TauxArchivos.CodDato = TAuxEscElem.CodElemento) WHERE (((TAuxEscElem.CodEscenario)=" & Escenario & ") AND ((TauxArchivos.TipoDato)=202));", False)
+                    dtAportacion = mcBDA2.dtConsultaBD("SELECT TAuxEscElem.CodEscenario, TAuxEscElem.CodElemento, TAuxEscElem.NomElem, TauxArchivos.TipoDato, TauxArchivos.Columna FROM TauxArchivos INNER JOIN TAuxEscElem ON (TauxArchivos.CodEscenario = TAuxEscElem.CodEscenario) AND (TauxArchivos.CodDato = TAuxEscElem.CodElemento) WHERE (((TAuxEscElem.CodEscenario)=" & Escenario & ") AND ((TauxArchivos.TipoDato)=202));", False)
                     mcBDA2.CerrarBDA()
                     mcBDA.CerrarBDA()
 
@@ -237,7 +237,7 @@ Partial Public Class Form1
                     For i As Integer = 0 To numPuntos - 1 ' Se coloca para cada punto de la Aquatool
                         indiceEvalhid = 0
                         For ii As Integer = 0 To Resultado.Rows.Count - 1 ' Se recorren los puntos de desague
-                            If Resultado.Rows(ii)("COD_AQUATOOL").GetType <> System.Type.GetType("System.DBNull") Then
+                            If Resultado.Rows(ii)("COD_AQUATOOL").GetType <> GetType(DBNull) Then
                                 If Resultado.Rows(ii)("COD_AQUATOOL").ToString = codigoEvalhid(i) Then
                                     ' indiceRes is the 1-based position of the matching row in the
                                     ' full, unfiltered APO_PUNTOS_DESAGUE table read above, not in
@@ -249,8 +249,8 @@ Partial Public Class Form1
                                 End If
                             End If
                         Next
-                        For ii As Integer = 0 To esentido.Rows.Count - 1 ' Se recorren los puntos de desague
-                            If esentido.Rows(ii)("CodElemento").ToString = codigoEvalhid(i) Then
+                        For ii As Integer = 0 To dtAportacion.Rows.Count - 1 ' Se recorren los puntos de desague
+                            If dtAportacion.Rows(ii)("CodElemento").ToString = codigoEvalhid(i) Then
                                 ' indiceEvalhid is the 1-based position among the TipoDato 202
                                 ' rows of the scenario. With FuenteDatos 3 it is turned back into
                                 ' a row to read Columna. With FuenteDatos 2 it is written as it
@@ -265,22 +265,22 @@ Partial Public Class Form1
                         ' TipoDato 202 element gets no pair, and the count line counts the pairs.
                         If indiceEvalhid = 0 Then Continue For
                         If FuenteDatos = 3 Then
-                            pares.Add(indiceRes & vbTab & esentido.Rows(indiceEvalhid - 1)("Columna"))
+                            pares.Add(indiceRes & vbTab & dtAportacion.Rows(indiceEvalhid - 1)("Columna"))
                         ElseIf FuenteDatos = 2 Then
                             pares.Add(indiceRes & vbTab & indiceEvalhid)
                         End If
 
                     Next
-                    dr.WriteLine(pares.Count)
+                    wrt.WriteLine(pares.Count)
                     For Each par As String In pares
-                        dr.WriteLine(par)
+                        wrt.WriteLine(par)
                     Next
                 End If
 
-                dr.WriteLine("</SUSTITUCIONAPORTACIONES>")
+                wrt.WriteLine("</SUSTITUCIONAPORTACIONES>")
 
                 'Sustitucion de datos de infiltraciones
-                dr.WriteLine("<SUSTITUCIONINFILTRACIONES>")
+                wrt.WriteLine("<SUSTITUCIONINFILTRACIONES>")
 
                 'Lee todos los puntos de infiltracion que se asocian al aquatool
                 mcBDA.AbrirBDA()
@@ -295,14 +295,14 @@ Partial Public Class Form1
                 Next
 
                 mcBDA2.AbrirBDA()
-                esentido = mcBDA2.dtConsultaBD("SELECT Aportacion.FuenteDatos FROM Aportacion WHERE (((Aportacion.CodEscenario)=" & Escenario & "));", False)
+                dtAportacion = mcBDA2.dtConsultaBD("SELECT Aportacion.FuenteDatos FROM Aportacion WHERE (((Aportacion.CodEscenario)=" & Escenario & "));", False)
                 mcBDA2.CerrarBDA()
 
 
-                If esentido.Rows.Count <> 0 Then
+                If dtAportacion.Rows.Count <> 0 Then
 
                     Dim pares As New List(Of String)
-                    Dim FuenteDatos As Integer = esentido.Rows(0)("FuenteDatos")
+                    Dim FuenteDatos As Integer = dtAportacion.Rows(0)("FuenteDatos")
                     'En este momento en las tablas de Aportaciones miradas no se tiene la base de datos
                     mcBDA2.AbrirBDA()
                     mcBDA.AbrirBDA()
@@ -311,7 +311,7 @@ Partial Public Class Form1
                     Resultado = mcBDA.dtConsultaBD("SELECT APO_ACUIFEROS.* FROM APO_ACUIFEROS;", False) 'Se aumento solo para que no repetia (28/11/2014) 
                     ' Aquifers are matched against the same TipoDato 202 element list used for the
                     ' outflow points.
-                    esentido = mcBDA2.dtConsultaBD("SELECT TAuxEscElem.CodEscenario, TAuxEscElem.CodElemento, TAuxEscElem.NomElem, TauxArchivos.TipoDato, TauxArchivos.Columna FROM TauxArchivos INNER JOIN TAuxEscElem ON (TauxArchivos.CodEscenario = TAuxEscElem.CodEscenario) AND (TauxArchivos.CodDato = TAuxEscElem.CodElemento) WHERE (((TAuxEscElem.CodEscenario)=" & Escenario & ") AND ((TauxArchivos.TipoDato)=202));", False)
+                    dtAportacion = mcBDA2.dtConsultaBD("SELECT TAuxEscElem.CodEscenario, TAuxEscElem.CodElemento, TAuxEscElem.NomElem, TauxArchivos.TipoDato, TauxArchivos.Columna FROM TauxArchivos INNER JOIN TAuxEscElem ON (TauxArchivos.CodEscenario = TAuxEscElem.CodEscenario) AND (TauxArchivos.CodDato = TAuxEscElem.CodElemento) WHERE (((TAuxEscElem.CodEscenario)=" & Escenario & ") AND ((TauxArchivos.TipoDato)=202));", False)
                     mcBDA2.CerrarBDA()
                     mcBDA.CerrarBDA()
 
@@ -321,7 +321,7 @@ Partial Public Class Form1
                     For i As Integer = 0 To numAcuiferos - 1 ' Se coloca para cada punto de la Aquatool
                         indiceEvalhid = 0
                         For ii As Integer = 0 To Resultado.Rows.Count - 1 ' Se recorren los puntos de desague
-                            If Resultado.Rows(ii)("COD_AQUATOOL").GetType <> System.Type.GetType("System.DBNull") Then
+                            If Resultado.Rows(ii)("COD_AQUATOOL").GetType <> GetType(DBNull) Then
                                 If Resultado.Rows(ii)("COD_AQUATOOL").ToString = codigoEvalhid2(i) Then
                                     indiceRes = ii + 1 ' Se suma uno porque durante el conteo solo se analiza donde es igual a 1
                                     Exit For
@@ -329,30 +329,30 @@ Partial Public Class Form1
                             End If
 
                         Next
-                        For ii As Integer = 0 To esentido.Rows.Count - 1 ' Se recorren los puntos de desague
-                            If esentido.Rows(ii)("CodElemento").ToString = codigoEvalhid2(i) Then
+                        For ii As Integer = 0 To dtAportacion.Rows.Count - 1 ' Se recorren los puntos de desague
+                            If dtAportacion.Rows(ii)("CodElemento").ToString = codigoEvalhid2(i) Then
                                 indiceEvalhid = ii + 1 ' Se suma uno porque durante el conteo solo se analiza donde es igual a 1
                                 Exit For
                             End If
                         Next
                         If indiceEvalhid = 0 Then Continue For
                         If FuenteDatos = 3 Then
-                            pares.Add(indiceRes & vbTab & esentido.Rows(indiceEvalhid - 1)("Columna"))
+                            pares.Add(indiceRes & vbTab & dtAportacion.Rows(indiceEvalhid - 1)("Columna"))
                         ElseIf FuenteDatos = 2 Then
                             pares.Add(indiceRes & vbTab & indiceEvalhid)
                         End If
 
                     Next
-                    dr.WriteLine(pares.Count)
+                    wrt.WriteLine(pares.Count)
                     For Each par As String In pares
-                        dr.WriteLine(par)
+                        wrt.WriteLine(par)
                     Next
                 End If
 
-                dr.WriteLine("</SUSTITUCIONINFILTRACIONES>")
+                wrt.WriteLine("</SUSTITUCIONINFILTRACIONES>")
 
-                dr.WriteLine("</ARCHIVOCONFIGE2S>")
-                dr.Close()
+                wrt.WriteLine("</ARCHIVOCONFIGE2S>")
+                wrt.Close()
             End Using
 
         Catch ex As Exception
@@ -426,7 +426,7 @@ Partial Public Class Form1
 
         Dim narch As String
         Dim narch2 As String
-        Dim asksach2 As MsgBoxResult 'Pregunta si carga archivo con valores observados
+        Dim respuesta As MsgBoxResult 'Pregunta si carga archivo con valores observados
         ' Leyendo del Combo Box la selección del archivo de resultados
         narch = rutadirectorio & "\" & CB_Resultados.SelectedItem.ToString
         ' This stays empty when the user declines or cancels, and eGraf then gets an empty
@@ -436,16 +436,16 @@ Partial Public Class Form1
             MsgBox(My.Resources.NoArchResult, vbOKOnly, My.Resources.atencion)
             Exit Sub
         Else
-            asksach2 = MsgBox(My.Resources.CargarObservados, MsgBoxStyle.YesNo, My.Resources.NomObservaddos)
-            If asksach2 = vbYes Then
-                Dim OpenFileDialog1 As New OpenFileDialog()
+            respuesta = MsgBox(My.Resources.CargarObservados, MsgBoxStyle.YesNo, My.Resources.NomObservaddos)
+            If respuesta = vbYes Then
+                Dim ofd As New OpenFileDialog()
 
                 ' Pregunta si quiere cargar archivo de Valores Observados
-                OpenFileDialog1.Title = My.Resources.SelecArcObs
-                If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-                    narch2 = OpenFileDialog1.FileName()
+                ofd.Title = My.Resources.SelecArcObs
+                If ofd.ShowDialog() = Windows.Forms.DialogResult.OK Then
+                    narch2 = ofd.FileName()
                 End If
-                OpenFileDialog1 = Nothing
+                ofd = Nothing
             End If
 
             ' Inicia el ploteo del gráfico
