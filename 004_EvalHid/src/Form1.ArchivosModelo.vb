@@ -269,7 +269,7 @@ Partial Public Class Form1
 
             ' A failure part-way through can leave a partly written file behind, because it was
             ' truncated when opened.
-            MsgBox(e.Message.ToString)
+            MsgBox(e.Message)
             Return False
         End Try
 
@@ -350,13 +350,13 @@ Partial Public Class Form1
                 ' labels with CODIGO_TIPO_MODELO 0 are excluded.
                 Dim dtTiposUnidadesParamOto As DataTable = mcBDA.dtConsultaBD("SELECT DISTINCT APO_UNIDADES_PARAMETROS.ETIQUETA_MODELO FROM APO_UNIDADES_PARAMETROS WHERE(((APO_UNIDADES_PARAMETROS.CODIGO_TIPO_MODELO)<>0));", False)
 
-                For Each rex As DataRow In dtTiposUnidadesParamOto.Rows
+                For Each filaModelo As DataRow In dtTiposUnidadesParamOto.Rows
 
                     ' The label is placed inside a double-quoted SQL literal, so any embedded
                     ' double quotes are doubled. For example, ab"c becomes "ab""c".
-                    dtUnidadesEntrada = mcBDA.dtConsultaBD("SELECT APO_UNIDADES_PARAMETROS.* FROM(APO_UNIDADES_PARAMETROS) WHERE(((APO_UNIDADES_PARAMETROS.ETIQUETA_MODELO) = """ & Replace(rex("ETIQUETA_MODELO").ToString, """", """""") & """)) ORDER BY APO_UNIDADES_PARAMETROS.CODIGO_PARAMETRO;", False)
+                    dtUnidadesEntrada = mcBDA.dtConsultaBD("SELECT APO_UNIDADES_PARAMETROS.* FROM(APO_UNIDADES_PARAMETROS) WHERE(((APO_UNIDADES_PARAMETROS.ETIQUETA_MODELO) = """ & Replace(filaModelo("ETIQUETA_MODELO").ToString, """", """""") & """)) ORDER BY APO_UNIDADES_PARAMETROS.CODIGO_PARAMETRO;", False)
 
-                    wrt.WriteLine("<" & rex("ETIQUETA_MODELO") & ">")
+                    wrt.WriteLine("<" & filaModelo("ETIQUETA_MODELO") & ">")
                     Dim stOutput As String = ""
                     For Each r As DataRow In dtUnidadesEntrada.Rows
                         ' Each label gets one line of CAMBIO_UNIDADES values, ordered by
