@@ -32,19 +32,19 @@ Partial Public Class Form1
                 With dtBD_ParametrosMN
                     ' The values in the file have a decimal point, whatever the system's culture.
                     .Locale = CultureInfo.InvariantCulture
-                    .Columns.Add("CODIGO_CUENCA", Type.GetType("System.Int32"))
-                    .Columns.Add("CODIGO_PARAMETRO", Type.GetType("System.Int32"))
-                    .Columns.Add("VALOR_PARAMETRO", Type.GetType("System.Double"))
-                    .Columns.Add("TIPO_MODELO", Type.GetType("System.Int32"))
+                    .Columns.Add("CODIGO_CUENCA", GetType(Integer))
+                    .Columns.Add("CODIGO_PARAMETRO", GetType(Integer))
+                    .Columns.Add("VALOR_PARAMETRO", GetType(Double))
+                    .Columns.Add("TIPO_MODELO", GetType(Integer))
                 End With
 
                 Dim dtBD_CondInicialesMN As New DataTable
                 With dtBD_CondInicialesMN
                     .Locale = CultureInfo.InvariantCulture
-                    .Columns.Add("CODIGO_CUENCA", Type.GetType("System.Int32"))
-                    .Columns.Add("CODIGO_VARIABLE_ESTADO", Type.GetType("System.Int32"))
-                    .Columns.Add("VALOR_VARIABLE_ESTADO", Type.GetType("System.Double"))
-                    .Columns.Add("TIPO_MODELO", Type.GetType("System.Int32"))
+                    .Columns.Add("CODIGO_CUENCA", GetType(Integer))
+                    .Columns.Add("CODIGO_VARIABLE_ESTADO", GetType(Integer))
+                    .Columns.Add("VALOR_VARIABLE_ESTADO", GetType(Double))
+                    .Columns.Add("TIPO_MODELO", GetType(Integer))
                 End With
 
                 ' Runs N_CUENCAS times, once for each CUENCA block in file order.
@@ -198,12 +198,12 @@ Partial Public Class Form1
         ' Minimizing this form minimizes every open form. Restoring to Normal restores them all,
         ' while Maximized leaves the other forms unchanged.
         If (WindowState = FormWindowState.Minimized) Then
-            For Each forms As Form In Application.OpenForms
-                forms.WindowState = FormWindowState.Minimized
+            For Each frm As Form In Application.OpenForms
+                frm.WindowState = FormWindowState.Minimized
             Next
         ElseIf (WindowState <> FormWindowState.Maximized) Then
-            For Each forms As Form In Application.OpenForms
-                forms.WindowState = FormWindowState.Normal
+            For Each frm As Form In Application.OpenForms
+                frm.WindowState = FormWindowState.Normal
             Next
         End If
 
@@ -211,7 +211,7 @@ Partial Public Class Form1
 
     Private Sub ExportarResultadosABDToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExportarResultadosABDToolStripMenuItem.Click
 
-        Dim BDAD As New GestorDeDatos.ControlDatosLib
+        Dim controlDatos As New GestorDeDatos.ControlDatosLib
 
         Dim tablaDatos As DataTable
         Try
@@ -231,14 +231,14 @@ Partial Public Class Form1
         ' A missing results file means nothing has been accumulated, so no export is attempted.
         If System.IO.File.Exists(rutaResultEH) Then
             ' Read without the FormatoFecha dialog: the export asks for no windows.
-            BDAD.refrescar = True
-            BDAD.RutaArchivResult(0) = rutaResultEH
+            controlDatos.refrescar = True
+            controlDatos.RutaArchivResult(0) = rutaResultEH
             ' The trailing backslash is removed from the scenario path. rutadirectorio itself is
             ' left unchanged.
-            BDAD.rutaEscenario = rutadirectorio.TrimEnd("\"c)
-            BDAD.rutaBDAQT = tablaDatos.Rows(10).Item("RUTA").ToString
-            BDAD.CodEscenario = Escenario
-            BDAD.ExportarResultsToBD(False, Nothing, True, True)
+            controlDatos.rutaEscenario = rutadirectorio.TrimEnd("\"c)
+            controlDatos.rutaBDAQT = tablaDatos.Rows(10).Item("RUTA").ToString
+            controlDatos.CodEscenario = Escenario
+            controlDatos.ExportarResultsToBD(False, Nothing, True, True)
         Else
             MsgBox("No hay resultados acumulados de EvalHid para exportar.")
             Exit Sub
