@@ -28,7 +28,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim LectorCom As String
+        Dim lineaComandos As String
         Start.Show()
         WaitSeconds(0.5)
 
@@ -39,8 +39,7 @@ Partial Public Class Form1
             Me.Close()
         Else
             ' The name arrays below are filled by index right after this. They are declared
-            ' without bounds, so they must already hold at least 5, 2 and 2 elements or the
-            ' assignments throw.
+            ' with 5, 2 and 2 elements, one for each field name.
             LimpiarTodo()
             'Los campos de las cuencas, acuíferos y puntos de desague son siempre los mismos
             SCampos_NomCuencas(0) = "CodEscenario"
@@ -59,10 +58,10 @@ Partial Public Class Form1
 
             ' Quotes are stripped so a quoted path with spaces still matches a file. An empty
             ' command line, or several arguments, matches no file and opens nothing.
-            LectorCom = Command()
-            If My.Computer.FileSystem.FileExists(LectorCom.Replace("""", "")) = True Then
+            lineaComandos = Command()
+            If My.Computer.FileSystem.FileExists(lineaComandos.Replace("""", "")) = True Then
                 ' rutaBD is assigned first so it holds the path when AbrirProyecto runs.
-                rutaBD = LectorCom.Replace("""", "")
+                rutaBD = lineaComandos.Replace("""", "")
                 AbrirProyecto()
             End If
             Start.Close()
