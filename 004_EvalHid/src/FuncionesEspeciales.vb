@@ -1,10 +1,9 @@
 Friend Class FuncionesEspeciales
-    Public Function PegarTablaDePortapapeles(ByRef xTabla As DataGridView, ByRef dtOrig As DataTable)
+    Public Function PegarTablaDePortapapeles(ByRef rejilla As DataGridView, ByRef dtOrig As DataTable)
         Try
-            Dim myDGW As DataGridView = xTabla
-            Dim lngrowindex As Integer = 0
+            Dim fila As Integer = 0
             ' Column 0 of the grid is skipped, so pasted values start in the second column.
-            Dim lngcolumnindex As Integer = 1
+            Dim columnaInicial As Integer = 1
             If My.Computer.Clipboard.ContainsText Then
                 ' Spreadsheets end their lines with CR LF: the CR goes, so no last cell keeps it.
                 Dim rows() As String = Split(Replace(My.Computer.Clipboard.GetText(), vbCrLf, vbLf), vbLf)
@@ -23,17 +22,17 @@ Friend Class FuncionesEspeciales
                 For Each row As String In rows
                     ' Empty lines are skipped and do not advance the target row.
                     If Not row = "" Then
-                        Dim coli As Integer = lngcolumnindex
-                        With myDGW.Rows(lngrowindex)
+                        Dim columna As Integer = columnaInicial
+                        With rejilla.Rows(fila)
                             For Each col As String In Split(row, vbTab)
-                                .Cells(coli).Value = col
-                                coli += 1
+                                .Cells(columna).Value = col
+                                columna += 1
                                 ' Tab-separated fields beyond the last grid cell are dropped.
-                                If coli >= .Cells.Count Then Exit For
+                                If columna >= .Cells.Count Then Exit For
                             Next
                         End With
-                        lngrowindex += 1
-                        If lngrowindex >= myDGW.Rows.Count Then Exit For
+                        fila += 1
+                        If fila >= rejilla.Rows.Count Then Exit For
                     End If
                 Next
             End If
