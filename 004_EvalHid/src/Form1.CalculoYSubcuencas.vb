@@ -2,10 +2,8 @@ Imports System.Data.OleDb
 Imports System.IO
 Imports GestorDeDatos
 Imports DotSpatial.Data
-Imports DotSpatial.Controls.RibbonForm
 Imports System.Drawing.Drawing2D
 Imports DotSpatial.Symbology
-Imports DotSpatial.Plugins.Measure
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 

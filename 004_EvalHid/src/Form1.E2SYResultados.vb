@@ -1,5 +1,4 @@
 Option Explicit On
-Imports GestorDeDatos.EditorBD
 Imports DotSpatial.Controls
 Imports DotSpatial.Data
 Imports DotSpatial.Symbology

@@ -157,7 +157,7 @@ Partial Public Class Form1
         'creamos un vector señalando las columnas que tengan información tanto de las aportaciones
         'como de las relativas a la presa. Guardará el icono de cada columna en el archivo link-pp-q.dat.
         'Esto nos va a permitir guardar los datos en el archivo Link-Q.dat
-        Dim col, col2 As Integer
+        Dim col As Integer
         Dim indice As Integer
         Select Case tipo
             Case 1

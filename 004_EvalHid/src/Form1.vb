@@ -1,7 +1,6 @@
 Imports System.Data.OleDb
 Imports System.ComponentModel
 Imports DotSpatial.Symbology
-Imports gdCORE
 
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class Form1
