@@ -1,5 +1,5 @@
 Friend Class FuncionesEspeciales
-    Public Function PegarTablaDePortapapeles(ByRef rejilla As DataGridView, ByRef dtOrig As DataTable)
+    Public Sub PegarTablaDePortapapeles(ByRef rejilla As DataGridView, ByRef dtOrig As DataTable)
         Try
             Dim fila As Integer = 0
             ' Column 0 of the grid is skipped, so pasted values start in the second column.
@@ -39,7 +39,7 @@ Friend Class FuncionesEspeciales
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
-    End Function
+    End Sub
 
     ''' <summary>
     ''' A number as it goes into SQL text: with a point whatever the culture (0.3, never 0,3).
