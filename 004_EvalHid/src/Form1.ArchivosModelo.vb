@@ -40,7 +40,7 @@ Partial Public Class Form1
                 wrt.WriteLine(Vline)
                 Vline = "<FECHA_INI>" & FechaIni & "</FECHA_INI>"
                 wrt.WriteLine(Vline)
-                Vline = "<N_PERIOD>" & FechaFin & "</N_PERIOD>"
+                Vline = "<N_PERIOD>" & numPeriodos & "</N_PERIOD>"
                 wrt.WriteLine(Vline)
                 Vline = "<ACUMULA>" & Acumulados & "</ACUMULA>"
                 wrt.WriteLine(Vline)

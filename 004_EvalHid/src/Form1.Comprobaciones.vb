@@ -76,13 +76,13 @@ Partial Public Class Form1
             FaltanDatos = True
             Exit Sub
         Else
-            ' FechaFin ends up holding a period count, not a date: end index + 1 - start index.
-            ' For example, start index 2 and end index 5 give 4.
-            FechaFin = CB_FechFin.SelectedIndex + 1
-            FechaFin = FechaFin - CB_FechIni.SelectedIndex
+            ' The number of periods is end index + 1 - start index. For example, start index 2
+            ' and end index 5 give 4.
+            numPeriodos = CB_FechFin.SelectedIndex + 1
+            numPeriodos = numPeriodos - CB_FechIni.SelectedIndex
         End If
 
-        If FechaFin < 1 Then
+        If numPeriodos < 1 Then
             MsgBox(My.Resources.ErrorFechas, , My.Resources.atencion)
             FaltanDatos = True
             Exit Sub

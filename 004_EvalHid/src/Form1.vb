@@ -56,7 +56,7 @@ Partial Public Class Form1
     Public openModelo As Boolean = False
     Public CodMinElem As Integer
     Public FaltanDatos As Boolean        'No pudo crearse el ejecutable SWAT
-    Private FechaIni, FechaFin As String
+    Private FechaIni, numPeriodos As String
     Private Acumulados As Integer         'Indica el periodo de los valores acumulados a presentar en los informes. 0=Mensual, 1=Anual)
     Private numColumnasFecha As Integer
     Private BorradoMultiple As Boolean = False
