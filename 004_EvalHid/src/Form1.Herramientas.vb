@@ -23,10 +23,10 @@ Partial Public Class Form1
             ' The model file is written in the ANSI code page with no XML declaration, so it is
             ' read as text in that code page.
             If lectorC.Lee(File.ReadAllText(fd.FileName, System.Text.Encoding.Default)) Then
-                Dim n As String = lectorC.DameValor("N_CUENCAS", 0)
+                Dim numCuencas As String = lectorC.DameValor("N_CUENCAS", 0)
                 ' A count of "False" or empty ends the import before any table is built or the
                 ' database is touched.
-                If n = "False" Or n = "" Then Exit Sub
+                If numCuencas = "False" Or numCuencas = "" Then Exit Sub
 
                 Dim dtBD_ParametrosMN As New DataTable
                 With dtBD_ParametrosMN
@@ -48,7 +48,7 @@ Partial Public Class Form1
                 End With
 
                 ' Runs N_CUENCAS times, once for each CUENCA block in file order.
-                For p As Double = 0 To CDbl(n) - 1
+                For p As Double = 0 To CDbl(numCuencas) - 1
                     Dim lectorCuencaP As New LectorXML
                     ' The CUENCA block at index p is wrapped in a Cuenca1 element and read by a
                     ' second reader, so its keys are looked up within that basin alone.

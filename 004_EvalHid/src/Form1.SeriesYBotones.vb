@@ -50,7 +50,7 @@ Partial Public Class Form1
                     Case "<TITULOS>"
                         datos = archivolink.ReadLine()
                         datos = datos.Trim(" "c)
-                        datos = datos.Trim(Chr(9)) 'caracter tap
+                        datos = datos.Trim(ControlChars.Tab) 'caracter tap
                         Dim palabras() As String
                         palabras = Split(datos, """", , CompareMethod.Binary)
                         ' Splitting on the double quote leaves the names at the odd positions. For
