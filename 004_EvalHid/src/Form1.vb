@@ -55,7 +55,7 @@ Partial Public Class Form1
     Public ColumTemp() As String      'Columna de la BD donde están las Temp
     Public openModelo As Boolean = False
     Public CodMinElem As Integer
-    Public FaltanDatos As Boolean        'No pudo crearse el ejecutable SWAT
+    Public FaltanDatos As Boolean        'Una comprobación previa a escribir o calcular encontró datos que faltan
     Private FechaIni, numPeriodos As String
     Private Acumulados As Integer         'Indica el periodo de los valores acumulados a presentar en los informes. 0=Mensual, 1=Anual)
     Private numColumnasFecha As Integer
