@@ -71,10 +71,11 @@ Partial Public Class Form1
                             SeccionesCorrectas(1) = False
                         End If
                         ' Until here numColumnasFecha holds the CONFIGTABLA column count; from here
-                        ' on it counts the leading columns that come before the series columns. With CONFIGTABLA 15 and NUMEROSERIES 2 it becomes 13:
-                        ' titles 0 to 12 go to CB_Acumulados and titles 13 and 14 go to the series
-                        ' column array below. This relies on <NUMEROSERIES> and <TITULOS>
-                        ' appearing earlier in the file.
+                        ' on it counts the leading columns that come before the series columns.
+                        ' With CONFIGTABLA 15 and NUMEROSERIES 2 it becomes 13: titles 0 to 12 go
+                        ' to CB_Acumulados and titles 13 and 14 go to the series column array
+                        ' below. This relies on <NUMEROSERIES> and <TITULOS> appearing earlier in
+                        ' the file.
                         numColumnasFecha = numColumnasFecha - MaxSeries
                         SeccionesCorrectas(2) = True
                     Case "<SERIES>" 'está dentro de la sección de la cuenca que contiene las aportaciones
