@@ -1,7 +1,6 @@
 Option Explicit On
 
 Imports DotSpatial.Data
-Imports DotSpatial.Data.Forms
 Imports DotSpatial.Symbology
 Imports DotSpatial.Controls
 Imports System
