@@ -11,8 +11,8 @@ Partial Public Class Form1
 
         CerrarInfoCuencas()
 
-        If InfoCuencas.errorr = True Then
-            InfoCuencas.errorr = False
+        If InfoCuencas.hayError = True Then
+            InfoCuencas.hayError = False
         Else
 
 

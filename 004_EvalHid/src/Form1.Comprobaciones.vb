@@ -48,10 +48,10 @@ Partial Public Class Form1
             InfoCuencas.Close()
         Catch ex As Exception
             ' With InfoCuencas closed, GuardaTodo has no sub-basin and always fails. A failed save
-            ' of an open one is shown, and errorr stops the caller.
+            ' of an open one is shown, and hayError stops the caller.
             If InfoCuencas.Visible Then
                 MsgBox(ex.Message)
-                InfoCuencas.errorr = True
+                InfoCuencas.hayError = True
             End If
         End Try
     End Sub

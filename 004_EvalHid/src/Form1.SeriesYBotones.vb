@@ -475,9 +475,9 @@ Partial Public Class Form1
         'Guardamos antes por si el usuario no cierra el form PT_Desag con la cruz
 
         CerrarInfoCuencas()
-        If InfoCuencas.errorr Then
+        If InfoCuencas.hayError Then
             ' The flag is cleared so the next click is not blocked by the same error.
-            InfoCuencas.errorr = False
+            InfoCuencas.hayError = False
             Exit Sub
         End If
         PT_Desag.Show()
@@ -502,8 +502,8 @@ Partial Public Class Form1
         GuardaFechas() 'Guardamos la opción de apo. acumuladas
 
         CerrarInfoCuencas()
-        If InfoCuencas.errorr Then
-            InfoCuencas.errorr = False
+        If InfoCuencas.hayError Then
+            InfoCuencas.hayError = False
             Exit Sub
         End If
 
@@ -528,8 +528,8 @@ Partial Public Class Form1
         GuardaFechas() 'Guardamos la opción de apo. acumuladas
 
         Me.CerrarInfoCuencas()
-        If InfoCuencas.errorr Then
-            InfoCuencas.errorr = False
+        If InfoCuencas.hayError Then
+            InfoCuencas.hayError = False
             Exit Sub
         End If
         DG_Cuencas.Rows(index).Selected = True
@@ -554,8 +554,8 @@ Partial Public Class Form1
         GuardaFechas() 'Guardamos la opción de apo. acumuladas
 
         Me.CerrarInfoCuencas()
-        If InfoCuencas.errorr Then
-            InfoCuencas.errorr = False
+        If InfoCuencas.hayError Then
+            InfoCuencas.hayError = False
             Exit Sub
         End If
 
@@ -582,8 +582,8 @@ Partial Public Class Form1
         GuardaCuencas() 'Guardamos los datos de las cuencas en el DataTable correspondiente
 
         Me.CerrarInfoCuencas()
-        If InfoCuencas.errorr Then
-            InfoCuencas.errorr = False
+        If InfoCuencas.hayError Then
+            InfoCuencas.hayError = False
             Exit Sub
         End If
 
@@ -626,8 +626,8 @@ Partial Public Class Form1
 
         GuardaCuencas() 'Guardamos los datos de las cuencas en el DataTable correspondiente
         Me.CerrarInfoCuencas()
-        If InfoCuencas.errorr Then
-            InfoCuencas.errorr = False
+        If InfoCuencas.hayError Then
+            InfoCuencas.hayError = False
             Exit Sub
         End If
 
@@ -649,8 +649,8 @@ Partial Public Class Form1
         Dim textoOriginal As String
         Me.CerrarInfoCuencas()
 
-        If InfoCuencas.errorr Then
-            InfoCuencas.errorr = False
+        If InfoCuencas.hayError Then
+            InfoCuencas.hayError = False
             Exit Sub
         End If
 

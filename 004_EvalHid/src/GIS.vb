@@ -106,8 +106,8 @@ Public Class GIS
                     End Try
                     ' If InfoCuencas flagged an error, it is cleared and the click stops, so
                     ' nothing is saved and no other basin is opened.
-                    If InfoCuencas.errorr Then
-                        InfoCuencas.errorr = False
+                    If InfoCuencas.hayError Then
+                        InfoCuencas.hayError = False
                         Return
                     Else
                         InfoCuencas.GuardaTodo()

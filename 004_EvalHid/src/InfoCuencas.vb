@@ -7,7 +7,7 @@ Public Class InfoCuencas
     Dim Modelo_prev As Integer
     Dim Modelo_prevNieve As Integer
     Dim codCuenca As Integer
-    Public errorr As Boolean = False
+    Public hayError As Boolean = False
     Dim guardado As Boolean = False
 
     Private Sub InfoCuencas_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -41,13 +41,13 @@ Public Class InfoCuencas
     End Sub
 
     ''' <summary>
-    ''' errorr is checked twice: first for a DataError left from an earlier edit, then for one
+    ''' hayError is checked twice: first for a DataError left from an earlier edit, then for one
     ''' raised by the commits below. Either way the close is cancelled and nothing is saved.
     ''' </summary>
     Private Sub InfoCuencas_UnLoad(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 
-        If errorr Then
-            errorr = False 'la bandera puede haber quedado encendida
+        If hayError Then
+            hayError = False 'la bandera puede haber quedado encendida
             e.Cancel = True 'evitamos que se cierre
             Exit Sub
         End If
@@ -73,9 +73,9 @@ Public Class InfoCuencas
             'esta excepsion no se dispara en la otra parte de la resma auque
             'sea igual...
         End Try
-        ' A commit above may have fired DataError, which sets errorr.
-        If errorr Then
-            errorr = False 'la bandera puede haber quedado encendida
+        ' A commit above may have fired DataError, which sets hayError.
+        If hayError Then
+            hayError = False 'la bandera puede haber quedado encendida
             e.Cancel = True 'evitamos que se cierre
             Exit Sub
         End If
@@ -166,8 +166,8 @@ Public Class InfoCuencas
         End Try
         ' Unlike closing, a pending error here only skips the save. The flag is cleared so the
         ' next save goes ahead.
-        If errorr Then
-            errorr = False 'la bandera puede haber quedado encendida
+        If hayError Then
+            hayError = False 'la bandera puede haber quedado encendida
             Exit Sub
         End If
 
@@ -183,11 +183,11 @@ Public Class InfoCuencas
     Private Sub CB_SelectCuenca_hover(ByVal sender As Object, ByVal e As System.EventArgs) Handles CB_SelectCuenca.MouseHover
         Try
             If DG_Param.CurrentCell.IsInEditMode Then
-                errorr = True
+                hayError = True
                 Exit Sub
             Else
                 If DG_VE.CurrentCell.IsInEditMode Then
-                    errorr = True
+                    hayError = True
                     Exit Sub
                 End If
             End If
@@ -195,11 +195,11 @@ Public Class InfoCuencas
         End Try
         Try
             If DG_ParamNieve.CurrentCell.IsInEditMode Then
-                errorr = True
+                hayError = True
                 Exit Sub
             Else
                 If DG_VENieve.CurrentCell.IsInEditMode Then
-                    errorr = True
+                    hayError = True
                     Exit Sub
                 End If
             End If
@@ -579,8 +579,8 @@ Public Class InfoCuencas
     ''' </summary>
     Sub GuardaTodo()
         If CB_Model.SelectedIndex > -1 Then
-            If errorr Then
-                errorr = False 'la bandera puede haber quedado encendida
+            If hayError Then
+                hayError = False 'la bandera puede haber quedado encendida
                 Exit Sub
             End If
             ' Dt_InfoParam is Nothing until the parameters tab has been loaded once. The exception
@@ -596,8 +596,8 @@ Public Class InfoCuencas
             End Try
         End If
         If CB_Nieve.SelectedIndex > 0 Then
-            If errorr Then
-                errorr = False 'la bandera puede haber quedado encendida
+            If hayError Then
+                hayError = False 'la bandera puede haber quedado encendida
                 Exit Sub
             End If
             ' Same for the snow tables, which stay Nothing until ParametrosNieve loads a model
@@ -747,7 +747,7 @@ Public Class InfoCuencas
     ''' Same DataError handling as DG_Param_DataError, for the snow parameters grid.
     ''' </summary>
     Private Sub DG_ParamNieve_DataError(ByVal sender As Object, ByVal e As System.EventArgs) Handles DG_ParamNieve.DataError
-        errorr = True
+        hayError = True
         If Me.TopMost Then
             Me.TopMost = False
             MsgBox(My.Resources.ValorErroneo, MsgBoxStyle.OkOnly, My.Resources.atencion)
@@ -763,7 +763,7 @@ Public Class InfoCuencas
     ''' Same DataError handling for the snow state-variable grid.
     ''' </summary>
     Private Sub DG_VENieve_DataError(ByVal sender As Object, ByVal e As System.EventArgs) Handles DG_VENieve.DataError
-        errorr = True
+        hayError = True
         If Me.TopMost Then
             Me.TopMost = False
             MsgBox(My.Resources.ValorErroneo, MsgBoxStyle.OkOnly, My.Resources.atencion)
@@ -776,13 +776,13 @@ Public Class InfoCuencas
     End Sub
 
     ''' <summary>
-    ''' Sets errorr so the next close, click or tab leave skips saving. TopMost is dropped while the
+    ''' Sets hayError so the next close, click or tab leave skips saving. TopMost is dropped while the
     ''' box is shown so it is not hidden behind the form, then restored. The refused text is then
     ''' dropped and the cell shows its kept value again: left in the editor, it would fail every
     ''' later commit (a click, the next close) in turn.
     ''' </summary>
     Private Sub DG_Param_DataError(ByVal sender As Object, ByVal e As System.EventArgs) Handles DG_Param.DataError
-        errorr = True
+        hayError = True
         If Me.TopMost Then
             Me.TopMost = False
             MsgBox(My.Resources.ValorErroneo, MsgBoxStyle.OkOnly, My.Resources.atencion)
@@ -798,7 +798,7 @@ Public Class InfoCuencas
     ''' Same DataError handling for the state-variable grid.
     ''' </summary>
     Private Sub DG_VE_DataError(ByVal sender As Object, ByVal e As System.EventArgs) Handles DG_VE.DataError
-        errorr = True
+        hayError = True
         If Me.TopMost Then
             Me.TopMost = False
             MsgBox(My.Resources.ValorErroneo, MsgBoxStyle.OkOnly, My.Resources.atencion)
@@ -832,8 +832,8 @@ Public Class InfoCuencas
     ''' Same save-on-leave logic as TB_Param_Leave, for the snow tables.
     ''' </summary>
     Private Sub TB_ParamNieve_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TB_ParamNieve.Leave
-        If errorr Then
-            errorr = False 'la bandera puede haber quedado encendida
+        If hayError Then
+            hayError = False 'la bandera puede haber quedado encendida
             Exit Sub
         End If
 
@@ -852,8 +852,8 @@ Public Class InfoCuencas
     ''' written.
     ''' </summary>
     Private Sub TB_Param_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles TB_Param.Leave
-        If errorr Then
-            errorr = False 'la bandera puede haber quedado encendida
+        If hayError Then
+            hayError = False 'la bandera puede haber quedado encendida
             Exit Sub
         End If
 
@@ -915,7 +915,7 @@ Public Class InfoCuencas
 
     Private Sub BT_Tools1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BT_Tools1.Click
 
-        ' Close raises FormClosing, which saves through GuardaTodo, or cancels if errorr is set,
+        ' Close raises FormClosing, which saves through GuardaTodo, or cancels if hayError is set,
         ' before the tools dialog opens.
         Me.Close()
         Me.Visible = False
